@@ -11,10 +11,8 @@ namespace SelmeZo
   /// Encodes and decodes UTF-8 text as rotated Base64, and reports fixed yes/no answers for
   /// supported client versions.
   /// </summary>
-  public class SelmeZo
+  public partial class SelmeZo
   {
-    private Hashtable htab;
-    private Hashtable Rtab;
     private void InitializeRemoveData(Hashtable htab)
     {
       Rtab.Clear();

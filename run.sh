@@ -1,0 +1,82 @@
+#!/usr/bin/env bash
+# Builds, starts and tests the program.
+#   ./run.sh build   builds every project into out/ (site assemblies in out/bin)
+#   ./run.sh start   builds, then serves the site: SQL Server stand-in, Mono FastCGI, nginx on 127.0.0.1
+#   ./run.sh test    builds, then runs the C# and Visual Basic test projects (they start the site themselves)
+#   ./run.sh serve   serves what is built (the tests use it; TEST_SITE=dir adds that folder to the site)
+# Ports come from settings.conf; OUT_DIR moves the site, data and logs out of out/.
+set -euo pipefail
+ROOT=$(cd "$(dirname "$0")" && pwd)
+cd "$ROOT"
+source ./settings.conf
+OUT=${OUT_DIR:-$ROOT/out}
+export MONO_IOMAP=all
+
+build() {
+  [ ! -f package.json ] || [ -d node_modules ] || npm install --no-audit --no-fund --silent
+  mkdir -p out && flock out/.build.lock dotnet build Program.slnx -nologo -v q -clp:ErrorsOnly
+}
+
+# The site folder: static files, web.config with this machine's settings, the parts' markup at their URLs, bin/.
+assemble() {
+  rm -rf "$OUT/site" && mkdir -p "$OUT/site/bin" "$OUT/mail" "$OUT/data"
+  cp -r Web/site/. "$OUT/site/"
+  sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
+  grep -v '^#' Web/pages.txt | while read -r src dst; do
+    [ -n "$src" ] || continue
+    mkdir -p "$(dirname "$OUT/site/$dst")"
+    # The page classes are compiled into bin/: the markup names them by Inherits alone.
+    # Mono's Page has no ValidateRequestMode property.
+    sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' "$src" > "$OUT/site/$dst"
+  done
+  cp "$ROOT"/out/bin/*.dll "$OUT/site/bin/"
+  [ -z "${TEST_SITE:-}" ] || cp -r "$TEST_SITE"/. "$OUT/site/"
+}
+
+serve() {
+  assemble
+  local pids=()
+  trap 'kill ${pids[*]} 2>/dev/null; wait; exit 0' INT TERM EXIT
+  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$SQL_PORT" --data "$OUT/data" --schema Database > "$OUT/sqlserver.log" 2>&1 &
+  pids+=($!)
+  until grep -q listening "$OUT/sqlserver.log"; do kill -0 "${pids[0]}" || { cat "$OUT/sqlserver.log"; exit 1; }; sleep 0.2; done
+  fastcgi-mono-server4 /applications=/:"$OUT/site" /socket=tcp:127.0.0.1:"$FCGI_PORT" > "$OUT/mono.log" 2>&1 &
+  pids+=($!)
+  cat > "$OUT/nginx.conf" <<EOF
+daemon off;
+pid $OUT/nginx.pid;
+error_log $OUT/nginx.log;
+events {}
+http {
+  include /etc/nginx/mime.types;
+  access_log off;
+  client_body_temp_path $OUT/nginx-tmp;
+  server {
+    listen 127.0.0.1:$HTTP_PORT;
+    root $OUT/site;
+    location ~ \.(css|js|png|gif|jpg|ico|svg|woff2?)$ { }
+    location / {
+      include /etc/nginx/fastcgi_params;
+      fastcgi_param PATH_INFO "";
+      fastcgi_param SCRIPT_FILENAME \$document_root\$fastcgi_script_name;
+      fastcgi_pass 127.0.0.1:$FCGI_PORT;
+    }
+  }
+}
+EOF
+  nginx -c "$OUT/nginx.conf" -p "$OUT" &
+  pids+=($!)
+  echo "Site: http://127.0.0.1:$HTTP_PORT/Login.aspx  (Ctrl-C stops)"
+  wait -n "${pids[@]}"
+}
+
+case "${1:-start}" in
+  build) build ;;
+  start) build; serve ;;
+  serve) serve ;;
+  test)
+    build
+    dotnet test tests/CSharp/CSharp.Tests.csproj -nologo --no-build
+    dotnet test tests/VisualBasic/VisualBasic.Tests.vbproj -nologo --no-build ;;
+  *) echo "usage: $0 build|start|test|serve" >&2; exit 2 ;;
+esac
