@@ -14,7 +14,7 @@ export MONO_IOMAP=all
 
 build() {
   [ ! -f package.json ] || [ -d node_modules ] || npm install --no-audit --no-fund --silent
-  mkdir -p out && flock out/.build.lock dotnet build Program.slnx -nologo -v q -clp:ErrorsOnly
+  mkdir -p out && flock out/.build.lock dotnet build Program.slnx -c Release -nologo -v q -clp:ErrorsOnly
 }
 
 # The site folder: static files, web.config with this machine's settings, the parts' markup at their URLs, bin/.
@@ -22,6 +22,8 @@ assemble() {
   rm -rf "$OUT/site" && mkdir -p "$OUT/site/bin" "$OUT/mail" "$OUT/data"
   cp -r Web/site/. "$OUT/site/"
   sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
+  # The code names it web.config and Web.config (one file on Windows).
+  ln -s web.config "$OUT/site/Web.config"
   grep -v '^#' Web/pages.txt | while read -r src dst; do
     [ -n "$src" ] || continue
     mkdir -p "$(dirname "$OUT/site/$dst")"
@@ -31,15 +33,19 @@ assemble() {
   done
   cp "$ROOT"/out/bin/*.dll "$OUT/site/bin/"
   [ -z "${TEST_SITE:-}" ] || cp -r "$TEST_SITE"/. "$OUT/site/"
+  # The schema with this machine's settings (the SMS gateway's and the site's ports).
+  rm -rf "$OUT/schema" && cp -r Database "$OUT/schema" && sed -i -e "s#@SMS_PORT@#$SMS_PORT#g" -e "s#@HTTP_PORT@#$HTTP_PORT#g" "$OUT"/schema/*/*.sql
 }
 
 serve() {
   assemble
   local pids=()
   trap 'kill ${pids[*]} 2>/dev/null; wait; exit 0' INT TERM EXIT
-  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$SQL_PORT" --data "$OUT/data" --schema Database > "$OUT/sqlserver.log" 2>&1 &
+  dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$SQL_PORT" --data "$OUT/data" --schema "$OUT/schema" > "$OUT/sqlserver.log" 2>&1 &
   pids+=($!)
   until grep -q listening "$OUT/sqlserver.log"; do kill -0 "${pids[0]}" || { cat "$OUT/sqlserver.log"; exit 1; }; sleep 0.2; done
+  dotnet stubs/SmsGateway/bin/Release/net10.0/SmsGateway.dll --port "$SMS_PORT" --log "$OUT/sms.log" > "$OUT/smsgateway.log" 2>&1 &
+  pids+=($!)
   fastcgi-mono-server4 /applications=/:"$OUT/site" /socket=tcp:127.0.0.1:"$FCGI_PORT" > "$OUT/mono.log" 2>&1 &
   pids+=($!)
   cat > "$OUT/nginx.conf" <<EOF
@@ -76,7 +82,7 @@ case "${1:-start}" in
   serve) serve ;;
   test)
     build
-    dotnet test tests/CSharp/CSharp.Tests.csproj -nologo --no-build
-    dotnet test tests/VisualBasic/VisualBasic.Tests.vbproj -nologo --no-build ;;
+    dotnet test tests/CSharp/CSharp.Tests.csproj -c Release -nologo --no-build
+    dotnet test tests/VisualBasic/VisualBasic.Tests.vbproj -c Release -nologo --no-build ;;
   *) echo "usage: $0 build|start|test|serve" >&2; exit 2 ;;
 esac

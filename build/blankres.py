@@ -21,4 +21,4 @@ def entry(type_id, name_id, payload):
 
 with open(sys.argv[1], 'wb') as out:
     out.write(struct.pack('<IIHHHHIHHII', 0, 32, 0xFFFF, 0, 0xFFFF, 0, 0, 0, 0, 0, 0))
-    out.write(entry(10, 1, data))
+    out.write(entry(10, 101, data))  # Mono finds the string resource by its name id, 101

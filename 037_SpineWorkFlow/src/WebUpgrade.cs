@@ -9,9 +9,7 @@ using System.Security.Cryptography;
 using Microsoft.VisualBasic;
 using SpineCommon;
 using SpineDBCommon.Interface;
-using SpineUserSetup.Repository;
 using SelmeZo;
-using SpineUserSetup;
 
 namespace SpineWorkFlow
 {

@@ -66,10 +66,9 @@ public partial class ChangePassword : System.Web.UI.Page
 
 
 
-                // Due date is counted from today, not from the last change, so with PassExpiryDays
-                // = 30 the remaining count is always 30; zero or negative days add nothing.
+                // Due date is counted from the last change; zero or negative days add nothing.
                 DateTime _dueDate = new DateTime();
-                _dueDate = System.DateTime.Now.Date;
+                _dueDate = objPassword.LastPasswordDate.Date;
                 _dueDate = _dueDate.AddDays(objPassword.PassExpiryDays);
                 if ((_dueDate - DateTime.Now.Date).TotalDays > 0)
                 {
@@ -179,7 +178,7 @@ public partial class ChangePassword : System.Web.UI.Page
                         return;
                     }
                 }
-                if (objEmpLogin.CheckPasswordStrength(TxtNewPasswrod.Text.Trim(), _Error) == false)
+                if (objEmpLogin.CheckPasswordStrength(TxtNewPasswrod.Text.Trim(), ref _Error) == false)
                 {
                     lblErrMsg.Visible = true;
                     lblErrMsg.Text = "Input password with combination of character, numbers and atleast one special character ( # @ $ & etc. ) ";
@@ -197,7 +196,7 @@ public partial class ChangePassword : System.Web.UI.Page
 
                 // Takes the current password for verification; the new one was already set on
                 // objEmpLogin.Password.
-                if (objEmpLogin.UpdateUser(txtCurrentPass.Text.Trim(), _Error))
+                if (objEmpLogin.UpdateUser(txtCurrentPass.Text.Trim(), ref _Error))
                 {
                     lblMsg.Visible = true;
                     lblMsg.Text = "The Password has been set.";

@@ -151,7 +151,7 @@ Partial Class ResetPassword
 
 
                 If objPasswordPolicy.SetPassLegth Then
-                    If Len(txtPassword.Text) < objPasswordPolicy.PassLengthFrom And Len(txtPassword.Text) <= objPasswordPolicy.PassLengthTo Then
+                    If Len(txtPassword.Text) < objPasswordPolicy.PassLengthFrom Or Len(txtPassword.Text) > objPasswordPolicy.PassLengthTo Then
                         lblErrMsg.Text = "Password length should be between " & objPasswordPolicy.PassLengthFrom & " to " & objPasswordPolicy.PassLengthTo & " Charater "
                         Exit Sub
                     End If

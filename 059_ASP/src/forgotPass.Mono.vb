@@ -1,0 +1,6 @@
+' What the page compiler gives a page class and the generated class here lacks: session state (the page's default),
+' and a ValidateRequestMode that Mono's Page has not (.NET 4.5); web.config validates no request anyway.
+Partial Public Class forgotPass
+    Implements System.Web.SessionState.IRequiresSessionState
+    Public Shadows Property ValidateRequestMode As ValidateRequestMode
+End Class

@@ -1,0 +1,4 @@
+/// <summary>Input validators of the pages.</summary>
+public class SpineValidators
+{
+}

@@ -1,0 +1,203 @@
+using System;
+using System.Configuration;
+using System.IO;
+using System.Linq;
+using System.Security.Cryptography;
+using System.Text;
+using System.Text.RegularExpressions;
+using System.Web;
+using System.Web.Configuration;
+
+namespace SpineCommon
+{
+    /// <summary>The site's common helpers: session, encoding of query values, user-data paths, themes.</summary>
+    public static class General
+    {
+        static HttpContext Context => HttpContext.Current;
+
+        /// <summary>The theme of the web setup's ApplicationTheme (Session SpineThemeId).</summary>
+        public static string MobileTheme
+        {
+            get
+            {
+                switch (Convert.ToString(Context.Session?["SpineThemeId"]))
+                {
+                    case "2": return "Green";
+                    case "3": return "Orange";
+                    case "4": return "Red";
+                    default: return "Blue";
+                }
+            }
+        }
+
+        /// <summary>Reversible encoding of values in query strings and cookies (URL-safe Base64).</summary>
+        public static string EncodeData(string value)
+        {
+            return Convert.ToBase64String(Encoding.UTF8.GetBytes(value ?? "")).TrimEnd('=').Replace('+', '-').Replace('/', '_');
+        }
+
+        public static string DecodeData(string value)
+        {
+            try
+            {
+                string s = (value ?? "").Trim().Replace('-', '+').Replace('_', '/').Replace(' ', '+');
+                return Encoding.UTF8.GetString(Convert.FromBase64String(s.PadRight(s.Length + (4 - s.Length % 4) % 4, '=')));
+            }
+            catch (FormatException)
+            {
+                return "";
+            }
+        }
+
+        /// <summary>A fresh 16-character key for the page's AES password encryption.</summary>
+        public static string Random16()
+        {
+            const string chars = "ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789";
+            var bytes = new byte[16];
+            using (var rng = RandomNumberGenerator.Create()) rng.GetBytes(bytes);
+            return new string(bytes.Select(b => chars[b % chars.Length]).ToArray());
+        }
+
+        /// <summary>Decrypts what the page's script encrypted: AES-CBC, PKCS7, the key as key and IV, Base64 text.</summary>
+        public static string DecryptStringAES(string cipherText, string key)
+        {
+            try
+            {
+                using (var aes = Aes.Create())
+                {
+                    aes.Key = aes.IV = Encoding.UTF8.GetBytes(key);
+                    var data = Convert.FromBase64String(cipherText);
+                    return Encoding.UTF8.GetString(aes.CreateDecryptor().TransformFinalBlock(data, 0, data.Length));
+                }
+            }
+            catch (Exception)
+            {
+                return "";
+            }
+        }
+
+        /// <summary>False, after sending the request to the process-mode notice, when the page is in the session's process-mode restriction list (set by the master page).</summary>
+        public static bool ValidateProcessModePageAccess(string appRelPath, string query)
+        {
+            try
+            {
+                var list = Context.Session["ProcessModePageRestrictList"] as System.Collections.Generic.List<System.Collections.Generic.KeyValuePair<string, string>>;
+                if (list == null || !list.Any(p => string.Equals(p.Key, appRelPath, StringComparison.OrdinalIgnoreCase) && (p.Value == "" || (query ?? "").Contains(p.Value)))) return true;
+            }
+            catch (Exception)
+            {
+                Context.Response.Redirect("~/ProcessMode.aspx?reqFail=1");
+                return false;
+            }
+            Context.Response.Redirect("~/ProcessMode.aspx");
+            return false;
+        }
+
+        /// <summary>The signed-in employee; without one the request goes to the error page ("Session Expired"), which itself gets 0.</summary>
+        public static int GetCurrentEmp()
+        {
+            object emp = Context.Session?["EmpCode"];
+            if (emp == null && !Context.Request.Path.EndsWith("/ErrorPage.aspx", StringComparison.OrdinalIgnoreCase))
+                Context.Response.Redirect("~/ErrorPage.aspx");
+            return Convert.ToInt32(emp ?? 0);
+        }
+
+        /// <summary>0 when the signed-in employee is in one of the web user groups (e.g. "3,18"); otherwise sends the request to the error page.</summary>
+        public static int ValidateRoleEmp(string roles)
+        {
+            string groups = Convert.ToString(new SpineDBCommon.Interface.DBCommon(Convert.ToString(Context.Session["Provider"])).Scalar("SELECT WebUserGroupIds FROM empinfo WHERE emp_code = @p0", GetCurrentEmp()));
+            if (groups.Split(',').Intersect(roles.Split(',')).Any()) return 0;
+            Context.Response.Redirect("~/ErrorPage.aspx");
+            return 1;
+        }
+
+        public static bool IsWebPayrollDB() => Convert.ToBoolean(Context.Session["IsWebPayrollDB"] ?? false);
+
+        /// <summary>The physical folder of a user-data path: the common folder (MapDocPath) or the site's UserData folder.</summary>
+        public static string GetUserDataPath(string path)
+        {
+            string root = Convert.ToString(Context.Session?["MapDocPath"]);
+            if (root == "") root = "UserData";
+            if (Convert.ToString(Context.Session?["UseCommonUserData"]) != "Y") root = Context.Server.MapPath("~/" + root);
+            return Path.Combine(root, (path ?? "").Replace('\\', '/').TrimStart('/'));
+        }
+
+        /// <summary>The URL of an image stored under a site path.</summary>
+        public static string GetImagePath(string path, string file, string prefix)
+        {
+            string p = ((path ?? "") + (string.IsNullOrEmpty(file) ? "" : "/" + file)).Replace('\\', '/').TrimStart('/');
+            return prefix + p;
+        }
+
+        public static bool CheckDirectoryExists(string path) => Directory.Exists(path);
+
+        public static void SaveAppSettings(string key, string value)
+        {
+            var config = WebConfigurationManager.OpenWebConfiguration("~");
+            if (config.AppSettings.Settings[key] == null) config.AppSettings.Settings.Add(key, value);
+            else config.AppSettings.Settings[key].Value = value;
+            config.Save(ConfigurationSaveMode.Modified);
+        }
+
+        /// <summary>The host the site is called by: the first part of the licence key.</summary>
+        public static string ReturnDomainName() => Context.Request.Url.Host;
+
+        /// <summary>True when the user name holds only letters, digits and . _ - @.</summary>
+        public static bool SpecialCharsForUserName(string userName) => Regex.IsMatch(userName ?? "", "^[A-Za-z0-9._@-]*$");
+
+        public static void LogUIException(Exception ex, string message)
+        {
+            string dir = Context.Server.MapPath("~/App_Data");
+            Directory.CreateDirectory(dir);
+            File.AppendAllText(Path.Combine(dir, "UIException.log"), DateTime.Now.ToString("s") + " " + message + ": " + ex + Environment.NewLine);
+        }
+
+        /// <summary>An upgrade is allowed only to a valid, unexpired licence.</summary>
+        public static bool AllowUpgrade(string userKey)
+        {
+            var licence = new SelmeZo.SelmeZo();
+            if (!licence.ValidateHRMobile(userKey)) return false;
+            DateTime exp;
+            return !DateTime.TryParseExact(Convert.ToString(licence.ExpDate), "dd/MM/yyyy", null, System.Globalization.DateTimeStyles.None, out exp) || exp >= DateTime.Today;
+        }
+
+        /// <summary>After an upgrade of a web payroll database: its templates into the user data.</summary>
+        public static void copyFiles() => CopyFolder(Context.Server.MapPath("~/Templates"), GetUserDataPath("/Templates"));
+
+        public static void copyMileStone() => CopyFolder(Context.Server.MapPath("~/MileStone"), GetUserDataPath("/MileStone"));
+
+        /// <summary>Moves the site's trained faces into the user data, keeping a copy in the copied folder.</summary>
+        public static void copyAllFiles_FaceApi(string source, string destination, string copied)
+        {
+            if (!Directory.Exists(source)) return;
+            CopyFolder(source, destination);
+            CopyFolder(source, copied);
+            Directory.Delete(source, true);
+        }
+
+        static void CopyFolder(string source, string destination)
+        {
+            if (!Directory.Exists(source)) return;
+            foreach (var file in Directory.GetFiles(source, "*", SearchOption.AllDirectories))
+            {
+                string target = Path.Combine(destination, file.Substring(source.TrimEnd('/', '\\').Length + 1));
+                Directory.CreateDirectory(Path.GetDirectoryName(target));
+                File.Copy(file, target, true);
+            }
+        }
+
+        public static string MaskEmailID(string email)
+        {
+            email = email ?? "";
+            int at = email.IndexOf('@');
+            if (at <= 2) return email;
+            return email.Substring(0, 2) + new string('*', at - 2) + email.Substring(at);
+        }
+
+        public static string MaskMobileNo(string mobile)
+        {
+            mobile = mobile ?? "";
+            return mobile.Length <= 4 ? mobile : new string('*', mobile.Length - 4) + mobile.Substring(mobile.Length - 4);
+        }
+    }
+}

@@ -1,0 +1,90 @@
+using System;
+using System.Data;
+using System.IO;
+using System.Net;
+using System.Net.Mail;
+
+namespace SpineCommon
+{
+    /// <summary>Functions shared by pages and libraries: dates, mail, SMS, provider decoding, settings log.</summary>
+    public static class GlobalFunctions
+    {
+        /// <summary>The last library error, shown on the login page for the DB admin.</summary>
+        public static string GErrorMsg = "";
+
+        /// <summary>The last page error, shown by ErrorPage.aspx.</summary>
+        public static Exception gException;
+
+        /// <summary>Formats a date in the program's styles (6: dd MMM yyyy).</summary>
+        public static string FormatDate(DateTime date, int style)
+        {
+            switch (style)
+            {
+                case 6: return date.ToString("dd MMM yyyy");
+                default: return date.ToString("dd/MM/yyyy");
+            }
+        }
+
+        /// <summary>dd-MMM-yy (DateTime.MinValue gives "01-Jan-01").</summary>
+        public static string FormatDate(DateTime date) => date.ToString("dd-MMM-yy");
+
+        /// <summary>The connection string of an encoded provider.</summary>
+        public static string ServerDecodeData(string provider) => General.DecodeData(provider);
+
+        /// <summary>Sends a mail through the SMTP settings of web.config.</summary>
+        public static void SendEMail(string from, string to, string subject, string body, bool isHtml)
+        {
+            using (var msg = new MailMessage(from, to, subject, body) { IsBodyHtml = isHtml })
+            using (var smtp = new SmtpClient())
+            {
+                // Mono's SmtpClient reads the host of web.config's smtp settings but not its delivery method.
+                var cfg = (System.Net.Configuration.SmtpSection)System.Configuration.ConfigurationManager.GetSection("system.net/mailSettings/smtp");
+                if (cfg != null && cfg.DeliveryMethod == SmtpDeliveryMethod.SpecifiedPickupDirectory)
+                {
+                    smtp.DeliveryMethod = cfg.DeliveryMethod;
+                    smtp.PickupDirectoryLocation = cfg.SpecifiedPickupDirectory.PickupDirectoryLocation;
+                }
+                smtp.Send(msg);
+            }
+        }
+
+        /// <summary>The SMS text of a message group: the group's name before the body.</summary>
+        public static string GetSMSTemplate(string group, string body) => string.IsNullOrEmpty(group) ? body : group + " " + body;
+
+        /// <summary>Sends an SMS through the gateway URL of the settings (HTTP GET); returns the gateway's answer.</summary>
+        public static string SendSMS(string url, string sender, string userId, string password, string mobile, string message)
+        {
+            string query = "user=" + Uri.EscapeDataString(userId ?? "") + "&password=" + Uri.EscapeDataString(password ?? "") + "&sender=" + Uri.EscapeDataString(sender ?? "")
+                + "&mobile=" + Uri.EscapeDataString(mobile ?? "") + "&message=" + Uri.EscapeDataString(message ?? "");
+            using (var web = new WebClient())
+                return web.DownloadString(url + (url.Contains("?") ? "&" : "?") + query);
+        }
+
+        public static DataTable getDataTable(DataSet ds) => ds != null && ds.Tables.Count > 0 ? ds.Tables[0] : null;
+
+        public static DateTime getDateTimeNow() => DateTime.Now;
+
+        public static string GetUserDataPath(string path) => General.GetUserDataPath(path);
+
+        public static bool CheckDirectoryExists_Create(string path)
+        {
+            Directory.CreateDirectory(path);
+            return Directory.Exists(path);
+        }
+
+        /// <summary>An empty settings-change log of a module and menu; rows are added by InsertUpdateDt.</summary>
+        public static DataTable CreateSettingsLogTable(string moduleName, string topMenuName)
+        {
+            var dt = new DataTable("SettingsLog");
+            foreach (var col in new[] { "LogDesc", "FieldName", "newValue", "ChangeType", "ActionId", "TopMenuName", "ModuleName" }) dt.Columns.Add(col);
+            dt.Columns["ModuleName"].DefaultValue = moduleName;
+            dt.Columns["TopMenuName"].DefaultValue = topMenuName;
+            return dt;
+        }
+
+        public static void InsertUpdateDt(DataTable dt, string logDesc, string fieldName, string newValue, string changeType, string actionId)
+        {
+            dt.Rows.Add(logDesc, fieldName, newValue, changeType, actionId);
+        }
+    }
+}

@@ -1,0 +1,113 @@
+using System;
+using System.Data;
+using System.Linq;
+using System.Web;
+using SpineCommon;
+using SpineDBCommon.Interface;
+using WebConnection;
+
+namespace SpineHREss
+{
+    /// <summary>Home page data: sign-in configuration, mobile standard settings, attendance marks.</summary>
+    public class HomePageComp
+    {
+        readonly string provider;
+        public string LocationKeyVendor { get; set; } = "";
+        public string GeoAPI { get; set; } = "";
+        public DateTime MobileStdLastModifiedDate { get; set; }
+        public string ResetGUID { get; set; } = "";
+        public int IsAccessed { get; set; }
+        public int EmpCode { get; set; }
+        public string EmpTCode { get; set; } = "";
+
+        /// <summary>On the signed-in company's database, else the admin one.</summary>
+        public HomePageComp()
+        {
+            provider = Convert.ToString(HttpContext.Current?.Session?["Provider"]);
+            if (provider == "") provider = SpineGlobal.GAdminProvider;
+        }
+
+        public HomePageComp(string provider)
+        {
+            this.provider = provider;
+        }
+
+        DBCommon Db => new DBCommon(provider);
+
+        /// <summary>Forgets the session recorded at sign-in (EmpUserLogin.SessionId).</summary>
+        public static void ClearSessionID(string sessionId, string provider)
+        {
+            new DBCommon(provider).Exec("UPDATE EmpUserLogin SET SessionId = NULL WHERE SessionId = @p0", sessionId);
+        }
+
+        public DataTable GetAuthenticationConfig() => Db.Table("SELECT * FROM AuthenticationConfig");
+
+        /// <summary>The HR database's mail (SMTP) and SMS gateway settings, copied into web.config by the admin.</summary>
+        public DataTable GetSMTPConfig() => Db.Table("SELECT Host, Port, UserName, Password, EnableSSL, EnableTLS12 FROM SMTPConfig");
+
+        public DataTable GetSMSConfig() => Db.Table("SELECT SMSUrl, SenderIdPar, SenderIdVal, UserIdPar, UserIdVal, PassPar, PassVal, MobPar, MsgPar, MobNoPrePar, EnableTLS12 FROM SMSConfig");
+
+        public DataTable GetMobileStdSetting() => Db.Table("SELECT LocationKeyVendor, GeoAPI, LastModifiedDate FROM MobileStdSetting");
+
+        public void SaveMobileStdSetting()
+        {
+            Db.Exec("DELETE FROM MobileStdSetting");
+            Db.Exec("INSERT INTO MobileStdSetting (LocationKeyVendor, GeoAPI, LastModifiedDate) VALUES (@p0, @p1, @p2)", LocationKeyVendor ?? "", GeoAPI ?? "", MobileStdLastModifiedDate);
+        }
+
+        /// <summary>The employee's attendance marks (in and out) of a day.</summary>
+        public int getMarkInOutCount(int empCode, DateTime date)
+        {
+            return Convert.ToInt32(Db.Scalar("SELECT COUNT(*) FROM attmarkio a INNER JOIN empinfo e ON e.emp_t_code = a.clmarkio_emp_tcode WHERE e.emp_code = @p0 AND a.clmarkio_date >= @p1 AND a.clmarkio_date < @p2",
+                empCode, date.Date, date.Date.AddDays(1)));
+        }
+
+        /// <summary>A six-digit one-time password.</summary>
+        public string GenerateNumericOTP()
+        {
+            var bytes = new byte[4];
+            using (var rng = System.Security.Cryptography.RandomNumberGenerator.Create()) rng.GetBytes(bytes);
+            return (BitConverter.ToUInt32(bytes, 0) % 1000000).ToString("000000");
+        }
+
+        /// <summary>Records a reset request (EmpPassResetReq) for the user and sends him the link to ResetPassword.aspx (through Login.aspx?reset=) by e-mail, and by SMS when smsFlag is "Y".</summary>
+        public bool SendPasswordLink(string companyCode, string userName, string smsFlag, ref string message)
+        {
+            var emp = Db.Table("SELECT emp_code, EmailAdd, Mobile FROM empinfo WHERE emp_t_code = @p0", userName ?? "").Rows.Cast<DataRow>().FirstOrDefault();
+            bool email = emp != null && Convert.ToString(emp["EmailAdd"]).Trim() != "", sms = emp != null && smsFlag == "Y" && Convert.ToString(emp["Mobile"]).Trim() != "";
+            if (!email && !sms) return false;
+            var setup = new HRUserSetup.PayslipUserSetUp(provider);
+            setup.GetOtherWebUserSetup();
+            ResetGUID = Guid.NewGuid().ToString("N");
+            Db.Exec("INSERT INTO EmpPassResetReq (ResetGUID, emp_code, IsAccessed, ReqDate) VALUES (@p0, @p1, 0, @p2)", ResetGUID, emp["emp_code"], DateTime.Now);
+            string link = setup.MailUrl.TrimEnd('/') + "/Login.aspx?reset=" + General.EncodeData("$cid$" + companyCode + "$rid$" + ResetGUID);
+            HRLeave.Passwordpolicies.Notify(provider, emp, "Password reset link", "Click the link to reset your password: " + link, sms);
+            message = "Password reset link been sent to your " + (email && sms ? "Email/Mobile no." : email ? "Email." : "Mobile no.");
+            return true;
+        }
+
+        /// <summary>Finds the reset request of ResetGUID: its employee and whether the link was opened (an unknown link counts as opened).</summary>
+        public void CheckEmpPassResetReq()
+        {
+            var r = Db.Table("SELECT r.emp_code, e.emp_t_code, r.IsAccessed FROM EmpPassResetReq r INNER JOIN empinfo e ON e.emp_code = r.emp_code WHERE r.ResetGUID = @p0", ResetGUID ?? "").Rows.Cast<DataRow>().FirstOrDefault();
+            IsAccessed = r == null ? 1 : Convert.ToInt32(r["IsAccessed"]);
+            if (r == null) return;
+            EmpCode = Convert.ToInt32(r["emp_code"]);
+            EmpTCode = Convert.ToString(r["emp_t_code"]);
+        }
+
+        /// <summary>The employee of a user name whose one-time password was verified.</summary>
+        public void CheckEmpPassResetReqOnOTPBased(string userName)
+        {
+            var r = Db.Table("SELECT emp_code, emp_t_code FROM empinfo WHERE emp_t_code = @p0", userName ?? "").Rows.Cast<DataRow>().FirstOrDefault();
+            if (r == null) return;
+            EmpCode = Convert.ToInt32(r["emp_code"]);
+            EmpTCode = Convert.ToString(r["emp_t_code"]);
+        }
+
+        public void UpdateEmpPassResetReq()
+        {
+            Db.Exec("UPDATE EmpPassResetReq SET IsAccessed = @p0 WHERE ResetGUID = @p1", IsAccessed, ResetGUID ?? "");
+        }
+    }
+}

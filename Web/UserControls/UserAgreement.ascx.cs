@@ -1,0 +1,11 @@
+namespace ASP
+{
+    /// <summary>~/UserControls/UserAgreement.ascx, shown in the login page's popup. Its text was not shipped: the heading alone.</summary>
+    public class usercontrols_useragreement_ascx : System.Web.UI.UserControl
+    {
+        protected override void CreateChildControls()
+        {
+            Controls.Add(new System.Web.UI.LiteralControl("<h3>User Agreement</h3>"));
+        }
+    }
+}

@@ -1,0 +1,32 @@
+Imports Site
+Imports Xunit
+
+<Collection("site")>
+Public Class ErrorPageTests
+    Private ReadOnly site As SiteFixture
+    Private Const Body As String = "ctl00_BodyContentPlaceHolder_"
+
+    Public Sub New(site As SiteFixture)
+        Me.site = site
+    End Sub
+
+    <Fact>
+    Public Sub WithoutSessionShowsSessionExpiredAndLoginLink()
+        Dim b = site.NewBrowser().Get("ErrorPage.aspx")
+        Assert.StartsWith("Session Expired", b.Text(Body & "Label2"))
+        Assert.Equal("login.aspx", b.Document.GetElementById(Body & "btnLogin").GetAttribute("href"))
+        Assert.False(b.Has(Body & "LinkButton1"))
+    End Sub
+
+    <Fact>
+    Public Sub ShowsStoredErrorOnRequest()
+        Dim b = site.NewBrowser()
+        b.Get("TestSession.aspx?as=employee")
+        b.Get("TestError.aspx?msg=Leave+period+missing")
+        Assert.Equal("for further details, contact your Administrator.", b.Text(Body & "Label2"))
+        Assert.False(b.Has(Body & "btnLogin"))
+        b.Post(eventTarget:="ctl00$BodyContentPlaceHolder$LinkButton1")
+        Assert.Contains("InvalidOperationException: Leave period missing", b.Text(Body & "lblData"))
+        Assert.Contains("App_Web", b.Text(Body & "lblSource"))
+    End Sub
+End Class
