@@ -40,7 +40,8 @@ assemble() {
 serve() {
   assemble
   local pids=()
-  trap 'kill ${pids[*]} 2>/dev/null; wait; exit 0' INT TERM EXIT
+  trap 'kill ${pids[*]} 2>/dev/null; wait' EXIT
+  trap 'exit 0' INT TERM
   dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$SQL_PORT" --data "$OUT/data" --schema "$OUT/schema" > "$OUT/sqlserver.log" 2>&1 &
   pids+=($!)
   until grep -q listening "$OUT/sqlserver.log"; do kill -0 "${pids[0]}" || { cat "$OUT/sqlserver.log"; exit 1; }; sleep 0.2; done
@@ -59,6 +60,8 @@ http {
   client_body_temp_path $OUT/nginx-tmp;
   server {
     listen 127.0.0.1:$HTTP_PORT;
+    # Mono names no charset unless a page asks; its pages are UTF-8.
+    charset utf-8;
     root $OUT/site;
     location ~ \.(css|js|png|gif|jpg|ico|svg|woff2?)$ { }
     location / {

@@ -111,6 +111,16 @@ namespace SpineCommon
             return 1;
         }
 
+        /// <summary>The menu id of the page (path before the query) when one of the signed-in employee's web user groups has its menu; else 0.</summary>
+        public static int ValidatePageAccess(string url)
+        {
+            var db = new SpineDBCommon.Interface.DBCommon(Convert.ToString(Context.Session["Provider"]));
+            string[] groups = Convert.ToString(db.Scalar("SELECT WebUserGroupIds FROM empinfo WHERE emp_code = @p0", GetCurrentEmp())).Split(',');
+            foreach (System.Data.DataRow r in db.Table("SELECT MenuId, WebUserGroupIds FROM menu_info WHERE PageUrl = @p0", (url ?? "").Split('?')[0]).Rows)
+                if (Convert.ToString(r["WebUserGroupIds"]).Split(',').Intersect(groups).Any()) return Convert.ToInt32(r["MenuId"]);
+            return 0;
+        }
+
         public static bool IsWebPayrollDB() => Convert.ToBoolean(Context.Session["IsWebPayrollDB"] ?? false);
 
         /// <summary>The physical folder of a user-data path: the common folder (MapDocPath) or the site's UserData folder.</summary>

@@ -25,6 +25,9 @@ namespace SpineCommon
             }
         }
 
+        /// <summary>A date given as text (e.g. a bound grid cell) in the program's styles.</summary>
+        public static string FormatDate(string date, int style) => FormatDate(Convert.ToDateTime(date), style);
+
         /// <summary>dd-MMM-yy (DateTime.MinValue gives "01-Jan-01").</summary>
         public static string FormatDate(DateTime date) => date.ToString("dd-MMM-yy");
 
