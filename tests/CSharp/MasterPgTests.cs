@@ -39,22 +39,4 @@ public class MasterPgTests
         Assert.Equal("/homepage.aspx", b.Url.AbsolutePath);
         Assert.Equal("EmpTheme=Red", b.Cookies.GetCookies(b.Url)["EmpTheme"].Value);
     }
-
-    [Fact(Skip = "needs a locked page in the build: Leave/EmpLeaveList.aspx (077)")]
-    public void LockedPageInProcessModeGoesToNotice()
-    {
-        string today = DateTime.Today.ToString("dd-MMM-yyyy"), next = DateTime.Today.AddDays(1).ToString("dd-MMM-yyyy");
-        site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'Y', WFProcessModeFromDate = $f, WFProcessModeToDate = $t", ("$f", today), ("$t", next));
-        try
-        {
-            var b = Open("employee");
-            Assert.Equal("/ChangePassword.aspx", b.Url.AbsolutePath);
-            Assert.Equal("/ProcessMode.aspx", b.Get("Leave/EmpLeaveList.aspx").Url.AbsolutePath);
-            Assert.Contains("Try again after " + next, b.Text("lblProcessMode"));
-        }
-        finally
-        {
-            site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'N', WFProcessModeFromDate = NULL, WFProcessModeToDate = NULL");
-        }
-    }
 }
