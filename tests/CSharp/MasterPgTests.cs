@@ -39,4 +39,12 @@ public class MasterPgTests
         Assert.Equal("/homepage.aspx", b.Url.AbsolutePath);
         Assert.Equal("EmpTheme=Red", b.Cookies.GetCookies(b.Url)["EmpTheme"].Value);
     }
+
+    [Fact]
+    public void PageWithoutSessionGoesToSessionExpired()
+    {
+        var b = site.NewBrowser().Get("ChangePassword.aspx");
+        Assert.Equal("/ErrorPage.aspx", b.Url.AbsolutePath);
+        Assert.Contains("Session Expired", b.Html);
+    }
 }
