@@ -50,10 +50,13 @@ Public Class LoginTests
 
     <Fact>
     Public Sub PageScriptEncryptionIsReadByTheServer()
-        Dim node = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("node", "-e ""const C=require('crypto-js'),k=C.enc.Utf8.parse('abcdefghijklmnop');" &
-            "process.stdout.write(C.AES.encrypt(C.enc.Utf8.parse('Pass@123'),k,{iv:k,mode:C.mode.CBC,padding:C.pad.Pkcs7}).toString())""") With {
+        ' The login page's own script encrypts the password box with the page key, as a browser runs it.
+        Dim script = "const b={pwd:{value:'Pass@123'},hEnSa:{value:'abcdefghijklmnop'}};global.document={getElementById:i=>b[i],write(){}};" &
+            "global.CryptoJS=require('crypto-js');eval(require('fs').readFileSync('Web/site/navbar_files/SpineLapp.js','utf8'));spineEncrypt('pwd');process.stdout.write(b.pwd.value)"
+        Dim node = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("node", "-e """ & script & """") With {
             .WorkingDirectory = SiteFixture.Root, .RedirectStandardOutput = True})
         Dim cipher = node.StandardOutput.ReadToEnd()
+        Assert.NotEqual("Pass@123", cipher)
         Assert.Equal("Pass@123", SpineCommon.General.DecryptStringAES(cipher, "abcdefghijklmnop"))
     End Sub
 End Class
