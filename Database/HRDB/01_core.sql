@@ -111,7 +111,8 @@ CREATE TABLE WebSetUp (
     OTPEmailOption nvarchar(20) NULL,
     OTPMaxEntries int NULL,
     OTPTimeLimit int NULL,
-    SMSForForgotPassword char(1) NULL
+    SMSForForgotPassword char(1) NULL,
+    ShowMoodMeter char(1) NULL
 )
 GO
 CREATE TABLE RemovedKeys (
@@ -133,6 +134,14 @@ CREATE TABLE WebUserSetup (
     MobDocPath nvarchar(255) NULL,
     AllowMarkInEmp char(1) NULL,
     AllowMarkOutEmp char(1) NULL,
+    AllowMarkInMng char(1) NULL,
+    AllowMarkOutMng char(1) NULL,
+    AllowMarkInHr char(1) NULL,
+    AllowMarkOutHr char(1) NULL,
+    AllowEmpFenceNew char(1) NULL,
+    NoConMarkInOut char(1) NULL,
+    ShowFenceFor nvarchar(10) NULL,
+    NomenclatureOT nvarchar(20) NULL,
     CheckUserGrade char(1) NULL,
     CheckUserBranch char(1) NULL,
     CheckUserEmpinfo char(1) NULL
@@ -204,8 +213,8 @@ GO
 INSERT INTO WebSetUp (ApplicationTheme, ShowCompanyCodeList, WebLoginTitle, MobileLogo, SetOTPAuthentication, OTPEmail, OTPMobile, OTPEmailOption, OTPMaxEntries, OTPTimeLimit, SMSForForgotPassword)
 VALUES (1, 'Y', 'Acme HR Login', 'images\logo1.png', 'N', 'Y', 'N', 'email', 3, 10, 'Y')
 GO
-INSERT INTO WebUserSetup (MailUrl, AdminEmailAdd, SMSUrl, SMSSender, SMSUserId, SMSPassword, ClientLogo, AllowUploadingFileUpToX, HideChangePasswordOption, DoNotAllowToModifyCCAndUN, MobDocPath, AllowMarkInEmp, AllowMarkOutEmp, CheckUserGrade, CheckUserBranch, CheckUserEmpinfo)
-VALUES ('http://127.0.0.1:@HTTP_PORT@/', 'hr@acme.example', 'http://127.0.0.1:@SMS_PORT@/sms', 'ACMEHR', 'acme', 'smspass', 'images\logo1.png', 2, 'N', 'N', 'UserData', 'Y', 'Y', 'N', 'N', 'N')
+INSERT INTO WebUserSetup (MailUrl, AdminEmailAdd, SMSUrl, SMSSender, SMSUserId, SMSPassword, ClientLogo, AllowUploadingFileUpToX, HideChangePasswordOption, DoNotAllowToModifyCCAndUN, MobDocPath, AllowMarkInEmp, AllowMarkOutEmp, AllowMarkInMng, AllowMarkOutMng, AllowMarkInHr, AllowMarkOutHr, AllowEmpFenceNew, NoConMarkInOut, ShowFenceFor, NomenclatureOT, CheckUserGrade, CheckUserBranch, CheckUserEmpinfo)
+VALUES ('http://127.0.0.1:@HTTP_PORT@/', 'hr@acme.example', 'http://127.0.0.1:@SMS_PORT@/sms', 'ACMEHR', 'acme', 'smspass', 'images\logo1.png', 2, 'N', 'N', 'UserData', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'All', 'OT', 'N', 'N', 'N')
 GO
 INSERT INTO AuthenticationConfig (GoogleClientId, GoogleClientSecret, GoogleRedirectUrlForMobile, AzureADTenantId, AzureADClientId, AzureADClientSecret, AzureADRedirectUrlForMobile, AzureADRedirectLogoutUrlForMobile)
 VALUES ('', '', '', '', '', '', '', '')

@@ -5,15 +5,16 @@ CREATE TABLE Holidays (
     Remarks nvarchar(100) NOT NULL
 )
 GO
--- The menus of the self-service pages and the web user groups that have them (General.ValidatePageAccess).
+-- The menus of the self-service pages and the web user groups that have them (General.ValidatePageAccess); Section: the menu that lists them (HRLeave.HRMenu).
 CREATE TABLE menu_info (
     MenuId int NOT NULL PRIMARY KEY,
     MenuName nvarchar(100) NOT NULL,
     PageUrl nvarchar(200) NOT NULL,
-    WebUserGroupIds nvarchar(50) NOT NULL
+    WebUserGroupIds nvarchar(50) NOT NULL,
+    Section nvarchar(20) NULL
 )
 GO
-INSERT INTO menu_info (MenuId, MenuName, PageUrl, WebUserGroupIds) VALUES (1, 'Holiday List', '~/SelfService/HolidayList.aspx', '1')
+INSERT INTO menu_info (MenuId, MenuName, PageUrl, WebUserGroupIds, Section) VALUES (1, 'Holiday List', '~/SelfService/HolidayList.aspx', '1', 'QuickInfo')
 GO
 -- Sample holidays around the day the database is loaded: two passed, two to come, one of another branch.
 INSERT INTO Holidays (Dt, br_code, Remarks) VALUES (DATEADD(day, -60, CONVERT(date, GETDATE())), NULL, 'Annual Day')

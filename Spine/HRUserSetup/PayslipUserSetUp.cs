@@ -15,6 +15,14 @@ namespace HRUserSetup
         public string HideChangePasswordOption { get; set; } = "";
         public string AllowMarkInEmp { get; set; } = "";
         public string AllowMarkOutEmp { get; set; } = "";
+        public string AllowMarkInMng { get; set; } = "";
+        public string AllowMarkOutMng { get; set; } = "";
+        public string AllowMarkInHr { get; set; } = "";
+        public string AllowMarkOutHr { get; set; } = "";
+        public string AllowEmpFenceNew { get; set; } = "";
+        public string NoConMarkInOut { get; set; } = "";
+        public string ShowFenceFor { get; set; } = "";
+        public string NomenclatureOT { get; set; } = "";
         public string ClientLogo { get; set; } = "";
         public string AllowUploadingFileUpToX { get; set; } = "";
         public string MailUrl { get; set; } = "";
@@ -32,6 +40,13 @@ namespace HRUserSetup
         }
 
         DataRow Row(string columns) => new DBCommon(provider).Table("SELECT " + columns + " FROM WebUserSetup").Rows.Cast<DataRow>().FirstOrDefault();
+
+        /// <summary>The start date (yyyy-MM-dd) a web data filter of a section limits lists to (WebDataFilter); "" for none.</summary>
+        public string getWebDataFilter(string section, string key)
+        {
+            object d = new DBCommon(provider).Scalar("SELECT FromDate FROM WebDataFilter WHERE Section = @p0 AND KeyName = @p1", section, key);
+            return d is DateTime date ? date.ToString("yyyy-MM-dd") : "";
+        }
 
         public void GetHRMobileSett()
         {
@@ -57,10 +72,22 @@ namespace HRUserSetup
 
         public void GetAttenSett()
         {
-            var r = Row("AllowMarkInEmp, AllowMarkOutEmp");
+            var r = Row("AllowMarkInEmp, AllowMarkOutEmp, AllowMarkInMng, AllowMarkOutMng, AllowMarkInHr, AllowMarkOutHr, AllowEmpFenceNew, NoConMarkInOut, ShowFenceFor");
             if (r == null) return;
             AllowMarkInEmp = Convert.ToString(r["AllowMarkInEmp"]);
             AllowMarkOutEmp = Convert.ToString(r["AllowMarkOutEmp"]);
+            AllowMarkInMng = Convert.ToString(r["AllowMarkInMng"]);
+            AllowMarkOutMng = Convert.ToString(r["AllowMarkOutMng"]);
+            AllowMarkInHr = Convert.ToString(r["AllowMarkInHr"]);
+            AllowMarkOutHr = Convert.ToString(r["AllowMarkOutHr"]);
+            AllowEmpFenceNew = Convert.ToString(r["AllowEmpFenceNew"]);
+            NoConMarkInOut = Convert.ToString(r["NoConMarkInOut"]);
+            ShowFenceFor = Convert.ToString(r["ShowFenceFor"]);
+        }
+
+        public void getOTSetting()
+        {
+            NomenclatureOT = Convert.ToString(Row("NomenclatureOT")?["NomenclatureOT"]);
         }
 
         public void WebUserSetup()

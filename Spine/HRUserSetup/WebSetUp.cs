@@ -21,6 +21,7 @@ namespace HRUserSetup
         public int OTPMaxEntries { get; set; }
         public int OTPTimeLimit { get; set; }
         public string SMSForForgotPassword { get; set; } = "";
+        public string ShowMoodMeter { get; set; } = "";
 
         public string WFProcessMode { get; set; } = "";
         public string WFProcessModeEmp { get; set; } = "";
@@ -46,12 +47,13 @@ namespace HRUserSetup
 
         public void ReturnWebSetup()
         {
-            var r = Row("ApplicationTheme, ShowCompanyCodeList, WebLoginTitle, SMSForForgotPassword");
+            var r = Row("ApplicationTheme, ShowCompanyCodeList, WebLoginTitle, SMSForForgotPassword, ShowMoodMeter");
             if (r == null) return;
             ApplicationTheme = Convert.ToInt32(r["ApplicationTheme"] is DBNull ? 0 : r["ApplicationTheme"]);
             ShowCompanyCodeList = Convert.ToString(r["ShowCompanyCodeList"]);
             WebLoginTitle = Convert.ToString(r["WebLoginTitle"]);
             SMSForForgotPassword = Convert.ToString(r["SMSForForgotPassword"]);
+            ShowMoodMeter = Convert.ToString(r["ShowMoodMeter"]);
         }
 
         /// <summary>The process-mode lock (ProcessModeSetup): who is locked ("Y"), the period and the locked modules (1).</summary>
@@ -98,6 +100,9 @@ namespace HRUserSetup
                 db.Exec("UPDATE WebSetUp SET " + r["SetupType"] + " = @p0", Convert.ToString(r["SetupValue"]));
             return true;
         }
+
+        /// <summary>The home page's topics (HomePageTopic): TopicName, TopicTitle, IsVisible.</summary>
+        public DataSet HomePageNewSetup() => new DBCommon(provider).Table("SELECT TopicName, TopicTitle, IsVisible FROM HomePageTopic").DataSet;
 
         /// <summary>True when the licence key has been revoked for this site.</summary>
         public bool ValidateRemovedKey(string moduleKey)

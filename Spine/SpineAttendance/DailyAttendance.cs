@@ -1,7 +1,47 @@
+using System;
+using System.Web.UI.WebControls;
+using SpineCommon;
+
 namespace SpineAttendance
 {
     /// <summary>Attendance marks and requests of the employees.</summary>
     public class DailyAttendance
     {
+        readonly string provider;
+
+        public DailyAttendance(string provider)
+        {
+            this.provider = provider;
+        }
+
+        /// <summary>Binds the clock marks (LocationStatusList), latest first, to the data source: the caller's filter text, an optional date range, and for an approver only the marks of the employees who report to him.</summary>
+        public void fillLocationStatusList(ref SqlDataSource ds, string filter, string fromDate, string toDate, bool forApprover, int aprEmpCode)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectParameters.Clear();
+            string sql = "SELECT LocationStatusList.*, empinfo.emp_t_code, empinfo.emp_name FROM LocationStatusList INNER JOIN empinfo ON empinfo.emp_code = LocationStatusList.emp_code WHERE 1 = 1" + filter;
+            if (fromDate != "" && toDate != "")
+            {
+                sql += " AND LocationStatusList.EntryDt BETWEEN @FromDt AND @ToDt";
+                ds.SelectParameters.Add("FromDt", System.Data.DbType.DateTime, DateTime.Parse(fromDate).ToString("s"));
+                ds.SelectParameters.Add("ToDt", System.Data.DbType.DateTime, DateTime.Parse(toDate).ToString("s"));
+            }
+            if (forApprover)
+            {
+                sql += " AND empinfo.apr_emp_code = @AprEmpCode";
+                ds.SelectParameters.Add("AprEmpCode", System.Data.DbType.Int32, aprEmpCode.ToString());
+            }
+            ds.SelectCommand = sql + " ORDER BY LocationStatusList.EntryDt DESC";
+        }
+
+        /// <summary>Binds the mobile in/out requests (Attendence) dated fromDate to toDate whose approval ("I": still in process) lies with the approver, or with anyone for HR; filter is extra SQL.</summary>
+        public void MobileIORequest(ref SqlDataSource ds, int empCode, string fromDate, string toDate, string status, string filter, string a7, int a8, bool isHR, string a10, string a11, bool a12)
+        {
+            SpineWorkFlow.WorkFlowRules.ApproverList(ds, provider, SpineWorkFlow.WorkFlowRules.Modules.MIOReq, "Attendence", "SrNo", status == "I" ? "In Process" : "History", empCode.ToString(),
+                " AND Attendence.Dt >= @p4 AND Attendence.Dt < @p5" + filter, isHR);
+            ds.SelectParameters.Add("p4", TypeCode.DateTime, DateTime.Parse(fromDate).ToString("s"));
+            ds.SelectParameters.Add("p5", TypeCode.DateTime, DateTime.Parse(toDate).AddDays(1).ToString("s"));
+        }
     }
 }

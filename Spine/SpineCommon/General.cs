@@ -111,6 +111,13 @@ namespace SpineCommon
             return 1;
         }
 
+        /// <summary>True when the signed-in employee is in one of the web user groups (e.g. "3,4").</summary>
+        public static bool IsHRUser(string roles)
+        {
+            string groups = Convert.ToString(new SpineDBCommon.Interface.DBCommon(Convert.ToString(Context.Session["Provider"])).Scalar("SELECT WebUserGroupIds FROM empinfo WHERE emp_code = @p0", GetCurrentEmp()));
+            return groups.Split(',').Intersect(roles.Split(',')).Any();
+        }
+
         /// <summary>The menu id of the page (path before the query) when one of the signed-in employee's web user groups has its menu; else 0.</summary>
         public static int ValidatePageAccess(string url)
         {

@@ -63,6 +63,14 @@ namespace SpineCommon
                 return web.DownloadString(url + (url.Contains("?") ? "&" : "?") + query);
         }
 
+        /// <summary>The signed-in user's data rights (Login's AllowALL and RestrictALL) as an SQL "AND" on the empinfo alias; "" without them.</summary>
+        public static string SetEmpCheckerFilter(string alias)
+        {
+            var session = System.Web.HttpContext.Current?.Session;
+            if (session?["AllowALL"] == null || session["RestrictALL"] == null) return "";
+            return (" AND " + session["AllowALL"] + " AND " + session["RestrictALL"] + " ").Replace("empinfo.", alias + ".");
+        }
+
         public static DataTable getDataTable(DataSet ds) => ds != null && ds.Tables.Count > 0 ? ds.Tables[0] : null;
 
         public static DateTime getDateTimeNow() => DateTime.Now;

@@ -38,6 +38,14 @@ namespace SpineDBCommon.Interface
             }
         }
 
+        /// <summary>Readies a data source's select for SqlClient: its "?" marks become @p0, @p1, ..., the names of its parameters in order.</summary>
+        public void GetSqlDataSource(ref System.Web.UI.WebControls.SqlDataSource ds)
+        {
+            int n = 0;
+            ds.SelectCommand = System.Text.RegularExpressions.Regex.Replace(ds.SelectCommand, @"'[^']*'|\?", m => m.Value == "?" ? "@p" + n++ : m.Value);
+            for (int i = 0; i < ds.SelectParameters.Count; i++) ds.SelectParameters[i].Name = "p" + i;
+        }
+
         /// <summary>The library's own queries: values bind to @p0, @p1, ...</summary>
         internal DataTable Table(string sql, params object[] values) => ExecDataSet(sql, Values(values)).Tables[0];
 

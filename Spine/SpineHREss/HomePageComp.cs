@@ -34,6 +34,38 @@ namespace SpineHREss
 
         DBCommon Db => new DBCommon(provider);
 
+        public DateTime MoodEntryDate { get; set; }
+        public int MoodEmpCode { get; set; }
+        public string MoodType { get; set; } = "";
+        public string MoodRemark { get; set; } = "";
+
+        /// <summary>Pending applications (WorkFlow_Log, Action_ID 0) per module (WorkModule_Name, mCount): awaiting the approver (any approver for HR), or the employee's own.</summary>
+        public DataSet ApproverPendingList(int empCode, bool asApprover, bool isHR)
+        {
+            return Db.Table("SELECT m.WorkModule_Name, COUNT(*) AS mCount FROM WorkFlow_Log w INNER JOIN WorkFlow_Module m ON m.WorkModule_ID = w.WorkModule_ID WHERE w.Action_ID = 0 AND "
+                + (asApprover ? "(w.AvlbApproverList LIKE @p0 OR @p1 = 1)" : "w.emp_code = @p2") + " GROUP BY m.WorkModule_Name", "%," + empCode + ",%", isHR ? 1 : 0, empCode).DataSet;
+        }
+
+        /// <summary>Records the employee's mood (EmpMoodMeter).</summary>
+        public bool SaveEmployeeMood()
+        {
+            return Db.Exec("INSERT INTO EmpMoodMeter (emp_code, MoodDate, MoodType, MoodRemark) VALUES (@p0, @p1, @p2, @p3)", MoodEmpCode, MoodEntryDate, MoodType ?? "", MoodRemark ?? "") == 1;
+        }
+
+        /// <summary>The employee's (MoodEmpCode) moods of a day, latest first.</summary>
+        public DataTable GetEmpMoodVal(DateTime date)
+        {
+            return Db.Table("SELECT MoodType, MoodDate FROM EmpMoodMeter WHERE emp_code = @p0 AND MoodDate >= @p1 AND MoodDate < @p2 ORDER BY MoodDate DESC", MoodEmpCode, date.Date, date.Date.AddDays(1));
+        }
+
+        /// <summary>The menus (menu_info ids, comma separated) that none of the employee's web user groups has: e.g. 494 payslip, 495 tax projection, 866 CTC.</summary>
+        public string GetMasterPageRestrict(int empCode, string menuIds)
+        {
+            string[] groups = Convert.ToString(Db.Scalar("SELECT WebUserGroupIds FROM empinfo WHERE emp_code = @p0", empCode)).Split(',');
+            return string.Join(",", Db.Table("SELECT MenuId, WebUserGroupIds FROM menu_info").Rows.Cast<DataRow>()
+                .Where(r => !Convert.ToString(r["WebUserGroupIds"]).Split(',').Intersect(groups).Any()).Select(r => Convert.ToString(r["MenuId"])));
+        }
+
         /// <summary>Forgets the session recorded at sign-in (EmpUserLogin.SessionId).</summary>
         public static void ClearSessionID(string sessionId, string provider)
         {

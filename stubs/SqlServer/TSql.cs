@@ -646,6 +646,8 @@ public sealed class Rewriter
                 if (isStar) { if (star < 0) star = n; lastStar = n; }
                 var core = alias ? g.Take(g.Count - (g.Count > 2 && g[^2].Kw ? 2 : 1)).ToList() : g;
                 bool plainName = core.All(x => x.S == "." || (x.T != null && x.T.IsName && !x.Kw) || x.S.EndsWith('.'));
+                // T-SQL names an output column t.c "c" for ORDER BY (also of a UNION); SQLite only by an alias.
+                if (!alias && !isStar && plainName && g.Count > 1 && g[^1].T != null) g = g.Append(new It { S = "AS", Kw = true }).Append(new It { S = Ident(g[^1].T.Text) }).ToList();
                 hints.Add(new Hint { Type = core.Count == 1 ? core[0].Type : null, Unnamed = !alias && !plainName && !isStar });
                 if (n > 0) outp.Add(new It { S = ",", Op = true });
                 outp.AddRange(g);

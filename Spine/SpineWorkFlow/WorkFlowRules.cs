@@ -1,0 +1,61 @@
+using System;
+using System.Data;
+using System.Web.UI.WebControls;
+using SpineCommon;
+using SpineDBCommon.Interface;
+
+namespace SpineWorkFlow
+{
+    /// <summary>Approval workflow of the modules: WorkFlow_Log holds one row per application and stage (Action_ID 0 in process, 2 approved, 3 rejected, 4 lapsed).</summary>
+    public class WorkFlowRules
+    {
+        readonly string provider;
+
+        public WorkFlowRules(string provider)
+        {
+            this.provider = provider;
+        }
+
+        /// <summary>WorkFlow_Log.WorkModule_ID of each module.</summary>
+        public enum Modules
+        {
+            Leave = 1, Training = 2, OD = 3, COPlus = 4, Swipe = 5, Expense = 6, TravelRequest = 7,
+            ShortTimeOff = 8, mdlShiftChange = 9, OTApproval = 10, MIOReq = 11
+        }
+
+        /// <summary>The approver's rows: pending ones where he is among the available approvers, acted ones that he (or his stand-in) acted on.</summary>
+        const string Mine = "((w.Action_ID = 0 AND w.AvlbApproverList LIKE @p2) OR (w.Action_ID IN (2, 3, 4) AND (w.Apr_Emp_Code = @p1 OR w.Apr_Emp_Code_Actual = @p1)))";
+
+        /// <summary>The approver's counts of a module: In Process, Approved, Rejected, Lapsed.</summary>
+        public DataSet GetApproverCountList(int module, int empCode)
+        {
+            return new DBCommon(provider).Table("SELECT SUM(CASE WHEN w.Action_ID = 0 THEN 1 ELSE 0 END) AS [In Process], SUM(CASE WHEN w.Action_ID = 2 THEN 1 ELSE 0 END) AS Approved, "
+                + "SUM(CASE WHEN w.Action_ID = 3 THEN 1 ELSE 0 END) AS Rejected, SUM(CASE WHEN w.Action_ID = 4 THEN 1 ELSE 0 END) AS Lapsed FROM WorkFlow_Log w WHERE w.WorkModule_ID = @p0 AND " + Mine,
+                module, empCode, "%," + empCode + ",%").DataSet;
+        }
+
+        /// <summary>The modules (ModuleID) in whose workflow the employee is a primary approver at some stage.</summary>
+        public DataSet IsApproverInWorkflowPrimary(int empCode)
+        {
+            return new DBCommon(provider).Table("SELECT DISTINCT m.ModuleID FROM WorkflowEmpinfo we INNER JOIN WorkFlow_Rule r ON r.Apr_level_Id = we.apr_level_id "
+                + "INNER JOIN WorkFlow_Module m ON m.WorkModule_ID = r.WorkModule_ID WHERE we.Apr_Emp_Code = @p0", empCode).DataSet;
+        }
+
+        /// <summary>Binds the approver's list of a module's applications (table with Emp_code and its key) to the data source; the report type picks the status, History gives all; anyApprover drops the approver condition (HR).</summary>
+        internal static void ApproverList(SqlDataSource ds, string provider, Modules module, string table, string key, string reportType, string empCode, string where = "", bool anyApprover = false)
+        {
+            string r = (reportType ?? "").ToLower();
+            int action = r.StartsWith("recent") || r.StartsWith("in ") ? 0 : r.StartsWith("approved") ? 2 : r.StartsWith("rejected") ? 3 : r.StartsWith("lapsed") ? 4 : -1;
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT " + table + ".*, e.emp_t_code, e.emp_name, w.Action_ID, w.Feedback_Apr FROM " + table + " INNER JOIN empinfo e ON e.emp_code = " + table + ".Emp_code "
+                + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = @p0 AND w.App_ID = " + table + "." + key + " AND w.emp_code = " + table + ".Emp_code WHERE " + (anyApprover ? "w.Action_ID IN (0, 2, 3, 4)" : Mine)
+                + " AND (@p3 < 0 OR w.Action_ID = @p3)" + where + " ORDER BY " + table + "." + key + " DESC";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, ((int)module).ToString());
+            ds.SelectParameters.Add("p1", TypeCode.Int32, empCode);
+            ds.SelectParameters.Add("p2", TypeCode.String, "%," + empCode + ",%");
+            ds.SelectParameters.Add("p3", TypeCode.Int32, action.ToString());
+        }
+    }
+}
