@@ -29,7 +29,8 @@ assemble() {
     mkdir -p "$(dirname "$OUT/site/$dst")"
     # The page classes are compiled into bin/: the markup names them by Inherits alone.
     # Mono's Page has no ValidateRequestMode property.
-    sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' "$src" > "$OUT/site/$dst"
+    # Mono writes the form's hidden fields (__EVENTVALIDATION) at its end: a content page's own <form> tags, nested in the master's form, would end it first.
+    sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' -e '/MasterPageFile=/,$ s#</?form( [^>]*)?>##g' "$src" > "$OUT/site/$dst"
   done
   cp "$ROOT"/out/bin/*.dll "$OUT/site/bin/"
   [ -z "${TEST_SITE:-}" ] || cp -r "$TEST_SITE"/. "$OUT/site/"

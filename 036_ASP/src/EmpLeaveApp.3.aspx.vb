@@ -614,6 +614,8 @@ Partial Class EmpLeaveApp
                     ' On failure, Server.Transfer ends the current request, so none of the balance
                     ' setup below runs.
                     If obj.CallFill_LeaveApp(errMsg) = True Then
+                        ' The save checks the dates against the leave period, which a stored leave application needs too.
+                        If hdnLeaveAppType.Value <> "O" Then FillLeavePeriod()
                         txtFromDate.Text = GlobalFunctions.FormatDate(obj.LeaveFromDate)
                         txtToDate.Text = GlobalFunctions.FormatDate(obj.LeaveToDate)
 

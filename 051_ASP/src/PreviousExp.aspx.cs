@@ -8,7 +8,7 @@ using SpineHREss;
 /// Code-behind for the previous-experience page. The generated page class derives from this one and
 /// wires the controls and the ItemDataBound handler declared here.
 /// </summary>
-public class SelfService_PreviousExp : Page, System.Web.SessionState.IRequiresSessionState
+public partial class SelfService_PreviousExp : Page, System.Web.SessionState.IRequiresSessionState
 {
     protected Label lblTopHeader;
     protected Label lblHeader;

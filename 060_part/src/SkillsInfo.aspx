@@ -1,7 +1,7 @@
 <%@ Page Title="" Language="C#" MasterPageFile="~/MasterPg.master" AutoEventWireup="true"
     Inherits="skillsInfo" CodeFile="skillsInfo.aspx.cs" %>
 
-<%@ Register Assembly="SpineCommon" Namespace="SpineCommon" TagPrefix="ajtb" %>
+<%@ Register Assembly="Spine" Namespace="SpineCommon" TagPrefix="ajtb" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="HeadContentPlaceHolder" runat="Server"
     EnableViewState="true">
 </asp:Content>

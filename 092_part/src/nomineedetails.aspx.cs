@@ -4,9 +4,8 @@ using System.Web.Security;
 using System.Web.UI;
 using System.Web.UI.WebControls;
 using System.Web.Profile;
-using TorriTix;
+using SpineHREss;
 using System.Data.OleDb;
-using BridaFen;
 using Microsoft.VisualBasic;
 
 public class nomineeDetails : System.Web.UI.Page, System.Web.SessionState.IRequiresSessionState

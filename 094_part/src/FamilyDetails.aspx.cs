@@ -31,7 +31,7 @@ public class FamilyDetails : System.Web.UI.Page, System.Web.SessionState.IRequir
     {
         try
         {
-            obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(System.Configuration.ConfigurationManager.AppSettings["Provider"]));
+            obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(Session["Provider"]));
             SqlDataSource1 = new SqlDataSource();
             if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {

@@ -49,7 +49,26 @@ CREATE TABLE empinfo (
     NewEmployee bit NULL,
     MarkWebAtten tinyint NULL,
     IsMobileMarkInOut tinyint NULL,
-    photo nvarchar(255) NULL
+    photo nvarchar(255) NULL,
+    -- Profile fields (SpineHREss.EmpInfo.Call_FillPageMob, ProfileFieldMast in 91_profile.sql).
+    loc_add1 nvarchar(100) NULL,
+    per_add1 nvarchar(100) NULL,
+    do_birth datetime NULL,
+    sex nvarchar(10) NULL,
+    marital_status nvarchar(20) NULL,
+    father_name nvarchar(100) NULL,
+    bloodgroup nvarchar(10) NULL,
+    nationality nvarchar(50) NULL,
+    passportno nvarchar(20) NULL,
+    issueddate datetime NULL,
+    expirydate datetime NULL,
+    issueplace nvarchar(50) NULL,
+    drvlicenseno nvarchar(30) NULL,
+    licissuedate datetime NULL,
+    licexpdate datetime NULL,
+    pan_no nvarchar(20) NULL,
+    pf_empcode nvarchar(30) NULL,
+    esic_empcode_t nvarchar(30) NULL
 )
 GO
 -- Sign-in of each employee: password, first-login flag, last change, current session.
@@ -112,7 +131,9 @@ CREATE TABLE WebSetUp (
     OTPMaxEntries int NULL,
     OTPTimeLimit int NULL,
     SMSForForgotPassword char(1) NULL,
-    ShowMoodMeter char(1) NULL
+    ShowMoodMeter char(1) NULL,
+    AllowNoOfDigitforMobile int NULL,
+    NoRestrictPanAadhar char(1) NULL
 )
 GO
 CREATE TABLE RemovedKeys (
@@ -144,7 +165,34 @@ CREATE TABLE WebUserSetup (
     NomenclatureOT nvarchar(20) NULL,
     CheckUserGrade char(1) NULL,
     CheckUserBranch char(1) NULL,
-    CheckUserEmpinfo char(1) NULL
+    CheckUserEmpinfo char(1) NULL,
+    EmpTaxRegime char(1) NULL,
+    -- Leave settings (Y/N unless said): the approver may change the category, approve without one, must give a remark; DP in the muster stops approval;
+    -- balance not shown on approving; virtual PL balance and its monthly increment variable; SL half mode (1), leave descriptions, user leave type names.
+    HODCanChangeLeavecategory char(1) NULL,
+    AppWithoutLeaveCategory char(1) NULL,
+    ApprReasonForApproveOrReject char(1) NULL,
+    RestrictleavemusterasmarkDP char(1) NULL,
+    DontShowLeaveOnApproving char(1) NULL,
+    ShowVirtualBalforPL char(1) NULL,
+    MonthlyIncrVarforVirtualBal nvarchar(20) NULL,
+    SLHalfMode char(1) NULL,
+    ShowLeaveDesc char(1) NULL,
+    ShowUserLeaveTypeInRegister char(1) NULL,
+    -- Leave cancellation: auto-approve future ones (Y), OD only full days (Y), leaves (codes) without half days and for which half (B both), none in a processed salary month (Y).
+    LeaveCancelAutoApprove char(1) NULL,
+    RestrictODforHalfDay char(1) NULL,
+    DisableHalfDayLeave nvarchar(50) NULL,
+    DisableforTypeHalfDayLeave char(1) NULL,
+    RestrictLeaveCnclForProcMnth char(1) NULL,
+    -- Leave application (HRUserSetup.PayslipUserSetUp, EmpLeaveApp.aspx): substitute as first approver (per type IsSlv.. Y, Slv..Days), CO adjustment days, SL attachment days, notes.
+    IsSlvPL char(1) NULL, IsSlvCl char(1) NULL, IsSlvSL char(1) NULL, IsSlvOl char(1) NULL, IsSlvLwp char(1) NULL, IsSlvCo char(1) NULL,
+    IsSlvL1 char(1) NULL, IsSlvL2 char(1) NULL, IsSlvL3 char(1) NULL, IsSlvL4 char(1) NULL, IsSlvL5 char(1) NULL,
+    SlvPLDays int NULL, SlvClDays int NULL, SlvSlDays int NULL, SlvOlDays int NULL, SlvLwpDays int NULL, SlvCoDays int NULL,
+    SlvL1Days int NULL, SlvL2Days int NULL, SlvL3Days int NULL, SlvL4Days int NULL, SlvL5Days int NULL, SlvRestrictPastDays char(1) NULL,
+    COAdjDays int NULL, SLAttachmentReqDays int NULL, RestrictLWP char(1) NULL, TeamMemberAsFirstLeaveAppr char(1) NULL, RestrictedMonthsForLeave nvarchar(40) NULL,
+    HideLeaveBalance char(1) NULL, ShowApprLvCountMob char(1) NULL, InstanceCountonAttenPrd char(1) NULL,
+    LeaveNote nvarchar(1000) NULL, ODNote nvarchar(1000) NULL, COPlusNote nvarchar(1000) NULL, COPlusHalfDay int NULL, strCOPlusAppType nvarchar(10) NULL
 )
 GO
 CREATE TABLE AuthenticationConfig (
@@ -190,7 +238,7 @@ INSERT INTO CompanyList (CompanyId, CompanyCode, CompanyName, DBName) VALUES (1,
 GO
 -- The web version before 6.0.9: the first sign-in upgrades it.
 INSERT INTO user_info (CompanyId, CompanyName, Logo1, Logo2, WebVersion, upgradeno, WebLastUpdate, PayLastUpdate, da_upgradeno, dar_upgradeno, eds_upgradeno, DbTypeId, IsWebPayroll)
-VALUES (1, 'Acme Industries Ltd', 'images\logo1.png', 'images\logo1.png', '6.0.8', 6802, '2024-04-01', '2024-04-01', 6400, 6400, 6400, 1, 0)
+VALUES (1, 'Acme Industries Ltd', 'CompanyLogo\logo1.png', 'CompanyLogo\logo1.png', '6.0.8', 6802, '2024-04-01', '2024-04-01', 6400, 6400, 6400, 1, 0)
 GO
 INSERT INTO empinfo (emp_code, emp_t_code, emp_name, NickName, EmailAdd, AltEmailId, Mobile, gr_code, br_code, dept, divisionid, Unitid, Categoryid, Groupid, designame, dojoin, resigndate, apr_emp_code, webflag, MobiFlag, WebUserGroupIds, NewEmployee, MarkWebAtten, IsMobileMarkInOut, photo)
 VALUES (1001, 'EMP1001', 'Ravi Kumar', 'Ravi', 'ravi.kumar@acme.example', 'ravi@home.example', '9800010001', 'G1', 'MUM', 'Sales', 1, 1, 1, 1, 'Sales Executive', '2020-06-01', NULL, 1002, 1, 1, '1', 0, 1, 0, NULL)
@@ -211,10 +259,10 @@ GO
 INSERT INTO PasswordPolicy (SetPassLength, PassLengthFrom, PassLengthTo, PassExpiryDays, PastPasswordCount, SendNumericPwdToUser, ResetPwdOnOTPBased) VALUES (1, 8, 20, 3650, 3, 'N', 'N')
 GO
 INSERT INTO WebSetUp (ApplicationTheme, ShowCompanyCodeList, WebLoginTitle, MobileLogo, SetOTPAuthentication, OTPEmail, OTPMobile, OTPEmailOption, OTPMaxEntries, OTPTimeLimit, SMSForForgotPassword)
-VALUES (1, 'Y', 'Acme HR Login', 'images\logo1.png', 'N', 'Y', 'N', 'email', 3, 10, 'Y')
+VALUES (1, 'Y', 'Acme HR Login', 'CompanyLogo\logo1.png', 'N', 'Y', 'N', 'email', 3, 10, 'Y')
 GO
 INSERT INTO WebUserSetup (MailUrl, AdminEmailAdd, SMSUrl, SMSSender, SMSUserId, SMSPassword, ClientLogo, AllowUploadingFileUpToX, HideChangePasswordOption, DoNotAllowToModifyCCAndUN, MobDocPath, AllowMarkInEmp, AllowMarkOutEmp, AllowMarkInMng, AllowMarkOutMng, AllowMarkInHr, AllowMarkOutHr, AllowEmpFenceNew, NoConMarkInOut, ShowFenceFor, NomenclatureOT, CheckUserGrade, CheckUserBranch, CheckUserEmpinfo)
-VALUES ('http://127.0.0.1:@HTTP_PORT@/', 'hr@acme.example', 'http://127.0.0.1:@SMS_PORT@/sms', 'ACMEHR', 'acme', 'smspass', 'images\logo1.png', 2, 'N', 'N', 'UserData', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'All', 'OT', 'N', 'N', 'N')
+VALUES ('http://127.0.0.1:@HTTP_PORT@/', 'hr@acme.example', 'http://127.0.0.1:@SMS_PORT@/sms', 'ACMEHR', 'acme', 'smspass', 'CompanyLogo\logo1.png', 2, 'N', 'N', 'UserData', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'Y', 'All', 'OT', 'N', 'N', 'N')
 GO
 INSERT INTO AuthenticationConfig (GoogleClientId, GoogleClientSecret, GoogleRedirectUrlForMobile, AzureADTenantId, AzureADClientId, AzureADClientSecret, AzureADRedirectUrlForMobile, AzureADRedirectLogoutUrlForMobile)
 VALUES ('', '', '', '', '', '', '', '')

@@ -14,11 +14,38 @@ CREATE TABLE WorkFlow_Log (
 )
 GO
 -- Leave applications (HRLeave.EmpLeaveApp); AltEmp_code the substitute, AltStatus 1 in process, 2 approved, 3 rejected, 4 lapsed.
+-- RefTransNo: the approved application a cancellation request cancels; LeaveType '---' leave, 'O' OD/CO+; AppType the leave (PL CL SL OL CO LWP CO+ L1-L5),
+-- UserAppType the company's name of it; Type1/Type2 F full, H half, HalfType F first, S second; AppStatus I in process, A approved, R rejected, L lapsed, C cancelled.
 CREATE TABLE LeaveApp (
     TransNo int NOT NULL PRIMARY KEY,
     Emp_code int NOT NULL,
     AltEmp_code int NULL,
-    AltStatus tinyint NULL
+    AltStatus tinyint NULL,
+    RefTransNo int NULL,
+    LeaveType nvarchar(5) NULL,
+    App_Date datetime NULL,
+    From_Date datetime NULL,
+    To_Date datetime NULL,
+    App_Days float NULL,
+    Type1 char(1) NULL,
+    HalfType1 char(1) NULL,
+    Type2 char(1) NULL,
+    HalfType2 char(1) NULL,
+    AppType nvarchar(10) NULL,
+    UserAppType nvarchar(50) NULL,
+    PL float NULL, CL float NULL, SL float NULL, LWP float NULL, OTH float NULL, CO float NULL, COPlus float NULL,
+    L1 float NULL, L2 float NULL, L3 float NULL, L4 float NULL, L5 float NULL,
+    SLMode tinyint NULL,
+    AppStatus char(1) NULL,
+    AppFlag char(1) NULL,
+    IsEditable char(1) NULL,
+    TransType char(1) NULL,
+    ApprovedDate datetime NULL,
+    Remarks nvarchar(255) NULL,
+    AdminFeedback nvarchar(255) NULL,
+    AppDocs nvarchar(255) NULL,
+    COAdjDate datetime NULL,
+    ReasonId int NULL
 )
 GO
 -- Mobile in/out requests (SpineAttendance.DailyAttendance.MobileIORequest).

@@ -31,6 +31,47 @@ namespace HRUserSetup
         public string SMSSender { get; set; } = "";
         public string SMSUserId { get; set; } = "";
         public string SMSPassword { get; set; } = "";
+        public string EmpTaxRegime { get; set; } = "";
+        public string ApprReasonForApproveOrReject { get; set; } = "";
+
+        public string SLHalfMode { get; set; } = "";
+        public string HODCanChangeLeavecategory { get; set; } = "";
+        public string AppWithoutLeaveCategory { get; set; } = "";
+        public string RestrictleavemusterasmarkDP { get; set; } = "";
+        public string DontShowLeaveOnApproving { get; set; } = "";
+        public string ShowVirtualBalforPL { get; set; } = "";
+        public string MonthlyIncrVarforVirtualBal { get; set; } = "";
+        public string ShowLeaveDesc { get; set; } = "";
+        public string ShowUserLeaveTypeInRegister { get; set; } = "";
+        public string LeaveCancelAutoApprove { get; set; } = "";
+        public string RestrictODforHalfDay { get; set; } = "";
+        public string DisableHalfDayLeave { get; set; } = "";
+        public string DisableforTypeHalfDayLeave { get; set; } = "";
+        public string RestrictLeaveCnclForProcMnth { get; set; } = "";
+        public string Atten_BetweenWOPHtoAll { get; set; } = "";
+        DataRow attendanceSetup;
+        // Leave application settings (EmpLeaveApp.aspx): substitute as first approver per leave type (IsSlv.. Y) and its days, past days closed to it (Y);
+        // days a CO may reach back for its CO+ date (0 off); SL days from which an attachment is needed; notes shown (HTML); CO+ on half days (1) and its days (WO,PH).
+        public string IsSlvPL { get; set; } = ""; public string IsSlvCl { get; set; } = ""; public string IsSlvSL { get; set; } = ""; public string IsSlvOl { get; set; } = "";
+        public string IsSlvLwp { get; set; } = ""; public string IsSlvCo { get; set; } = ""; public string IsSlvL1 { get; set; } = ""; public string IsSlvL2 { get; set; } = "";
+        public string IsSlvL3 { get; set; } = ""; public string IsSlvL4 { get; set; } = ""; public string IsSlvL5 { get; set; } = "";
+        public int SlvPLDays { get; set; } public int SlvClDays { get; set; } public int SlvSlDays { get; set; } public int SlvOlDays { get; set; } public int SlvLwpDays { get; set; }
+        public int SlvCoDays { get; set; } public int SlvL1Days { get; set; } public int SlvL2Days { get; set; } public int SlvL3Days { get; set; } public int SlvL4Days { get; set; } public int SlvL5Days { get; set; }
+        public string SlvRestrictPastDays { get; set; } = "";
+        public int COAdjDays { get; set; }
+        public int SLAttachmentReqDays { get; set; }
+        public string RestrictLWP { get; set; } = "";
+        public string TeamMemberAsFirstLeaveAppr { get; set; } = "";
+        /// <summary>Months closed to leave applications, "5,6".</summary>
+        public string RestrictedMonthsForLeave { get; set; } = "";
+        public string HideLeaveBalance { get; set; } = "";
+        public string ShowApprLvCountMob { get; set; } = "";
+        public string InstanceCountonAttenPrd { get; set; } = "";
+        public string LeaveNote { get; set; } = "";
+        public string ODNote { get; set; } = "";
+        public string COPlusNote { get; set; } = "";
+        public int COPlusHalfDay { get; set; }
+        public string strCOPlusAppType { get; set; } = "";
 
         public PayslipUserSetUp() : this(Convert.ToString(HttpContext.Current?.Session?["Provider"])) { }
 
@@ -85,6 +126,12 @@ namespace HRUserSetup
             ShowFenceFor = Convert.ToString(r["ShowFenceFor"]);
         }
 
+        /// <summary>The standard web settings: whether the employee chooses the tax regime (EmpTaxRegime Y).</summary>
+        public void getWebStdSetting()
+        {
+            EmpTaxRegime = Convert.ToString(Row("EmpTaxRegime")?["EmpTaxRegime"]);
+        }
+
         public void getOTSetting()
         {
             NomenclatureOT = Convert.ToString(Row("NomenclatureOT")?["NomenclatureOT"]);
@@ -92,7 +139,7 @@ namespace HRUserSetup
 
         public void WebUserSetup()
         {
-            var r = Row("MailUrl, AdminEmailAdd, SMSUrl, SMSSender, SMSUserId, SMSPassword");
+            var r = Row("MailUrl, AdminEmailAdd, SMSUrl, SMSSender, SMSUserId, SMSPassword, ApprReasonForApproveOrReject");
             if (r == null) return;
             MailUrl = Convert.ToString(r["MailUrl"]);
             AdminEmailAdd = Convert.ToString(r["AdminEmailAdd"]);
@@ -100,6 +147,46 @@ namespace HRUserSetup
             SMSSender = Convert.ToString(r["SMSSender"]);
             SMSUserId = Convert.ToString(r["SMSUserId"]);
             SMSPassword = Convert.ToString(r["SMSPassword"]);
+            ApprReasonForApproveOrReject = Convert.ToString(r["ApprReasonForApproveOrReject"]);
+            r = Row("SLHalfMode, LeaveCancelAutoApprove, RestrictODforHalfDay, DisableHalfDayLeave, DisableforTypeHalfDayLeave, RestrictLeaveCnclForProcMnth");
+            SLHalfMode = Convert.ToString(r["SLHalfMode"]);
+            LeaveCancelAutoApprove = Convert.ToString(r["LeaveCancelAutoApprove"]);
+            RestrictODforHalfDay = Convert.ToString(r["RestrictODforHalfDay"]);
+            DisableHalfDayLeave = Convert.ToString(r["DisableHalfDayLeave"]);
+            DisableforTypeHalfDayLeave = Convert.ToString(r["DisableforTypeHalfDayLeave"]);
+            RestrictLeaveCnclForProcMnth = Convert.ToString(r["RestrictLeaveCnclForProcMnth"]);
+            r = Row("HODCanChangeLeavecategory, AppWithoutLeaveCategory, RestrictleavemusterasmarkDP, DontShowLeaveOnApproving, ShowVirtualBalforPL, MonthlyIncrVarforVirtualBal, ShowLeaveDesc, ShowUserLeaveTypeInRegister");
+            HODCanChangeLeavecategory = Convert.ToString(r["HODCanChangeLeavecategory"]);
+            AppWithoutLeaveCategory = Convert.ToString(r["AppWithoutLeaveCategory"]);
+            RestrictleavemusterasmarkDP = Convert.ToString(r["RestrictleavemusterasmarkDP"]);
+            DontShowLeaveOnApproving = Convert.ToString(r["DontShowLeaveOnApproving"]);
+            ShowVirtualBalforPL = Convert.ToString(r["ShowVirtualBalforPL"]);
+            MonthlyIncrVarforVirtualBal = Convert.ToString(r["MonthlyIncrVarforVirtualBal"]);
+            ShowLeaveDesc = Convert.ToString(r["ShowLeaveDesc"]);
+            ShowUserLeaveTypeInRegister = Convert.ToString(r["ShowUserLeaveTypeInRegister"]);
+            Fill(Row("*"));
+        }
+
+        /// <summary>Sets the properties named as the row's columns.</summary>
+        void Fill(DataRow r)
+        {
+            foreach (DataColumn c in r.Table.Columns)
+            {
+                var p = GetType().GetProperty(c.ColumnName);
+                if (p != null && p.CanWrite) p.SetValue(this, p.PropertyType == typeof(int) ? (object)Convert.ToInt32(r[c] is DBNull ? 0 : r[c]) : Convert.ToString(r[c]));
+            }
+        }
+
+        /// <summary>Loads the attendance setup (AttendanceSetup) that getAttendanceSetting reads.</summary>
+        public void AttendanceSetup()
+        {
+            attendanceSetup = new DBCommon(provider).Table("SELECT * FROM AttendanceSetup").Rows.Cast<DataRow>().FirstOrDefault();
+        }
+
+        /// <summary>The loaded attendance setup's rule for weekly offs and holidays between leave days (Atten_BetweenWOPHtoAll).</summary>
+        public void getAttendanceSetting()
+        {
+            Atten_BetweenWOPHtoAll = Convert.ToString(attendanceSetup?["Atten_BetweenWOPHtoAll"]);
         }
     }
 }

@@ -35,6 +35,31 @@ namespace SpineAttendance
             ds.SelectCommand = sql + " ORDER BY LocationStatusList.EntryDt DESC";
         }
 
+        /// <summary>The attendance types (AttenTypeMaster).</summary>
+        public System.Data.DataSet FillAttenType(bool flag)
+        {
+            return new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT * FROM AttenTypeMaster ORDER BY SpineType").DataSet;
+        }
+
+        /// <summary>Whether the admin locked any day from fromDate to toDate for the employee (AttenDayLock).</summary>
+        public bool chkIsDayLock(int empCode, DateTime fromDate, DateTime toDate)
+        {
+            return Convert.ToInt32(new SpineDBCommon.Interface.DBCommon(provider).Scalar("SELECT COUNT(*) FROM AttenDayLock WHERE emp_code = @p0 AND dt >= @p1 AND dt < @p2",
+                empCode, fromDate.Date, toDate.Date.AddDays(1))) > 0;
+        }
+
+        /// <summary>Binds the employee's punches (SwipeData: Dt, Entry_Time, In_Out) from fromDate to toDate to the data source.</summary>
+        public void DailyInOutReport(ref SqlDataSource ds, int empCode, DateTime fromDate, DateTime toDate, bool a5, bool a6)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT Dt, Entry_Time, In_Out FROM SwipeData WHERE emp_code = @p0 AND Dt >= @p1 AND Dt < @p2 ORDER BY Entry_Time";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
+            ds.SelectParameters.Add("p1", TypeCode.DateTime, fromDate.Date.ToString("s"));
+            ds.SelectParameters.Add("p2", TypeCode.DateTime, toDate.Date.AddDays(1).ToString("s"));
+        }
+
         /// <summary>Binds the mobile in/out requests (Attendence) dated fromDate to toDate whose approval ("I": still in process) lies with the approver, or with anyone for HR; filter is extra SQL.</summary>
         public void MobileIORequest(ref SqlDataSource ds, int empCode, string fromDate, string toDate, string status, string filter, string a7, int a8, bool isHR, string a10, string a11, bool a12)
         {
@@ -42,6 +67,17 @@ namespace SpineAttendance
                 " AND Attendence.Dt >= @p4 AND Attendence.Dt < @p5" + filter, isHR);
             ds.SelectParameters.Add("p4", TypeCode.DateTime, DateTime.Parse(fromDate).ToString("s"));
             ds.SelectParameters.Add("p5", TypeCode.DateTime, DateTime.Parse(toDate).AddDays(1).ToString("s"));
+        }
+
+        public string UserAttenType { get; set; } = "";
+        public string TypeDesc { get; set; } = "";
+
+        /// <summary>Reads an attendance type, by the program's type (bySpineType) or the company's name of it.</summary>
+        public void CallFillAttenTypeMaster(string type, bool bySpineType)
+        {
+            var t = new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT UserAttenType, TypeDesc FROM AttenTypeMaster WHERE " + (bySpineType ? "SpineType" : "UserAttenType") + " = @p0", type ?? "");
+            UserAttenType = t.Rows.Count == 0 ? "" : Convert.ToString(t.Rows[0]["UserAttenType"]);
+            TypeDesc = t.Rows.Count == 0 ? "" : Convert.ToString(t.Rows[0]["TypeDesc"]);
         }
     }
 }

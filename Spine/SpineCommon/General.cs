@@ -130,6 +130,52 @@ namespace SpineCommon
 
         public static bool IsWebPayrollDB() => Convert.ToBoolean(Context.Session["IsWebPayrollDB"] ?? false);
 
+        /// <summary>Set by the onboarding pages (coc=1): the employee being taken on.</summary>
+        public static bool NewEmployee { get; set; }
+
+        public enum SpecialChar { SpclChkAllField, Address }
+
+        /// <summary>True when the text holds only the characters the kind allows: letters, digits, space and . , - ( ) /; an address also # &amp; ' :.</summary>
+        public static bool SpecialChars(string value, SpecialChar kind) =>
+            Regex.IsMatch(value ?? "", kind == SpecialChar.Address ? @"^[A-Za-z0-9 .,\-()/#&':]*$" : @"^[A-Za-z0-9 .,\-()/]*$");
+
+        /// <summary>The upload types of documents.</summary>
+        public static string DocExtensions1 => ".pdf,.jpg,.jpeg,.png,.doc,.docx";
+
+        /// <summary>False, with the reason, when no file is given or its name, type or size is outside the options.</summary>
+        public static bool ValidateUploadDocument(System.Web.UI.WebControls.FileUpload upload, string fileName, DocOption option, ref string errMsg)
+        {
+            if (!upload.HasFile) errMsg = "Please select document to upload";
+            else if (fileName.Length > option.DocLength) errMsg = "File name should not be more than " + option.DocLength + " characters.";
+            else if (!option.DocExtensions.Split(',').Contains(Path.GetExtension(fileName).ToLower())) errMsg = "Only " + option.DocExtensions + " files are allowed.";
+            else if (upload.PostedFile.ContentLength > (int)option.DocSize) errMsg = "File size should not be more than " + (int)option.DocSize / 1024 + " KB.";
+            else return true;
+            return false;
+        }
+
+        public static bool SaveFile(System.Web.UI.WebControls.FileUpload upload, string path)
+        {
+            if (!upload.HasFile) return false;
+            upload.SaveAs(path);
+            return File.Exists(path);
+        }
+
+        public static bool CheckFileExists_Delete(string path, ref string errMsg)
+        {
+            try
+            {
+                if (File.Exists(path)) File.Delete(path);
+                return true;
+            }
+            catch (Exception e)
+            {
+                errMsg = e.Message;
+                return false;
+            }
+        }
+
+        public static bool CheckDirectoryExists_Create(string path) => Directory.CreateDirectory(path).Exists;
+
         /// <summary>The physical folder of a user-data path: the common folder (MapDocPath) or the site's UserData folder.</summary>
         public static string GetUserDataPath(string path)
         {
@@ -139,11 +185,17 @@ namespace SpineCommon
             return Path.Combine(root, (path ?? "").Replace('\\', '/').TrimStart('/'));
         }
 
-        /// <summary>The URL of an image stored under a site path.</summary>
+        /// <summary>The physical path of a file in a user-data folder.</summary>
+        public static string GetUserDataPath(string path, string file) => Path.Combine(GetUserDataPath(path), (file ?? "").TrimStart('/', '\\'));
+
+        public static bool CheckFileExists(string path) => File.Exists(path);
+
+        /// <summary>The URL of an image of the user-data folder (the one GetUserDataPath finds it in).</summary>
         public static string GetImagePath(string path, string file, string prefix)
         {
-            string p = ((path ?? "") + (string.IsNullOrEmpty(file) ? "" : "/" + file)).Replace('\\', '/').TrimStart('/');
-            return prefix + p;
+            string root = Convert.ToString(Context.Session?["MapDocPath"]);
+            string p = ((path ?? "") + (string.IsNullOrEmpty(file) ? "" : "/" + file)).Replace('\\', '/').Replace("//", "/").TrimStart('/');
+            return prefix + (root == "" ? "UserData" : root.Trim('/')) + "/" + p;
         }
 
         public static bool CheckDirectoryExists(string path) => Directory.Exists(path);
@@ -216,5 +268,33 @@ namespace SpineCommon
             mobile = mobile ?? "";
             return mobile.Length <= 4 ? mobile : new string('*', mobile.Length - 4) + mobile.Substring(mobile.Length - 4);
         }
+
+        /// <summary>The link that downloads a file of a user-data folder (FileDownloadPage.aspx); appDir "Y" for a file under the site.</summary>
+        public static string GetDownloadURL(string path, string file, string appDir, string prefix, bool a5)
+        {
+            return prefix + "FileDownloadPage.aspx?fpath=" + EncodeData((path ?? "") + file) + "&fname=" + EncodeData(file) + (string.IsNullOrEmpty(appDir) ? "" : "&appd=" + EncodeData(appDir));
+        }
+
+        /// <summary>The month number ("01".."12") of a month's name, full or short.</summary>
+        public static string ReturnMonthID(string monthName) => DateTime.ParseExact(monthName.Trim(), new[] { "MMMM", "MMM" }, System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None).ToString("MM");
+
+        /// <summary>Saves the upload at the path, creating its folder; false with the reason when it fails.</summary>
+        public static bool SaveFile_CreateDir(System.Web.UI.WebControls.FileUpload upload, string path, ref string errMsg)
+        {
+            try
+            {
+                Directory.CreateDirectory(Path.GetDirectoryName(path));
+                upload.SaveAs(path);
+                return true;
+            }
+            catch (Exception e)
+            {
+                errMsg = e.Message;
+                return false;
+            }
+        }
+
+        /// <summary>False when the text holds one of the characters > &lt; % /.</summary>
+        public static bool IsSpecialCharsAllow(string value) => (value ?? "").IndexOfAny(new[] { '>', '<', '%', '/' }) < 0;
     }
 }

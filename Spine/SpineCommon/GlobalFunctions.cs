@@ -1,6 +1,7 @@
 using System;
 using System.Data;
 using System.IO;
+using System.Linq;
 using System.Net;
 using System.Net.Mail;
 
@@ -20,16 +21,27 @@ namespace SpineCommon
         {
             switch (style)
             {
-                case 6: return date.ToString("dd MMM yyyy");
+                case 6: return date.ToString("dd-MMM-yy");
                 default: return date.ToString("dd/MM/yyyy");
             }
         }
 
-        /// <summary>A date given as text (e.g. a bound grid cell) in the program's styles.</summary>
-        public static string FormatDate(string date, int style) => FormatDate(Convert.ToDateTime(date), style);
+        /// <summary>A date given as text (e.g. a bound grid cell) in the program's styles; "" for none (an empty cell).</summary>
+        public static string FormatDate(string date, int style) => string.IsNullOrWhiteSpace(date) ? "" : FormatDate(Convert.ToDateTime(date), style);
 
         /// <summary>dd-MMM-yy (DateTime.MinValue gives "01-Jan-01").</summary>
         public static string FormatDate(DateTime date) => date.ToString("dd-MMM-yy");
+
+        /// <summary>A date given as text as dd-MMM-yyyy, the form the edit pages take dates in.</summary>
+        public static string FormatDate(string date) => Convert.ToDateTime(date).ToString("dd-MMM-yyyy");
+
+        /// <summary>The column of this year's tax regime choice (EmpUserLogin, ControlMast module 17).</summary>
+        public static string TaxRegime_Yr = "Taxregime_2526";
+
+        /// <summary>The reversible encoding PAN and Aadhaar numbers are stored in: each character moved by the key.</summary>
+        public static string EnCodePwd(string value, int key) => new string((value ?? "").Select(c => (char)(c + key)).ToArray());
+
+        public static string dCodePwd(string value, int key) => new string((value ?? "").Select(c => (char)(c - key)).ToArray());
 
         /// <summary>The connection string of an encoded provider.</summary>
         public static string ServerDecodeData(string provider) => General.DecodeData(provider);
@@ -97,5 +109,25 @@ namespace SpineCommon
         {
             dt.Rows.Add(logDesc, fieldName, newValue, changeType, actionId);
         }
+
+        public static string HtmlDecode(string text) => System.Web.HttpUtility.HtmlDecode(text);
+
+        /// <summary>The week of the month of a day (1-5).</summary>
+        public static int WeekNumber(int day) => (day - 1) / 7 + 1;
+
+        public static DateTime GetLastDateOfMonth(int month, int year) => new DateTime(year, month, DateTime.DaysInMonth(year, month));
+
+        /// <summary>The first and last day of a month given as yyyyMM.</summary>
+        public static DateTime GetStartDateOfMonth(int yyyymm) => new DateTime(yyyymm / 100, yyyymm % 100, 1);
+
+        public static DateTime GetLastDateOfMonth(int yyyymm) => GetLastDateOfMonth(yyyymm % 100, yyyymm / 100);
+
+        public static bool ValidateDate(string date) => DateTime.TryParse(date, out _);
+
+        /// <summary>The styles of FormatDate by name.</summary>
+        public enum DateFormat { DateSecond = 6 }
+
+        /// <summary>The separators of a list of employee codes.</summary>
+        public static string[] getSplitChar() => new[] { ",", ";" };
     }
 }

@@ -34,5 +34,48 @@ namespace SpineHREss
                 ex = e;
             }
         }
+
+        /// <summary>The employee's empinfo row (null when none).</summary>
+        public DataRow PersonalDetail { get; private set; }
+
+        public void CallFill_PersonalDetail(int empCode)
+        {
+            var t = new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT * FROM empinfo WHERE emp_code = @p0", empCode);
+            PersonalDetail = t.Rows.Count == 0 ? null : t.Rows[0];
+        }
+
+        /// <summary>The employee's bank accounts; the page adds the employee parameter.</summary>
+        public void CallFill_BankDetail(ref SqlDataSource ds) => Bind(ref ds, "SELECT Bank_Name, Account_Type, Account_No, Branch_Name, IFSCCode FROM EmpBankDetails WHERE emp_code = ? ORDER BY SrNo");
+
+        /// <summary>The employee's social organisations; the page adds the employee parameter.</summary>
+        public void CallFill_Social(ref SqlDataSource ds) => Bind(ref ds, "SELECT Organizations, Post, Duration FROM EmpSocialDetails WHERE emp_code = ? ORDER BY SrNo");
+
+        /// <summary>The company assets issued to the employee.</summary>
+        public void CallFill_Assets(ref SqlDataSource ds, int empCode) => Bind(ref ds, "SELECT AssetCode, AssetCost, ArticleName, AssetSrNo, AssetDesc, IssueDt, Remarks, RecdDT FROM EmpAssets WHERE emp_code = ? ORDER BY IssueDt", empCode);
+
+        /// <summary>The visas of the employee and family members.</summary>
+        public void CallFill_VisaDetailsWithEmpCode(ref SqlDataSource ds, int empCode) => Bind(ref ds, "SELECT Citizenship, IssueDt, ExpDt, Remark, ForMem FROM EmpVisaDetails WHERE emp_code = ? ORDER BY IssueDt", empCode);
+
+        /// <summary>The employee's languages (Fluency R/W/S, Competency E/V/G/B/P); the page adds the employee parameter.</summary>
+        public void CallFill_LangDetails(ref SqlDataSource ds) => Bind(ref ds, "SELECT Languages, Fluency, Competency FROM EmpLanguages WHERE emp_code = ?");
+
+        /// <summary>The employee's skills with years of experience; the page adds the employee parameter.</summary>
+        public void CallFill_SkillDetails(ref SqlDataSource ds) => Bind(ref ds, "SELECT Skill, Experience, Competency FROM EmpSkills WHERE emp_code = ?");
+
+        /// <summary>The employee's family members (Aadarno encoded); the page adds the employee parameter.</summary>
+        public void CallFill_Family(ref SqlDataSource ds) => Bind(ref ds, "SELECT MemName AS Name, Relation, Aadarno FROM EmpFamily WHERE emp_code = ? ORDER BY mem_id");
+
+        /// <summary>The employee's PF nominees; the page adds the employee parameter.</summary>
+        public void CallFill_PFNominee(ref SqlDataSource ds) => Bind(ref ds, "SELECT NomName, Relation, PFPerc, NomType, NomSubType FROM PFNominee WHERE emp_code = ?");
+
+        // Sets a data source's select on the provider's database; values become its parameters after any the page added.
+        void Bind(ref SqlDataSource ds, string sql, params object[] values)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = sql;
+            foreach (var v in values) ds.SelectParameters.Add("v", DbType.Int32, Convert.ToString(v));
+            new SpineDBCommon.Interface.DBCommon(provider).GetSqlDataSource(ref ds);
+        }
     }
 }

@@ -41,14 +41,28 @@ namespace SpineWorkFlow
                 + "INNER JOIN WorkFlow_Module m ON m.WorkModule_ID = r.WorkModule_ID WHERE we.Apr_Emp_Code = @p0", empCode).DataSet;
         }
 
-        /// <summary>Binds the approver's list of a module's applications (table with Emp_code and its key) to the data source; the report type picks the status, History gives all; anyApprover drops the approver condition (HR).</summary>
-        internal static void ApproverList(SqlDataSource ds, string provider, Modules module, string table, string key, string reportType, string empCode, string where = "", bool anyApprover = false)
+        /// <summary>The last stage of a module's approval rule (0: no rule); the application follows its module's rule.</summary>
+        public int GetMaxStage(int module, int appId)
+        {
+            object n = new DBCommon(provider).Scalar("SELECT MAX(w_Stage) FROM WorkFlow_Rule WHERE WorkModule_ID = @p0", module);
+            return n is DBNull || n == null ? 0 : Convert.ToInt32(n);
+        }
+
+        /// <summary>Whether the employee has an approver at the level of every stage of the module's rule up to maxStage.</summary>
+        public bool ValidateApplicationApproverCheck(int empCode, int module, int maxStage)
+        {
+            return Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule r WHERE r.WorkModule_ID = @p0 AND r.w_Stage <= @p1 "
+                + "AND NOT EXISTS (SELECT 1 FROM WorkflowEmpinfo we WHERE we.emp_code = @p2 AND we.apr_level_id = r.Apr_level_Id)", module, maxStage, empCode)) == 0;
+        }
+
+        /// <summary>Binds the approver's list of a module's applications (table with Emp_code and its key) to the data source; the report type picks the status, History gives all; anyApprover drops the approver condition (HR); columns replace the table's and the employee's.</summary>
+        internal static void ApproverList(SqlDataSource ds, string provider, Modules module, string table, string key, string reportType, string empCode, string where = "", bool anyApprover = false, string columns = null)
         {
             string r = (reportType ?? "").ToLower();
             int action = r.StartsWith("recent") || r.StartsWith("in ") ? 0 : r.StartsWith("approved") ? 2 : r.StartsWith("rejected") ? 3 : r.StartsWith("lapsed") ? 4 : -1;
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";
-            ds.SelectCommand = "SELECT " + table + ".*, e.emp_t_code, e.emp_name, w.Action_ID, w.Feedback_Apr FROM " + table + " INNER JOIN empinfo e ON e.emp_code = " + table + ".Emp_code "
+            ds.SelectCommand = "SELECT " + (columns ?? table + ".*, e.emp_t_code, e.emp_name") + ", w.Action_ID, w.Feedback_Apr FROM " + table + " INNER JOIN empinfo e ON e.emp_code = " + table + ".Emp_code "
                 + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = @p0 AND w.App_ID = " + table + "." + key + " AND w.emp_code = " + table + ".Emp_code WHERE " + (anyApprover ? "w.Action_ID IN (0, 2, 3, 4)" : Mine)
                 + " AND (@p3 < 0 OR w.Action_ID = @p3)" + where + " ORDER BY " + table + "." + key + " DESC";
             ds.SelectParameters.Clear();
@@ -57,5 +71,12 @@ namespace SpineWorkFlow
             ds.SelectParameters.Add("p2", TypeCode.String, "%," + empCode + ",%");
             ds.SelectParameters.Add("p3", TypeCode.Int32, action.ToString());
         }
+
+        /// <summary>Whether the employee has an approver at some stage of the module's rule.</summary>
+        public bool ValidateWorkflow(int module, int empCode) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule r "
+            + "INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p1 WHERE r.WorkModule_ID = @p0", module, empCode)) > 0;
+
+        /// <summary>Whether the module has an approval rule.</summary>
+        public bool ValidateWorkflowRule(int module) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule WHERE WorkModule_ID = @p0", module)) > 0;
     }
 }

@@ -20,7 +20,7 @@ public class HolidayListTests
                 ? (c[0], c[1], c[2], (r.GetAttribute("style") ?? "").Contains("LightYellow")) : default).ToArray();
     }
 
-    static string Day(int offset) => DateTime.Today.AddDays(offset).ToString("dd MMM yyyy");
+    static string Day(int offset) => DateTime.Today.AddDays(offset).ToString("dd-MMM-yy");
 
     [Fact]
     public void EmployeeSeesBranchHolidaysWithPassedOnesMarked()

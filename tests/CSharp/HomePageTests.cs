@@ -30,9 +30,9 @@ public class HomePageTests
         Assert.Equal("(15)", mgr.Text(P + "totalNotiCount"));
         Assert.Equal(("2", "1", "3", "1"), (Badge(mgr, "LeaveCount"), Badge(mgr, "ODCount"), Badge(mgr, "MobileSwipeCount"), Badge(mgr, "SubstituteCount")));
         Assert.Contains("display:block", mgr.Document.GetElementById(P + "dvApproval").GetAttribute("style"));
-        // HR sees every module's pending applications, though not the manager's substitute requests.
+        // HR sees every module's pending applications (Ravi's two leaves and Suresh Rao's two, 44_leaveapprove.sql), though not the manager's substitute requests.
         var hr = Open("hr");
-        Assert.Equal(("2", null), (Badge(hr, "LeaveCount"), Badge(hr, "SubstituteCount")));
+        Assert.Equal(("4", null), (Badge(hr, "LeaveCount"), Badge(hr, "SubstituteCount")));
         Assert.Equal("", Open("employee").Text(P + "totalNotiCount"));
     }
 

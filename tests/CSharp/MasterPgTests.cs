@@ -47,4 +47,22 @@ public class MasterPgTests
         Assert.Equal("/ErrorPage.aspx", b.Url.AbsolutePath);
         Assert.Contains("Session Expired", b.Html);
     }
+
+    [Fact]
+    public void LockedPageInProcessModeGoesToNotice()
+    {
+        // The employee-side lock of leave pages (ProcessModeSetup, Database/HRDB/21_master.sql) from today to tomorrow.
+        string day(int n) => DateTime.Today.AddDays(n).ToString("dd-MMM-yyyy", System.Globalization.CultureInfo.InvariantCulture);
+        site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'Y', WFProcessModeFromDate = $f, WFProcessModeToDate = $t", ("$f", day(0)), ("$t", day(1)));
+        try
+        {
+            var page = Open("employee", "Leave/EmpLeaveList.aspx?&rp=UmVjZW50IEFwcGxpY2F0aW9ucw");
+            Assert.Equal("/ProcessMode.aspx", page.Url.AbsolutePath);
+            Assert.Contains("Try again after " + day(1), page.Text("lblProcessMode"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'N', WFProcessModeFromDate = NULL, WFProcessModeToDate = NULL");
+        }
+    }
 }

@@ -40,7 +40,7 @@ public class StdSettingsTests
         Assert.Contains("<add key=\"LocationKeyVendor\" value=\"ArcGIS\" />", WebConfig());
         Assert.Equal("KEY-123", site.Scalar("HRDB", "SELECT GeoAPI FROM MobileStdSetting WHERE LocationKeyVendor = 'ArcGIS'"));
         Assert.Equal(@"images\logo2.png", site.Scalar("HRDB", "SELECT MobileLogo FROM WebSetUp"));
-        Assert.Equal(1003L, site.Scalar("HRDB", @"SELECT Emp_code FROM UserWebLog WHERE LogDesc = 'Mobile login page logo has been changed from images\logo1.png to images\logo2.png'"));
+        Assert.Equal(1003L, site.Scalar("HRDB", @"SELECT Emp_code FROM UserWebLog WHERE LogDesc = 'Mobile login page logo has been changed from CompanyLogo\logo1.png to images\logo2.png'"));
     }
 
     [Fact]

@@ -39,6 +39,8 @@ namespace Site
                         break;
                     case IHtmlInputElement i when (i.Type == "checkbox" || i.Type == "radio") && !i.IsChecked:
                         break;
+                    case IHtmlInputElement i when (i.Type == "checkbox" || i.Type == "radio") && !i.HasAttribute("value"):
+                        values.Add(new(name, "on")); break;
                     case IHtmlInputElement i:
                         values.Add(new(name, i.Value ?? "")); break;
                     case IHtmlSelectElement s:

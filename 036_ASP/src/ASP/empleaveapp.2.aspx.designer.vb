@@ -10,56 +10,6 @@ Namespace ASP
     Partial Public Class leave_empleaveapp_aspx
         Inherits Global.EmpLeaveApp
 
-        Protected WithEvents btnClear As Global.System.Web.UI.WebControls.Button
-
-        Protected WithEvents lblCurMyLeave As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAppMyLeave As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblEnch_AdjMyLeave As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAvlbMyLeave As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents txtMyLeave As Global.System.Web.UI.WebControls.TextBox
-
-        Protected WithEvents lblCloseMyLeave As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblVirtualPLBal As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents Panel1 As Global.System.Web.UI.WebControls.Panel
-
-        Protected WithEvents Label7 As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents cl_row As Global.System.Web.UI.HtmlControls.HtmlTableRow
-
-        Protected WithEvents lblCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblCurCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAppCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblEnch_AdjCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAvlbCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents txtCL As Global.System.Web.UI.WebControls.TextBox
-
-        Protected WithEvents lblCloseCL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblPL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblCurPL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAppPL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblEnch_AdjPL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents lblAvlbPL As Global.System.Web.UI.WebControls.Label
-
-        Protected WithEvents txtPL As Global.System.Web.UI.WebControls.TextBox
-
-        Protected WithEvents lblClosePL As Global.System.Web.UI.WebControls.Label
-
         <System.Diagnostics.DebuggerNonUserCode()>
         Private Function __BuildControlbtnClear() As Button
             Dim ctrl As New Button()

@@ -1,0 +1,12 @@
+namespace SpineCommon
+{
+    /// <summary>The limits of an uploaded document (General.ValidateUploadDocument): size in bytes, name length, allowed extensions (".pdf,.jpg").</summary>
+    public class DocOption
+    {
+        public enum Size { QuarterMb = 262144, _500KB = 512000 }
+
+        public Size DocSize { get; set; }
+        public int DocLength { get; set; }
+        public string DocExtensions { get; set; } = "";
+    }
+}

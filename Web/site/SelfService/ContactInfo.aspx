@@ -1,0 +1,19 @@
+<%@ Page Language="C#" MasterPageFile="~/MasterPg.master" AutoEventWireup="true" Inherits="ContactInfo" %>
+<%-- The employee's contact details; written plainly (the markup was missing): the controls the code-behind uses. --%>
+<asp:Content ID="Content2" ContentPlaceHolderID="BodyContentPlaceHolder" runat="server">
+    <h3>
+        <asp:Label ID="lblTopHeader" runat="server" CssClass="lblTopHeader" Text="Contact Info"></asp:Label>
+        <asp:Label ID="lblHeader" runat="server" CssClass="lblHeader"></asp:Label>
+    </h3>
+    <div class="backbutton padTop">
+        <asp:HyperLink ID="btnBack" runat="server" CssClass="backArrow">Back</asp:HyperLink>
+    </div>
+    <asp:Literal ID="Literal1" runat="server"></asp:Literal>
+    <asp:Label ID="lblErrMsg" runat="server" CssClass="errorMsg"></asp:Label>
+    <div class="leaveButton" style="text-align: center">
+        <asp:Button ID="btnContactInfoEdit" runat="server" CssClass="bgbutton" Text="Edit Contact Info" Visible="false" OnClick="btnContactInfoEdit_Click" />
+    </div>
+    <div class="errorDivBlock">
+        <asp:Label ID="lblMsg" runat="server"></asp:Label>
+    </div>
+</asp:Content>
