@@ -32,7 +32,7 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
 
         if (!string.IsNullOrEmpty(fPath) && !string.IsNullOrEmpty(fName) && !string.IsNullOrEmpty(cdInfo) && cdInfo == strEmpTCode)
         {
-            if (General.IsContain(fPath.ToLower()))
+            if (!General.IsContain(fPath.ToLower()))
             {
 
                 if (pageType == "payslip" && fName.Contains("_" + strEmpTCode + "_"))

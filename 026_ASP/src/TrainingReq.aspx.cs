@@ -16,7 +16,7 @@ using SpineCommon;
 /// Code-behind for the mobile training request page. The session must hold Provider, AppBaseUrl and
 /// the Emp* keys that the handlers read.
 /// </summary>
-public class Training_TrainingReq : System.Web.UI.Page, System.Web.SessionState.IRequiresSessionState
+public partial class Training_TrainingReq : System.Web.UI.Page, System.Web.SessionState.IRequiresSessionState
 {
     protected Label lblTopHeader;
     protected Label lblHeader;

@@ -309,7 +309,7 @@ public partial class ShortTime_ShortTimeOffApproveList : System.Web.UI.Page
                                 bool boAllowApproveReject = false;
                                 WorkFlowRules objWF = new WorkFlowRules(Convert.ToString(Session["Provider"]));
                                 int intMaxStage = objWF.GetMaxStage((Int16)(WorkFlowRules.Modules.ShortTimeOff), Convert.ToInt32(Conversion.Val(hdnRequestID.Value ?? "")));
-                                boAllowApproveReject = intMaxStage != 0 && objWF.ValidateApplicationApproverCheck(Convert.ToInt32(Conversion.Val(hdnApproverCode.Value)), (Int16)(WorkFlowRules.Modules.ShortTimeOff), intMaxStage);
+                                boAllowApproveReject = intMaxStage != 0 && objWF.ValidateApplicationApproverCheck(Convert.ToInt32(Conversion.Val(hdnEmpid.Value)), (Int16)(WorkFlowRules.Modules.ShortTimeOff), intMaxStage);
                                 if (!boAllowApproveReject)
                                 {
                                     lblErrMsg.Text = "Can not take action for Employee [#EmployeeName - #EmployeeCode] as Approver are not properly defined, Contact your administrator.".Replace("#EmployeeName", lblEmpName.Text).Replace("#EmployeeCode", lblEmp_Code.Text);

@@ -14,13 +14,11 @@ using System.Net.Mail;
 using System.IO;
 using System.ServiceModel;
 using System.Net;
-using Newtonsoft.Json;
 using System.Text;
 
 using SpineUtility;
 using SpineUtility.DAL;
 using SpineSetup.DAL;
-using SpineEmployee.DAL;
 using SpineRecruit.DAL;
 
 public partial class CandidateMaster : BasePage

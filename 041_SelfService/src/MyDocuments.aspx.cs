@@ -5,7 +5,6 @@ using System.Web;
 using System.Web.UI;
 using SpineWorkFlow;
 using SpineHREss;
-using SpineOption;
 using AjaxControlToolkit;
 using System.Web.UI.WebControls;
 using System.IO;

@@ -1,5 +1,4 @@
 using SpineRecruitment;
-using datalayer;
 using System;
 using System.Collections;
 using System.Linq;

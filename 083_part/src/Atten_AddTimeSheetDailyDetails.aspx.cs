@@ -1105,7 +1105,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
                 if (dtprojectname.Rows.Count > 0)
                 {
                     drpProjectList.DataSource = dtprojectname;
-                    drpProjectList.DataTextField = lblProjectGroup.Text;
+                    drpProjectList.DataTextField = "MasterName";
                     drpProjectList.DataValueField = "MasterId";
                     drpProjectList.DataBind();
                     drpProjectList.Items.Insert(0, new ListItem("Select" , ""));

@@ -7,8 +7,6 @@ CREATE TABLE ShortLeaveReq (TransNo int NOT NULL PRIMARY KEY, Emp_code int NOT N
 GO
 CREATE TABLE OTReq (ReqId int NOT NULL PRIMARY KEY, Emp_code int NOT NULL, dt datetime NOT NULL)
 GO
-CREATE TABLE TravelReq (TravelReqId int NOT NULL PRIMARY KEY, Emp_code int NOT NULL, TravelLocation nvarchar(50) NULL)
-GO
 -- Expense claims: vouchers, their lines' currencies, reasons, groups, travel types; WebDataFilter limits lists to a start date.
 CREATE TABLE TravelExpenseMast (
     VouchNo int NOT NULL PRIMARY KEY,
@@ -34,8 +32,6 @@ CREATE TABLE LeaveReasons (ReasonId int NOT NULL PRIMARY KEY, Remark nvarchar(50
 GO
 CREATE TABLE EmpGroup (GroupId int NOT NULL PRIMARY KEY, GroupName nvarchar(50) NOT NULL)
 GO
-CREATE TABLE TravelTypeMaster (traveltypeid int NOT NULL PRIMARY KEY, traveltype nvarchar(50) NOT NULL)
-GO
 CREATE TABLE WebDataFilter (Section nvarchar(50) NOT NULL, KeyName nvarchar(50) NOT NULL, FromDate datetime NULL)
 GO
 -- Ravi Kumar's (1001) applications, for his approver Anita Sharma (1002).
@@ -53,7 +49,7 @@ INSERT INTO ShortLeaveReq VALUES (1, 1001, CONVERT(date, GETDATE())), (2, 1001, 
 GO
 INSERT INTO OTReq VALUES (1, 1001, DATEADD(day, -1, CONVERT(date, GETDATE())))
 GO
-INSERT INTO TravelReq VALUES (1, 1001, 'Pune')
+INSERT INTO TravelReq (TravelReqId, Emp_code, TravelLocation) VALUES (1, 1001, 'Pune')
 GO
 -- Mobile marks of today, a week and two weeks ago in process; one more of a week ago already approved; one of today awaiting HR's Priya Nair (1003).
 INSERT INTO Attendence (SrNo, Emp_code, Dt) VALUES (1, 1001, CONVERT(date, GETDATE())), (2, 1001, DATEADD(day, -7, CONVERT(date, GETDATE()))),

@@ -72,6 +72,25 @@ namespace HRUserSetup
         public string COPlusNote { get; set; } = "";
         public int COPlusHalfDay { get; set; }
         public string strCOPlusAppType { get; set; } = "";
+        // Swipe requests (AddSwipeRequest.aspx): types shown (1), modes shown (1) or taken from the category (Y), punches needed (Y), note (HTML), shift choice (Y),
+        // attendance cycle for the monthly limits (Y), attachment (Y), days back allowed (0 any), daily and monthly limits (0 none), future times (N no), several a day (1).
+        public string ShowTypeSwipe { get; set; } = ""; public string ShowTypeOD { get; set; } = ""; public string ShowTypeRegularized { get; set; } = "";
+        public string ShowSwipeModeIn { get; set; } = ""; public string ShowSwipeModeOut { get; set; } = ""; public string ShowSwipeModeBoth { get; set; } = "";
+        public string ShowInOutModeforSwipecategory { get; set; } = ""; public string AllowSwipeReqPunches { get; set; } = ""; public string SwipeNote { get; set; } = "";
+        public string AllowShiftSelectForRegularization { get; set; } = ""; public string AttenCycleEmp { get; set; } = ""; public string AttenCycleSwipeCat { get; set; } = "";
+        public string AttachDocSwipe { get; set; } = ""; public string SwipeReqDays { get; set; } = ""; public int MaxDailySwipeReq { get; set; } public int MaxMonthlySwipeReq { get; set; }
+        public string FutureDateSwipeReqAllow { get; set; } = ""; public string AllowMultipleSwipeReqInDay { get; set; } = "";
+
+        public string ShowCurrConvTE { get; set; } = "";
+        public string ShowAttenDayTypeTE { get; set; } = "";
+        public string SetBackDateExpLimitforApr { get; set; } = "";
+
+        /// <summary>The travel-expense settings (WebUserSetup).</summary>
+        public void getTESettings() => Fill(Row("ShowCurrConvTE, ShowAttenDayTypeTE, SetBackDateExpLimitforApr"));
+
+        // Shift change requests (GetAttenSett): requests a month (0 any), shifts of the attendance group only (Y), past dates (Y), approver's remark mandatory (Y).
+        public string MaxNoOfShiftChangeReq { get; set; } = ""; public string ShiftFilterAsAttenGroupShift { get; set; } = "";
+        public string AllowPastShiftChangeReq { get; set; } = ""; public string AprRemarkMandShiftChangeReq { get; set; } = "";
 
         public PayslipUserSetUp() : this(Convert.ToString(HttpContext.Current?.Session?["Provider"])) { }
 
@@ -104,7 +123,13 @@ namespace HRUserSetup
             ClientLogo = Convert.ToString(r["ClientLogo"]);
             AllowUploadingFileUpToX = Convert.ToString(r["AllowUploadingFileUpToX"]);
             MailUrl = Convert.ToString(r["MailUrl"]);
+            UploadZipFile = Convert.ToString(Row("UploadZipFile")["UploadZipFile"]);
         }
+
+        /// <summary>Whether zip files may be uploaded as documents (Y).</summary>
+        public string UploadZipFile { get; set; } = "";
+        /// <summary>Form 16 Part B from the digitally signed copies (Y: the DigiSigned folder).</summary>
+        public string ShowDigiSignedForm16B { get; set; } = "";
 
         public void GetHideChangePasswordSetUp()
         {
@@ -124,18 +149,26 @@ namespace HRUserSetup
             AllowEmpFenceNew = Convert.ToString(r["AllowEmpFenceNew"]);
             NoConMarkInOut = Convert.ToString(r["NoConMarkInOut"]);
             ShowFenceFor = Convert.ToString(r["ShowFenceFor"]);
+            Fill(Row("*"));
         }
 
         /// <summary>The standard web settings: whether the employee chooses the tax regime (EmpTaxRegime Y).</summary>
         public void getWebStdSetting()
         {
             EmpTaxRegime = Convert.ToString(Row("EmpTaxRegime")?["EmpTaxRegime"]);
+            ShowDigiSignedForm16B = Convert.ToString(Row("ShowDigiSignedForm16B")?["ShowDigiSignedForm16B"]);
         }
 
         public void getOTSetting()
         {
             NomenclatureOT = Convert.ToString(Row("NomenclatureOT")?["NomenclatureOT"]);
+            Fill(Row("OTEmpRemarkMandatory, OTRemarkMandatory, OTtoCOPlusApproval, OTtoCOPastDays, AttachDocOT, NOHrAprOT, restictOTHrs, Qutr1inhrs, Qutr2inhrs, Qutr3inhrs, Qutr4inhrs"));
         }
+
+        // OT settings (getOTSetting): remarks mandatory (Y), OT to CO+ (1) and its past-day limit, attachment (Y), quarterly caps (restictOTHrs 1).
+        public string OTEmpRemarkMandatory { get; set; } = ""; public string OTRemarkMandatory { get; set; } = ""; public string OTtoCOPlusApproval { get; set; } = "";
+        public int OTtoCOPastDays { get; set; } public string AttachDocOT { get; set; } = ""; public string NOHrAprOT { get; set; } = ""; public string restictOTHrs { get; set; } = "";
+        public string Qutr1inhrs { get; set; } = ""; public string Qutr2inhrs { get; set; } = ""; public string Qutr3inhrs { get; set; } = ""; public string Qutr4inhrs { get; set; } = "";
 
         public void WebUserSetup()
         {
@@ -187,6 +220,37 @@ namespace HRUserSetup
         public void getAttendanceSetting()
         {
             Atten_BetweenWOPHtoAll = Convert.ToString(attendanceSetup?["Atten_BetweenWOPHtoAll"]);
+        }
+
+        public string DoNotAllowSameCity { get; set; } = "";
+        public string MakeTravelLocationOptional { get; set; } = "";
+        public string HideReportingDateTime { get; set; } = "";
+        public string ShowTourOnTravelRequest { get; set; } = "";
+        public string AllowPastXXDaysTravelRequest { get; set; } = "";
+
+        /// <summary>The travel desk settings (Y/N; the days back a journey may start).</summary>
+        public void getTravelDeskSettings()
+        {
+            var r = Row("DoNotAllowSameCity, MakeTravelLocationOptional, HideReportingDateTime, ShowTourOnTravelRequest, AllowPastXXDaysTravelRequest");
+            if (r == null) return;
+            DoNotAllowSameCity = Convert.ToString(r["DoNotAllowSameCity"]);
+            MakeTravelLocationOptional = Convert.ToString(r["MakeTravelLocationOptional"]);
+            HideReportingDateTime = Convert.ToString(r["HideReportingDateTime"]);
+            ShowTourOnTravelRequest = Convert.ToString(r["ShowTourOnTravelRequest"]);
+            AllowPastXXDaysTravelRequest = Convert.ToString(r["AllowPastXXDaysTravelRequest"]);
+        }
+
+        // Time sheet settings (TimeSheetSetup): Y/N switches, the captions of the project and of its five group accounts.
+        public string TimesheetAutoApprove { get; set; } = ""; public string TSGrpCaption { get; set; } = ""; public string TSShowEffectiveDate { get; set; } = "";
+        public string TSShowFrmTimeToTime { get; set; } = ""; public string ShowDetailView { get; set; } = ""; public string ValidTimeTS { get; set; } = "";
+        public string ShowActiveProject { get; set; } = ""; public string TSSysTimeForFilling { get; set; } = ""; public string DayTypeWorking { get; set; } = "";
+        public string TSMandatoryRemark { get; set; } = ""; public string TSGrpAcc1Caption { get; set; } = ""; public string TSGrpAcc2Caption { get; set; } = "";
+        public string TSGrpAcc3Caption { get; set; } = ""; public string TSGrpAcc4Caption { get; set; } = ""; public string TSGrpAcc5Caption { get; set; } = "";
+
+        public void GetTimeSheetSett()
+        {
+            var r = new DBCommon(provider).Table("SELECT * FROM TimeSheetSetup").Rows.Cast<DataRow>().FirstOrDefault();
+            if (r != null) Fill(r);
         }
     }
 }

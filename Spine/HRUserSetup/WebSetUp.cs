@@ -56,7 +56,14 @@ namespace HRUserSetup
             WebLoginTitle = Convert.ToString(r["WebLoginTitle"]);
             SMSForForgotPassword = Convert.ToString(r["SMSForForgotPassword"]);
             ShowMoodMeter = Convert.ToString(r["ShowMoodMeter"]);
+            r = Row("ShowAllPrimaryAppr, ShowAllSecondaryAppr");
+            ShowAllPrimaryAppr = Convert.ToString(r["ShowAllPrimaryAppr"]);
+            ShowAllSecondaryAppr = Convert.ToString(r["ShowAllSecondaryAppr"]);
         }
+
+        /// <summary>My Approvers: every stage's primary approver (Y, else the first stage's), and the secondary approvers too (Y).</summary>
+        public string ShowAllPrimaryAppr { get; set; } = "";
+        public string ShowAllSecondaryAppr { get; set; } = "";
 
         /// <summary>The process-mode lock (ProcessModeSetup): who is locked ("Y"), the period and the locked modules (1).</summary>
         public void GetProcessModeSetup()

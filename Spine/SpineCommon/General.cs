@@ -139,6 +139,23 @@ namespace SpineCommon
         public static bool SpecialChars(string value, SpecialChar kind) =>
             Regex.IsMatch(value ?? "", kind == SpecialChar.Address ? @"^[A-Za-z0-9 .,\-()/#&':]*$" : @"^[A-Za-z0-9 .,\-()/]*$");
 
+        /// <summary>The upload types of OT documents.</summary>
+        public static string DocExtensions3 => ".pdf,.jpg,.jpeg,.png";
+
+        public static DateTime getDateTimeNow() => DateTime.Now;
+
+        /// <summary>The sum of two hour values written h.mm (hours, then minutes as hundredths).</summary>
+        public static double AddOTHrs(double a, double b)
+        {
+            int m = Minutes(a) + Minutes(b);
+            return m / 60 + m % 60 / 100.0;
+        }
+
+        static int Minutes(double hm) => (int)hm * 60 + (int)Math.Round((hm - (int)hm) * 100);
+
+        /// <summary>SpecialChars of a text field (SpclChkAllField).</summary>
+        public static bool SpecialChars(string value) => SpecialChars(value, SpecialChar.SpclChkAllField);
+
         /// <summary>The upload types of documents.</summary>
         public static string DocExtensions1 => ".pdf,.jpg,.jpeg,.png,.doc,.docx";
 
@@ -296,5 +313,40 @@ namespace SpineCommon
 
         /// <summary>False when the text holds one of the characters > &lt; % /.</summary>
         public static bool IsSpecialCharsAllow(string value) => (value ?? "").IndexOfAny(new[] { '>', '<', '%', '/' }) < 0;
+
+        public static bool ValidateDate(string date) => DateTime.TryParse(date, out _);
+
+        /// <summary>Whether an attachment of the extension (".pdf") may be uploaded (DocExtensions1).</summary>
+        public static bool ValidateUploadFileType(string ext) => DocExtensions1.Split(',').Contains((ext ?? "").ToLower());
+
+        public static void DeleteFile(string path) => File.Delete(path);
+
+        /// <summary>True when a requested path names a parent folder or a configuration file: such a download is refused.</summary>
+        public static bool IsContain(string path) => (path ?? "").Contains("..") || (path ?? "").ToLower().Contains(".config");
+
+        /// <summary>The user-data folder of a kind of document ("payslip", "TaxProjection", "Form16", "CTC"): "/Payslip", ...</summary>
+        public static string getSubDirectoryPath(string kind) => "/" + char.ToUpper(kind[0]) + kind.Substring(1);
+
+        public static void CreateDirectory(string path) => Directory.CreateDirectory(path);
+
+        /// <summary>The caption of the employee's head of department (approver).</summary>
+        public static string HODCaption => "HOD";
+
+        public static bool ValidateUploadDocument(AjaxControlToolkit.AsyncFileUpload upload, string fileName, DocOption option, ref string errMsg)
+        {
+            if (!upload.HasFile) errMsg = "Please select document to upload";
+            else if (fileName.Length > option.DocLength) errMsg = "File name should not be more than " + option.DocLength + " characters.";
+            else if (!option.DocExtensions.Split(',').Contains(Path.GetExtension(fileName).ToLower())) errMsg = "Only " + option.DocExtensions + " files are allowed.";
+            else if (upload.PostedFile.ContentLength > (int)option.DocSize) errMsg = "File size should not be more than " + (int)option.DocSize / 1024 + " KB.";
+            else return true;
+            return false;
+        }
+
+        public static bool SaveFile(AjaxControlToolkit.AsyncFileUpload upload, string path)
+        {
+            if (!upload.HasFile) return false;
+            upload.SaveAs(path);
+            return File.Exists(path);
+        }
     }
 }

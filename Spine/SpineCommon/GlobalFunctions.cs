@@ -22,9 +22,14 @@ namespace SpineCommon
             switch (style)
             {
                 case 6: return date.ToString("dd-MMM-yy");
+                case 108: return date.ToString("HH:mm:ss");
+                case 106: return date.ToString("hh:mm tt", System.Globalization.CultureInfo.InvariantCulture);
                 default: return date.ToString("dd/MM/yyyy");
             }
         }
+
+        /// <summary>The time of a value given as text in the program's styles (106: hh:mm AM/PM); "" for none.</summary>
+        public static string FormatTime(string date, int style) => FormatDate(date, style);
 
         /// <summary>A date given as text (e.g. a bound grid cell) in the program's styles; "" for none (an empty cell).</summary>
         public static string FormatDate(string date, int style) => string.IsNullOrWhiteSpace(date) ? "" : FormatDate(Convert.ToDateTime(date), style);
@@ -129,5 +134,10 @@ namespace SpineCommon
 
         /// <summary>The separators of a list of employee codes.</summary>
         public static string[] getSplitChar() => new[] { ",", ";" };
+
+        public enum DeFormat { DD_Mmm2_YYYY }
+
+        /// <summary>A date given as text as dd-MMM-yyyy.</summary>
+        public static string FormatDate(string date, DeFormat style) => Convert.ToDateTime(date).ToString("dd-MMM-yyyy");
     }
 }

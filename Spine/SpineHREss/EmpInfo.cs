@@ -22,9 +22,13 @@ namespace SpineHREss
         /// <summary>Weekly offs: weekday (1 Sunday .. 7) then week of the month, e.g. "11,12,13,14,15" every Sunday.</summary>
         public string wklyoff { get; set; } = "";
         public string Grade { get; set; } = "";
+        public string Branch { get; set; } = "";
         /// <summary>Joining and resignation dates (MinValue when none).</summary>
         public DateTime DoJoin { get; set; }
         public DateTime ResignDate { get; set; }
+        public string PanNo { get; set; } = "";
+        /// <summary>1 when the employee's shift is assigned automatically (he names it on a regularization).</summary>
+        public string EmpAssignAutoShift { get; set; } = "";
 
         public EmpInfo(string provider)
         {
@@ -73,8 +77,11 @@ namespace SpineHREss
             Dept = Convert.ToString(r["dept"]);
             wklyoff = Convert.ToString(r["wklyoff"]);
             Grade = Convert.ToString(r["gr_code"]);
+            Branch = Convert.ToString(r["br_code"]);
             DoJoin = r["dojoin"] is DateTime j ? j : DateTime.MinValue;
             ResignDate = r["resigndate"] is DateTime l ? l : DateTime.MinValue;
+            PanNo = Convert.ToString(r["pan_no"]);
+            EmpAssignAutoShift = Convert.ToString(r["EmpAssignAutoShift"]);
         }
 
         /// <summary>A section of the profile (ProfileFieldMast.ModelName) as a table of "caption : value" rows of the employee's filled fields; "" when none is filled.</summary>

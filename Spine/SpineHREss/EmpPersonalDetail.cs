@@ -68,6 +68,41 @@ namespace SpineHREss
         /// <summary>The employee's PF nominees; the page adds the employee parameter.</summary>
         public void CallFill_PFNominee(ref SqlDataSource ds) => Bind(ref ds, "SELECT NomName, Relation, PFPerc, NomType, NomSubType FROM PFNominee WHERE emp_code = ?");
 
+        /// <summary>The employee's document checklist (MileStoneMast) with what he uploaded (EmpMileStone); the page reads the columns by position.</summary>
+        public void CallFill_EmpMileStone(ref SqlDataSource ds, int empCode)
+        {
+            ds.SelectParameters.Clear();
+            Bind(ref ds, "SELECT m.MM_NAME, ISNULL(d.ME_DOCNAME, '') AS ME_DOCNAME, ISNULL(d.ME_COMPLETED, 'N') AS ME_COMPLETED, m.MM_DOCFLAG, m.MM_ID, ISNULL(d.ApproverRemark, '') AS ApproverRemark, m.ForOnboardMand "
+                + "FROM MileStoneMast m LEFT JOIN EmpMileStone d ON d.MM_ID = m.MM_ID AND d.emp_code = ? ORDER BY m.MM_ID", empCode);
+        }
+
+        /// <summary>The letters HR generated for the employee (LetterSourceType 2: DocxBuilder).</summary>
+        public void CallFill_EmployLetter(ref SqlDataSource ds, int empCode)
+        {
+            ds.SelectParameters.Clear();
+            Bind(ref ds, "SELECT FileName, emp_code, Category, GeneratedDT, Remark, LetterSourceType FROM EmpLetters WHERE emp_code = ? ORDER BY GeneratedDT DESC", empCode);
+        }
+
+        /// <summary>Records the employee's document of a checklist item ("" removes it); not yet authorised.</summary>
+        public bool UpdateEmpOtherDetails(string fileName, int mmId, int empCode)
+        {
+            var db = new SpineDBCommon.Interface.DBCommon(provider);
+            if (db.Exec("UPDATE EmpMileStone SET ME_DOCNAME = @p0, ME_COMPLETED = 'N' WHERE MM_ID = @p1 AND emp_code = @p2", fileName, mmId, empCode) > 0) return true;
+            return db.Exec("INSERT INTO EmpMileStone (emp_code, MM_ID, ME_DOCNAME, ME_COMPLETED) VALUES (@p0, @p1, @p2, 'N')", empCode, mmId, fileName) == 1;
+        }
+
+        /// <summary>Tells HR (the admin address) that a new employee uploaded a document.</summary>
+        public void SendEmailForMyDocUpload(int empCode, string docName)
+        {
+            var setup = new HRUserSetup.PayslipUserSetUp(provider);
+            setup.WebUserSetup();
+            object name = new SpineDBCommon.Interface.DBCommon(provider).Scalar("SELECT emp_name FROM empinfo WHERE emp_code = @p0", empCode);
+            GlobalFunctions.SendEMail(setup.AdminEmailAdd, setup.AdminEmailAdd, "Document uploaded", name + " has uploaded the document " + docName + ".", false);
+        }
+
+        /// <summary>The employee's insurance policies (EmpPolicy).</summary>
+        public DataTable CallFill_Policy(int empCode) => new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT PolicyName, PolicyNo, PlanName, PlanNo, PolicyTypeName, CoName, ForParents, Amount, PremiumAmt, StDate, LastDate, PremiumMonths FROM EmpPolicy WHERE emp_code = @p0 ORDER BY StDate", empCode);
+
         // Sets a data source's select on the provider's database; values become its parameters after any the page added.
         void Bind(ref SqlDataSource ds, string sql, params object[] values)
         {

@@ -46,6 +46,19 @@ namespace SpineHREss
                 + (asApprover ? "(w.AvlbApproverList LIKE @p0 OR @p1 = 1)" : "w.emp_code = @p2") + " GROUP BY m.WorkModule_Name", "%," + empCode + ",%", isHR ? 1 : 0, empCode).DataSet;
         }
 
+        /// <summary>The company's policy documents of a type ("C" corporate guidelines) with whether the employee accepted them (IsDocAccepted, Acceptancedate).</summary>
+        public DataSet CompanyPolicyDocs(string docType, string filter, int empCode)
+        {
+            return Db.Table("SELECT d.DocId, d.DocTitle, d.DocUrl, d.DocDesc, d.IsVisible, d.IsEmpAccRequire, a.AcceptanceDate AS Acceptancedate, CASE WHEN a.DocId IS NULL THEN 0 ELSE 1 END AS IsDocAccepted "
+                + "FROM PolicyDocs d LEFT JOIN PolicyDocAcceptance a ON a.DocId = d.DocId AND a.emp_code = @p1 WHERE d.DocType = @p0 ORDER BY d.DocId", docType, empCode).DataSet;
+        }
+
+        /// <summary>Records that the signed-in employee accepted the document.</summary>
+        public bool savePolicyDocAcceptance(int docId)
+        {
+            return Db.Exec("INSERT INTO PolicyDocAcceptance (DocId, emp_code, AcceptanceDate) VALUES (@p0, @p1, @p2)", docId, General.GetCurrentEmp(), DateTime.Now) == 1;
+        }
+
         /// <summary>Records the employee's mood (EmpMoodMeter).</summary>
         public bool SaveEmployeeMood()
         {

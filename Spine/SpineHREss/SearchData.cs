@@ -17,5 +17,38 @@ namespace SpineHREss
             ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
             rows = ((System.Data.DataView)ds.Select(System.Web.UI.DataSourceSelectArguments.Empty)).Count;
         }
+
+        /// <summary>The employee's tours (Tour Code, From Date, To Date, TourId): open ones for a new request, all for "MobCall" (viewing one); rows gets their count.</summary>
+        public static void ShowTourMode(ref int rows, ref SqlDataSource ds, int empCode, string provider, bool a5, string callFrom)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT TourCode AS [Tour Code], FromDt AS [From Date], ToDt AS [To Date], TourId FROM TourMaster WHERE emp_code = @p0 AND (@p1 = 1 OR IsCompleted = 0) ORDER BY FromDt";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
+            ds.SelectParameters.Add("p1", TypeCode.Int32, callFrom == "MobCall" ? "1" : "0");
+            rows = ((System.Data.DataView)ds.Select(System.Web.UI.DataSourceSelectArguments.Empty)).Count;
+        }
+        /// <summary>The training topics (TopicName, TopicId).</summary>
+        public static void TrainingTopicsList(ref int rows, ref SqlDataSource ds, string provider)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT TopicName, TopicId FROM TrainingTopic ORDER BY TopicName";
+        }
+
+        /// <summary>The trainings (TrainingName, tr_id) of a status and topic; for a request ("TrainingReq"), without those the employee has a request in process or approved for.</summary>
+        public static void TrainingMastList(ref int rows, ref SqlDataSource ds, string provider, string status, string topicId, bool a6, bool a7, string callFrom, int empCode)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT m.TR_NAME AS TrainingName, m.TR_ID AS tr_id FROM TrainingMast m WHERE m.Status = @p0 AND m.TopicId = @p1 AND (@p2 = 0 OR NOT EXISTS "
+                + "(SELECT 1 FROM TrainingRequest r WHERE r.TR_ID = m.TR_ID AND r.Emp_code = @p3 AND r.AppStatus IN ('I', 'A'))) ORDER BY m.TR_NAME";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, status);
+            ds.SelectParameters.Add("p1", TypeCode.Int32, topicId);
+            ds.SelectParameters.Add("p2", TypeCode.Int32, callFrom == "TrainingReq" ? "1" : "0");
+            ds.SelectParameters.Add("p3", TypeCode.Int32, empCode.ToString());
+        }
     }
 }

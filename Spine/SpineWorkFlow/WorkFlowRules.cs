@@ -20,7 +20,7 @@ namespace SpineWorkFlow
         public enum Modules
         {
             Leave = 1, Training = 2, OD = 3, COPlus = 4, Swipe = 5, Expense = 6, TravelRequest = 7,
-            ShortTimeOff = 8, mdlShiftChange = 9, OTApproval = 10, MIOReq = 11
+            ShortTimeOff = 8, mdlShiftChange = 9, OTApproval = 10, MIOReq = 11, SwipeRequest = Swipe, cOtApprov = OTApproval, TimeSheet = 12
         }
 
         /// <summary>The approver's rows: pending ones where he is among the available approvers, acted ones that he (or his stand-in) acted on.</summary>
@@ -75,6 +75,22 @@ namespace SpineWorkFlow
         /// <summary>Whether the employee has an approver at some stage of the module's rule.</summary>
         public bool ValidateWorkflow(int module, int empCode) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule r "
             + "INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p1 WHERE r.WorkModule_ID = @p0", module, empCode)) > 0;
+
+        /// <summary>Whether approver is the employee's approver at the module's last stage maxStage.</summary>
+        public bool ValidateFinalApplication(int empCode, int module, int maxStage, int approver) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule r "
+            + "INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p0 WHERE r.WorkModule_ID = @p1 AND r.w_Stage = @p2 AND we.Apr_Emp_Code = @p3", empCode, module, maxStage, approver)) > 0;
+
+        public bool ValidateWorkflow(Modules module, int empCode) => ValidateWorkflow((int)module, empCode);
+
+        public bool ValidateWorkflowRule(Modules module) => ValidateWorkflowRule((int)module);
+
+        /// <summary>Binds the workflow modules (WorkModule_Name, WorkModule_ID) to the data source.</summary>
+        public static void WorkModule_Mast(ref int mCol, ref SqlDataSource ds, string provider)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT WorkModule_Name, WorkModule_ID FROM WorkFlow_Module ORDER BY WorkModule_Name";
+        }
 
         /// <summary>Whether the module has an approval rule.</summary>
         public bool ValidateWorkflowRule(int module) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule WHERE WorkModule_ID = @p0", module)) > 0;

@@ -4,6 +4,8 @@ namespace AjaxControlToolkit
 {
     public class CalendarExtender : ExtenderControlBase
     {
+        public string Format { get; set; }
+        public string PopupButtonID { get; set; }
         protected override string ClientCall() => null;
     }
 }

@@ -92,7 +92,7 @@ Public Class EmpLeaveAppTests
         Try
             Dim d = FreeDay()
             Assert.EndsWith("/EmpReqHome.aspx", Save(Form("O"), d, d, "1", "", more:=New Dictionary(Of String, String) From {{"drpLeaveReason", "3601"}}).Url.AbsolutePath)
-            Assert.Equal("O|3", Value("SELECT a.LeaveType || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo WHERE a.TransNo = " & LastTransNo()))
+            Assert.Equal("O|3", Value("SELECT a.LeaveType || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = " & LastTransNo()))
 
             Dim coPlus = Form("O", odType:="CO+")
             Assert.Equal("CO+", coPlus.Text(P & "lblHeader"))
@@ -100,7 +100,7 @@ Public Class EmpLeaveAppTests
             Assert.Equal("* CO+ can be applied only for a weekly off or holiday.", Save(coPlus, d, d, "1", "CO+", "COE", category).Text(P & "lblErrMsg"))
             Dim sunday = FreeDay(sunday:=True)
             Assert.EndsWith("/EmpReqHome.aspx", Save(Form("O", odType:="CO+"), sunday, sunday, "1", "CO+", "COE", category).Url.AbsolutePath)
-            Assert.Equal("CO+|1.0|4", Value("SELECT a.AppType || '|' || a.COPlus || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo WHERE a.TransNo = " & LastTransNo()))
+            Assert.Equal("CO+|1.0|4", Value("SELECT a.AppType || '|' || a.COPlus || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = " & LastTransNo()))
         Finally
             Restore(last)
         End Try

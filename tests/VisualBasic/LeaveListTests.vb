@@ -120,7 +120,7 @@ Public Class LeaveListTests
             b = Save(b, Day(-70), Day(-70))
             Assert.Equal("/Leave/LeaveCancelList.aspx", b.Url.AbsolutePath)
             Assert.Equal("I", CStr(site.Scalar("HRDB", "SELECT AppStatus FROM LeaveApp WHERE RefTransNo = 7705")))
-            Assert.Equal(",1002,", CStr(site.Scalar("HRDB", "SELECT w.AvlbApproverList FROM WorkFlow_Log w INNER JOIN LeaveApp a ON a.TransNo = w.App_ID WHERE a.RefTransNo = 7705 AND w.Action_ID = 0")))
+            Assert.Equal(",1002,", CStr(site.Scalar("HRDB", "SELECT w.AvlbApproverList FROM WorkFlow_Log w INNER JOIN LeaveApp a ON a.TransNo = w.App_ID AND w.WorkModule_ID = 1 WHERE a.RefTransNo = 7705 AND w.Action_ID = 0")))
             b = Follow("leavecancel", "navRecent")
             Dim id = Ids(b).Single()
             Assert.Equal("App Status:  In Process", Row(b, id, "lblAppState"))
@@ -140,7 +140,7 @@ Public Class LeaveListTests
             Dim b = Save(SelectLeave(Follow("leavecancel", "navApply"), "7708"), Day(10), Day(10), New Dictionary(Of String, String) From {{N & "lblDays", "1"}})
             Assert.Equal("/Leave/LeaveCancelList.aspx", b.Url.AbsolutePath)
             Assert.Equal("A|[Cancellation Auto Approve]|1.0", CStr(site.Scalar("HRDB", "SELECT AppStatus || '|' || AdminFeedback || '|' || App_Days FROM LeaveApp WHERE RefTransNo = 7708")))
-            Assert.Equal(2L, CLng(site.Scalar("HRDB", "SELECT w.Action_ID FROM WorkFlow_Log w INNER JOIN LeaveApp a ON a.TransNo = w.App_ID WHERE a.RefTransNo = 7708")))
+            Assert.Equal(2L, CLng(site.Scalar("HRDB", "SELECT w.Action_ID FROM WorkFlow_Log w INNER JOIN LeaveApp a ON a.TransNo = w.App_ID AND w.WorkModule_ID = 1 WHERE a.RefTransNo = 7708")))
         Finally
             Sql("UPDATE WebUserSetup SET LeaveCancelAutoApprove = 'N'")
             DeleteCancellationsOf(7708)

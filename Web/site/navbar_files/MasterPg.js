@@ -56,3 +56,46 @@ function GetVirtualLeave() {
     $.ajax({ type: 'POST', url: location.pathname + '/GetVirtualLeave', contentType: 'application/json; charset=utf-8', data: JSON.stringify(arg),
         success: function (r) { LeaveField('lblVirtualPLBal').innerText = r.d; } });
 }
+// OT pages: hour values are h.mm (minutes as hundredths).
+function validateData() { return true; }
+function checknum(t) { if (isNaN(Number(t.value))) { alert('Please enter a number.'); t.value = ''; } }
+function CalculateTotalOT(total, inOT, outOT) {
+    var m = function (t) { var v = Number(t.value) || 0; return Math.floor(v) * 60 + Math.round((v % 1) * 100); }, s = m(inOT) + m(outOT);
+    total.value = (Math.floor(s / 60) + (s % 60) / 100).toFixed(2);
+}
+// Time sheet pages: a week must be chosen (AddTimeSheet); the hours between the from and to times as h:mm and as a number, or the typed h:mm as a number;
+// an entry needs a week, a date, a project and hours (AddTimeSheetDailyDetails).
+function validateData() {
+    if (LeaveField('drpTimeSheet').value != '') return true;
+    alert('Please select time sheet.');
+    return false;
+}
+function setWorkHrs(mins) {
+    LeaveField('txtWorkHours').value = Math.floor(mins / 60) + ':' + ('0' + mins % 60).slice(-2);
+    LeaveField('txtNumericWorkHours').value = (mins / 60).toFixed(2);
+}
+function getTimeDifference() {
+    var day = LeaveField('txtActualDate').value, f = Date.parse(day + ' ' + LeaveField('txtFromTime').value), t = Date.parse(day + ' ' + LeaveField('txtToTime').value);
+    if (!isNaN(f) && !isNaN(t) && t > f) setWorkHrs(Math.round((t - f) / 60000));
+}
+function getNumericHrs() {
+    var p = LeaveField('txtWorkHours').value.split(':');
+    setWorkHrs((Number(p[0]) || 0) * 60 + (Number(p[1]) || 0));
+    return true;
+}
+function validateDetailEntry() {
+    var msg = LeaveField('drpTimeSheet').value == '' ? 'Please select time sheet.' : LeaveField('txtActualDate').value == '' ? 'Please enter actual date.'
+        : LeaveField('drpProjectList').value == '' ? 'Please select project.' : !(Number(LeaveField('txtNumericWorkHours').value) > 0) ? 'Please enter work hours.' : '';
+    if (msg != '') alert(msg);
+    return msg == '';
+}
+// ShiftChangeRequest's remark: at most 255 characters.
+function keyPressChk(id) {
+    var t = document.getElementById(id);
+    if (t.value.length > 255) t.value = t.value.substring(0, 255);
+}
+// ShortTimeOffEntry's minutes: digits only.
+function onlyNumber(id) {
+    var k = window.event ? window.event.keyCode : 0;
+    return k >= 48 && k <= 57;
+}

@@ -1,0 +1,67 @@
+// The page's control fields (the designer file was not shipped): the controls the generated class ASP.atten_addswiperequest_aspx builds.
+using System.Web.UI.HtmlControls;
+using System.Web.UI.WebControls;
+
+public partial class AddSwipeRequest
+{
+    protected Label lblTopHeader;
+    protected Label lblHeader;
+    protected HyperLink btnBack;
+    protected HtmlGenericControl spNote;
+    protected HtmlIframe lvnote;
+    protected Label lblSwipeTypeDisp;
+    protected DropDownList drpSwipeType;
+    protected Label lblSwipeCategoryDisp;
+    protected DropDownList drpSwipeCategory;
+    protected Label Label1;
+    protected TextBox txtFromDate;
+    protected Label Label3;
+    protected DropDownList dpInout;
+    protected Label lblSelectAutoShift;
+    protected DropDownList drpAutoShifts;
+    protected HtmlGenericControl divSelectShift;
+    protected Label Label5;
+    protected TextBox txtInTime;
+    protected Label Label4;
+    protected TextBox txtOuttime;
+    protected Label Label6;
+    protected TextBox txtReason;
+    protected Label lblAttachDoc;
+    protected FileUpload FileUpload1;
+    protected HtmlGenericControl divAttach;
+    protected Label lblErrMsg;
+    protected Label lblMsg;
+    protected Label lblShiftDetails;
+    protected Button btnSave;
+    protected Button btnCancel;
+    protected Label lShiftCodeDisp;
+    protected Label lInTimeDisp;
+    protected Label lOutTimeDisp;
+    protected HtmlGenericControl divShiftDetails;
+    protected Label lblSwipeHeading;
+    protected ListView ListView1;
+    protected SqlDataSource SqlDataSource1;
+    protected SqlDataSource SqlDataSource2;
+    protected HiddenField hdnTransNo;
+    protected HiddenField hdnIsEditable;
+    protected HiddenField hdnEmpCode;
+    protected HiddenField hdnSwipeCalledFrom;
+    protected HiddenField hdnAddMode;
+    protected HiddenField hdnEmpEmail;
+    protected HiddenField hdnEmpTCode;
+    protected HiddenField hdnEmpName;
+    protected HiddenField hdnEmpMobile;
+    protected HiddenField hdnApp_date;
+    protected HiddenField hdnMaxReqAllow;
+    protected HiddenField hdnShowSwipeModeIn;
+    protected HiddenField hdnShowSwipeModeOut;
+    protected HiddenField hdnShowSwipeModeBoth;
+    protected HiddenField hdnShowInOutModeforSwipecategory;
+    protected HiddenField hdnAttenCycleEmp;
+    protected HiddenField hdnAttenCycleSwipeCat;
+    protected HiddenField hdnAllowShiftSelectForRegularization;
+    protected HiddenField hdnAutoShiftKey;
+    protected HiddenField hdnUploadedFile;
+    protected HiddenField IsNightShift;
+    protected HiddenField hdnIsAllowSwipe;
+}

@@ -1,0 +1,105 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text;
+using Site;
+using Xunit;
+
+[Collection("site")]
+public class ExpenseTests
+{
+    readonly SiteFixture site;
+    public ExpenseTests(SiteFixture site) { this.site = site; }
+
+    const string P = "ctl00_BodyContentPlaceHolder_";
+    const string N = "ctl00$BodyContentPlaceHolder$";
+
+    static string Enc(string s) => Convert.ToBase64String(Encoding.UTF8.GetBytes(s)).TrimEnd('=').Replace('+', '-').Replace('/', '_');
+
+    Browser As(string who, int emp)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=" + who + "&set=EmpCode:" + emp);
+        return b;
+    }
+
+    [Fact]
+    public void EmployeeListsHisVouchersByStatusAndOpensOne()
+    {
+        var b = As("employee", 1004).Get("Expense/ExpenseEmpList.aspx?rp=" + Enc("In Process"));
+        Assert.Equal("Recent Applications", b.Text(P + "lblHeader"));
+        Assert.Contains("Vendor visit, Pune", b.Html);
+        Assert.DoesNotContain("Stock audit meals", b.Html);
+        b.Post(eventTarget: N + "ListView1$ctl01$lnkViewDetail");
+        Assert.Equal("Voucher No. : 9001", b.Text(P + "lblVouchNoD"));
+        Assert.Contains("Airport taxi", b.Html);
+        Assert.Equal("Domestic", b.Text(P + "lblTravelType"));
+        Assert.Equal("Pune", b.Text(P + "lblCity"));
+        Assert.Contains("Stock audit meals", As("employee", 1004).Get("Expense/ExpenseEmpList.aspx?rp=" + Enc("Approved")).Html);
+    }
+
+    [Fact]
+    public void ReimbursementDetailsShowHeadsOfThePeriodThenUsesAndVouchers()
+    {
+        var b = As("employee", 1001).Get("SelfService/ReimDetails.aspx");
+        b.Post(button: N + "btnRefresh");
+        Assert.Contains("Medical", b.Text(P + "GridView1"));
+        Assert.Contains("Available For Claim", b.Html);
+        b.Post(eventTarget: N + "GridView1", eventArgument: "Select$1");
+        Assert.Contains("June , 2024", b.Text(P + "GridView2"));
+        Assert.Contains("Pharmacy bills", b.Text(P + "GridView3"));
+    }
+
+    // Expense/ExpenseApproveList.aspx: Meera Iyer (1005) decides Suresh Rao's vouchers (73_expense.sql).
+    Browser Approvals() => As("manager", 1005).Get("Expense/ExpenseApproveList.aspx?rp=" + Enc("Recent Applications"));
+
+    static string Item(Browser b, string vouchNo) => b.Document.QuerySelectorAll("[name$=hdnVouchNo]").First(h => h.GetAttribute("value") == vouchNo).GetAttribute("name").Replace("$hdnVouchNo", "");
+
+    Browser Open(string vouchNo) { var b = Approvals(); return b.Post(eventTarget: Item(b, vouchNo) + "$lnk"); }
+
+    static string Line(Browser b, int i) => b.Document.QuerySelectorAll("[name$=txtApproveAmt]")[i].GetAttribute("name");
+
+    Browser Save(Browser b, string status, string remark, params (string, string)[] fields)
+    {
+        var f = fields.ToDictionary(x => x.Item1, x => x.Item2);
+        f[N + "drpAppStatus"] = status;
+        f[N + "txtRemark"] = remark;
+        return b.Post(f, button: N + "btnSave");
+    }
+
+    string Db(string sql) => Convert.ToString(site.Scalar("HRDB", sql));
+
+    [Fact]
+    public void ApproverApprovesAVoucherWithAdjustedAmounts()
+    {
+        var b = Open("6903");
+        Assert.Equal(("Voucher No. : 6903", "Mumbai", "Domestic"), (b.Text(P + "lblVouchNoD"), b.Text(P + "lblCity"), b.Text(P + "lblTravelType")));
+        Assert.Contains("Hotel night", b.Html);
+        Save(b, "A", "Hotel capped", (Line(b, 1), "2500"));
+        Assert.Equal("", b.Text(P + "lblErrMsg"));
+        Assert.DoesNotContain("Client workshop", b.Html);
+        Assert.Equal("800 0 2500 500", Db("SELECT group_concat(ApproveAmt || ' ' || DisApproveAmt, ' ') FROM (SELECT ApproveAmt, DisApproveAmt FROM TravelExpenseTrans WHERE VouchNo = 6903 ORDER BY SerialNo)"));
+        Assert.Equal("3300 500 Hotel capped", Db("SELECT TotApproveAmt || ' ' || TotDissallowAmt || ' ' || ApproverRemark FROM TravelExpenseMast WHERE VouchNo = 6903"));
+        Assert.Equal("2 1005", Db("SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 6 AND App_ID = 6903"));
+    }
+
+    [Fact]
+    public void ApproverRejectsSelectedVouchersOnlyWithARemark()
+    {
+        var b = Approvals();
+        Assert.Equal("* Approver remark can not be blank in case of Reject.", Save(b, "R", "", (Item(b, "6904") + "$chkItem", "on")).Text(P + "lblErrMsg"));
+        b = Approvals();
+        Save(b, "R", "Not a travel expense", (Item(b, "6904") + "$chkItem", "on"));
+        Assert.Equal("0 300 3", Db("SELECT t.ApproveAmt || ' ' || t.DisApproveAmt || ' ' || w.Action_ID FROM TravelExpenseTrans t INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = 6 AND w.App_ID = t.VouchNo WHERE t.VouchNo = 6904"));
+        Assert.Contains("Not a travel expense", As("manager", 1005).Get("Expense/ExpenseApproveList.aspx?rp=" + Enc("Rejected Applications")).Html);
+    }
+
+    [Fact]
+    public void ApprovedAmountsMustNotExceedTheClaimOrAllBeZero()
+    {
+        var b = Open("9001");
+        Assert.Equal("* For Expense Taxi Approved amount can not be greater than claimed amount.", Save(b, "A", "", (Line(b, 0), "1500")).Text(P + "lblErrMsg"));
+        Assert.Equal("Approve Amount can not be Zero", Save(b, "A", "", (Line(b, 0), "0"), (Line(b, 1), "0")).Text(P + "lblErrMsg"));
+        Assert.Equal("0", Db("SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 6 AND App_ID = 9001"));
+    }
+}

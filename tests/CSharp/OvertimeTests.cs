@@ -1,0 +1,79 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using Site;
+using Xunit;
+
+// Overtime: Suresh Rao (1004) applies (Atten/OT/OTApply.aspx), Meera Iyer (1005) approves (Atten/OT/OTApproveList.aspx); his days are in Database/HRDB/93_ot.sql.
+[Collection("site")]
+public class OvertimeTests
+{
+    readonly SiteFixture site;
+    public OvertimeTests(SiteFixture site) { this.site = site; }
+    const string P = "ctl00_BodyContentPlaceHolder_", F = "ctl00$BodyContentPlaceHolder$";
+
+    static string Enc(string v) => Convert.ToBase64String(System.Text.Encoding.UTF8.GetBytes(v)).TrimEnd('=').Replace('+', '-').Replace('/', '_');
+    static string Day(int offset) => DateTime.Today.AddDays(offset).ToString("yyyy-MM-dd");
+
+    Browser Open(string who, string page)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=" + who);
+        return b.Get("Atten/OT/" + page);
+    }
+
+    // The apply page after choosing the day.
+    Browser ApplyFor(int offset)
+    {
+        var b = Open("employee&set=EmpCode:1004", "OTApply.aspx");
+        return b.Post(new Dictionary<string, string> { [F + "txtForDate"] = Day(offset) }, eventTarget: F + "txtForDate");
+    }
+
+    [Fact]
+    public void EmployeeAppliesForTheDaysOvertime()
+    {
+        var b = ApplyFor(-2);
+        Assert.Equal(("2.30", "0.30", "2.00"), (b.Text(P + "lblOTHrs"), b.Document.GetElementById(P + "txtInOtHours").GetAttribute("value"), b.Document.GetElementById(P + "txtOutOTHours").GetAttribute("value")));
+        b = b.Post(new Dictionary<string, string> { [F + "txtRemark"] = "Stock audit", [F + "drpOTCategory"] = "9302" }, button: F + "btnSave");
+        Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("ot"), b.Url.PathAndQuery);
+        var id = site.Scalar("HRDB", "SELECT MAX(ReqId) FROM OTReq WHERE Emp_code = 1004");
+        Assert.Equal("I 2.3 9302 Stock audit GEN", site.Scalar("HRDB", "SELECT AppStatus || ' ' || OTHrsByEMP || ' ' || OTCategoryId || ' ' || Remark || ' ' || ShiftCode FROM OTReq WHERE ReqId = $id", ("$id", id)));
+        Assert.Equal("0 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = $id", ("$id", id)));
+    }
+
+    [Fact]
+    public void ApplyRefusesDaysWithoutOvertimeOrAlreadyRequestedOrNeedingShiftApproval()
+    {
+        Assert.Equal("* Request already exists for selected date.", ApplyFor(-4).Text(P + "lblErrMsg"));
+        Assert.Equal("* Attendance details not found for selected date.", ApplyFor(-5).Text(P + "lblErrMsg"));
+        Assert.Equal("In the defined shift OT approval is required, hence you cannot apply OT", ApplyFor(-6).Text(P + "lblErrMsg"));
+        var b = ApplyFor(-9).Post(new Dictionary<string, string> { [F + "txtInOtHours"] = "0.75" }, button: F + "btnSave");
+        Assert.Equal("* In OT Hours Decimal value can not be greater than 59.", b.Text(P + "lblErrMsg"));
+    }
+
+    // The approver's list of a status and the field-name prefix of the request's item.
+    (Browser, string) Approvals(string status, string reqId)
+    {
+        var b = Open("manager&set=EmpCode:1005", "OTApproveList.aspx?rp=" + Enc(status + " Applications") + "&Callfrm=" + Enc("otapprover"));
+        var hidden = b.Document.QuerySelectorAll("input[name$='$hdnReqId']").FirstOrDefault(e => e.GetAttribute("value") == reqId);
+        return (b, hidden?.GetAttribute("name").Replace("hdnReqId", ""));
+    }
+
+    [Fact]
+    public void ApproverApprovesAdjustedHoursWithARemark()
+    {
+        var (b, item) = Approvals("Recent", "9301");
+        Assert.Contains("Suresh Rao", b.Html);
+        var fields = new Dictionary<string, string> { [item + "chkItem"] = "on", [item + "txtOTHrsByHOD"] = "1.30" };
+        Assert.StartsWith("Total OT hours can not be more than actual OT hours.", b.Post(fields, button: F + "btnSave").Text(P + "lblErrMsg"));
+        (b, item) = Approvals("Recent", "9301");
+        fields = new Dictionary<string, string> { [item + "chkItem"] = "on", [item + "txtOutOtHrsByHOD"] = "0.45", [item + "txtOTHrsByHOD"] = "0.45" };
+        Assert.Equal("Manager Remark can not be blank.", b.Post(fields, button: F + "btnSave").Text(P + "lblErrMsg"));
+        fields[item + "txtManagerRemark"] = "Only the count";
+        b.Post(fields, button: F + "btnSave");
+        Assert.Equal("A 0.45 Only the count", site.Scalar("HRDB", "SELECT AppStatus || ' ' || AprOTHrs || ' ' || Apr_Rmrk FROM OTReq WHERE ReqId = 9301"));
+        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9301"));
+        (b, item) = Approvals("Approved", "9302");
+        Assert.Equal("Fine", b.Document.QuerySelector("[name='" + item + "txtManagerRemark']").TextContent);
+    }
+}

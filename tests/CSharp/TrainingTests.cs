@@ -1,0 +1,98 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text;
+using Site;
+using Xunit;
+
+// Training: the employee applies (Training/TrainingReq.aspx), the approver acts (Training/TrainingApproveList.aspx).
+// Suresh Rao (1004) applies; Meera Iyer (1005) approves (26_training.sql).
+[Collection("site")]
+public class TrainingTests
+{
+    readonly SiteFixture site;
+    public TrainingTests(SiteFixture site) { this.site = site; }
+
+    const string P = "ctl00_BodyContentPlaceHolder_", N = "ctl00$BodyContentPlaceHolder$";
+
+    static string Enc(string s) => Convert.ToBase64String(Encoding.UTF8.GetBytes(s)).TrimEnd('=').Replace('+', '-').Replace('/', '_');
+
+    Browser Session(string who)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=" + who);
+        return b;
+    }
+
+    // The page's stray closing tags (its lost static HTML held their openers) end the form early for the test's parser; a browser still posts
+    // the fields after them, as here.
+    static Dictionary<string, string> Form(Browser b, Dictionary<string, string> fields)
+    {
+        fields["__EVENTVALIDATION"] = b.Document.GetElementById("__EVENTVALIDATION").GetAttribute("value");
+        return fields;
+    }
+
+    // The apply page as the training home links it, a topic chosen (its trainings come with it).
+    Browser Apply(string who, string topic = "1")
+    {
+        var b = Session(who);
+        b.Get("EmpReqHome.aspx?cl=" + Enc("training"));
+        b.Get(b.Document.GetElementById(P + "navApply").GetAttribute("href").TrimStart('/'));
+        return b.Post(Form(b, new() { [N + "drpTrainingTopic"] = topic }), eventTarget: N + "drpTrainingTopic");
+    }
+
+    static Browser Save(Browser b, string training) =>
+        b.Post(Form(b, new() { [N + "drpTrainingTopic"] = "1", [N + "drpTrainingName"] = training, [N + "txtRemark"] = "Want to lead better" }), button: N + "btnSave");
+
+    // The topic's open trainings, less the one he already asked for (Coaching Basics, in process).
+    [Fact]
+    public void EmployeeAppliesForATraining()
+    {
+        var b = Apply("employee&set=EmpCode:1004");
+        Assert.Equal(new[] { "", "1" }, b.Document.QuerySelectorAll("#" + P + "drpTrainingName option").Select(o => o.GetAttribute("value")));
+        Save(b, "1");
+        Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("training"), b.Url.PathAndQuery);
+        var req = site.Scalar("HRDB", "SELECT ReqNo FROM TrainingRequest WHERE Emp_code = 1004 AND Remark = 'Want to lead better'");
+        Assert.Equal("1 1 I Y 1", site.Scalar("HRDB", "SELECT TopicId || ' ' || TR_ID || ' ' || AppStatus || ' ' || IsEditable || ' ' || IsCallfromMobile FROM TrainingRequest WHERE ReqNo = $r", ("$r", req)));
+        Assert.Equal("0 ,1005,", site.Scalar("HRDB", "SELECT Action_ID || ' ' || AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 2 AND App_ID = $r", ("$r", req)));
+    }
+
+    [Fact]
+    public void ApplyingNeedsApprovers()
+    {
+        Assert.Equal("* Approvers are not defined for you, Contact your administrator.", Save(Apply("hr"), "1").Text(P + "lblErr"));
+        Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM TrainingRequest WHERE Emp_code = 1003"));
+    }
+
+    Browser Approvals(string who, string list) => Session("manager&set=EmpCode:" + who).Get("Training/TrainingApproveList.aspx?rp=" + Enc(list));
+
+    static string Item(Browser b, string reqNo) => b.Document.QuerySelectorAll("[name$=hdnReqNo]").First(h => h.GetAttribute("value") == reqNo).GetAttribute("name").Replace("$hdnReqNo", "");
+
+    static string In(Browser b, string item, string id) => b.Document.QuerySelector("[id^=" + item.Replace('$', '_') + "_" + id + "]")?.TextContent.Trim();
+
+    [Fact]
+    public void ApproverApprovesTheSelectedRequest()
+    {
+        var b = Approvals("1005", "Recent Applications");
+        string item = Item(b, "2601");
+        Assert.Equal(("Suresh Rao", "L", "Coaching Basics", "Storekeeper"), (In(b, item, "lblEmp_Name"), In(b, item, "lblTrainingType"), In(b, item, "lblTR_NAME"), In(b, item, "lblDesigName")));
+        Assert.NotNull(b.Document.QuerySelector("[id^=" + Item(b, "2602").Replace('$', '_') + "_chkItem][disabled]"));
+        b.Post(new Dictionary<string, string> { [item + "$chkItem"] = "on", [N + "txtRemark"] = "Good fit", [N + "drpAppStatus"] = "A" }, button: N + "btnSave");
+        Assert.Equal("/HodReqHome.aspx?cl=" + Enc("training"), b.Url.PathAndQuery);
+        Assert.Equal("A Good fit 1005", site.Scalar("HRDB", "SELECT AppStatus || ' ' || AppRemark || ' ' || FinalApproverEmpCode FROM TrainingRequest WHERE ReqNo = 2601"));
+        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 2 AND App_ID = 2601"));
+        Assert.Equal(1L, site.Scalar("HRDB", "SELECT COUNT(*) FROM TrainingTrans WHERE TR_ID = 2 AND Emp_code = 1004"));
+    }
+
+    // Acting needs a selection; the other lists only show (Anita's approved request of Ravi).
+    [Fact]
+    public void ApprovalNeedsASelectionAndOnlyRecentOnesAreActedOn()
+    {
+        var b = Approvals("1005", "Recent Applications");
+        Assert.Equal("* Please select a record", b.Post(new Dictionary<string, string> { [N + "drpAppStatus"] = "R" }, button: N + "btnSave").Text(P + "lblMsg"));
+        b = Approvals("1002", "Approved Applications");
+        Assert.Equal(("Approved Applications", "Fire Safety"), (b.Text(P + "lblHeader"), In(b, Item(b, "2"), "lblTR_NAME")));
+        Assert.Contains("Floor warden", b.Html);
+        Assert.False(b.Has(P + "pnlEdit"));
+    }
+}
