@@ -21,7 +21,7 @@ build() {
 assemble() {
   rm -rf "$OUT/site" && mkdir -p "$OUT/site/bin" "$OUT/mail" "$OUT/data"
   cp -r Web/site/. "$OUT/site/"
-  sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
+  sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@SMS_PORT@#$SMS_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
   # The code names it web.config and Web.config (one file on Windows).
   ln -s web.config "$OUT/site/Web.config"
   grep -v '^#' Web/pages.txt | while read -r src dst; do
@@ -29,8 +29,9 @@ assemble() {
     mkdir -p "$(dirname "$OUT/site/$dst")"
     # The page classes are compiled into bin/: the markup names them by Inherits alone.
     # Mono's Page has no ValidateRequestMode property.
+    # Mono's parser lacks the encoding binding <%#: x %>: it becomes <%# HttpUtility.HtmlEncode(x) %>.
     # Mono writes the form's hidden fields (__EVENTVALIDATION) at its end: a content page's own <form> tags, nested in the master's form, would end it first.
-    sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' -e '/MasterPageFile=/,$ s#</?form( [^>]*)?>##g' "$src" > "$OUT/site/$dst"
+    sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' -e 's/<%#:(([^%]|%[^>])*)%>/<%# System.Web.HttpUtility.HtmlEncode(\1) %>/g' -e '/MasterPageFile=/,$ s#</?form( [^>]*)?>##g' "$src" > "$OUT/site/$dst"
   done
   cp "$ROOT"/out/bin/*.dll "$OUT/site/bin/"
   [ -z "${TEST_SITE:-}" ] || cp -r "$TEST_SITE"/. "$OUT/site/"

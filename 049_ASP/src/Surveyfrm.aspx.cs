@@ -10,7 +10,6 @@ using System.Data.Sql;
 using System.Data.SqlClient;
 using SpineHREss;
 using System.Drawing;
-using SR;
 using Microsoft.VisualBasic;
 
 public partial class SelfService_Surveyfrm : System.Web.UI.Page

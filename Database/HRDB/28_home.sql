@@ -21,6 +21,8 @@ CREATE TABLE LeaveApp (
     Emp_code int NOT NULL,
     AltEmp_code int NULL,
     AltStatus tinyint NULL,
+    AltRemark nvarchar(100) NULL,
+    AltActionDate datetime NULL,
     RefTransNo int NULL,
     LeaveType nvarchar(5) NULL,
     App_Date datetime NULL,

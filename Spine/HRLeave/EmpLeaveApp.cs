@@ -45,7 +45,7 @@ namespace HRLeave
         {
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";
-            ds.SelectCommand = "SELECT a.*, e.emp_t_code, e.emp_name FROM LeaveApp a INNER JOIN empinfo e ON e.emp_code = a.Emp_code WHERE a.AltEmp_code = @p0 AND (@p1 = 0 OR a.AltStatus = @p1) ORDER BY a.TransNo DESC";
+            ds.SelectCommand = "SELECT a.*, e.emp_t_code, e.emp_name, a.App_Date AS AppDate, a.From_Date AS FromDate, a.To_Date AS ToDate, a.App_Days AS Days FROM LeaveApp a INNER JOIN empinfo e ON e.emp_code = a.Emp_code WHERE a.AltEmp_code = @p0 AND (@p1 = 0 OR a.AltStatus = @p1) ORDER BY a.TransNo DESC";
             ds.SelectParameters.Clear();
             ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
             ds.SelectParameters.Add("p1", TypeCode.Int32, altStatus.ToString());
@@ -162,6 +162,7 @@ namespace HRLeave
             LeaveReasonId = r["ReasonId"] is DBNull ? (int?)null : Convert.ToInt32(r["ReasonId"]);
             Grade = s("gr_code");
             FillApplicant(r);
+            FillTeamMemberView(r);
             FillBalance();
             return true;
         }
@@ -195,6 +196,7 @@ namespace HRLeave
                         + "',' + CAST(we.Apr_Emp_Code AS nvarchar(20)) + ',', we.Apr_Emp_Code FROM WorkFlow_Rule r INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p2 "
                         + "WHERE r.WorkModule_ID = @p0 AND r.w_Stage = (SELECT MAX(w_Stage) FROM WorkFlow_Log WHERE WorkModule_ID = @p0 AND App_ID = @p1) + 1", module, TransNo, EmpCode) > 0)
                         values[26] = AppStatus = "I";
+                    if (CallByTeamMemberAsAppr) db.Exec("UPDATE LeaveApp SET AltStatus = @p0, AltRemark = @p1, AltActionDate = @p2 WHERE TransNo = @p3", AltStatus, AltRemark, AltActionDate, TransNo);
                     if (LeaveReasonId.HasValue) db.Exec("UPDATE LeaveApp SET ReasonId = @p0 WHERE TransNo = @p1", LeaveReasonId.Value, TransNo);
                     db.Exec("UPDATE LeaveApp SET " + string.Join(", ", cols.Split(',').Select((c, i) => c.Trim() + " = @p" + i)) + " WHERE TransNo = @p34", values);
                     if (addMode) SaveApplicant(db);
@@ -544,6 +546,24 @@ namespace HRLeave
             if (COAdjDate.HasValue) GetTypesForCOPlusFromMuster(ref type, ref half, COAdjDate.Value.ToString("s"), EmpCode);
             CoAdjustfortype1 = type;
             CoAdjustForhalftype1 = half;
+        }
+
+        // The substitute's answer (TeamMemberAppr) and the applicant's details it shows.
+        public bool CallByTeamMemberAsAppr { get; set; }
+        public DateTime? AltActionDate { get; set; }
+        public string AltRemark { get; set; } = "";
+        public string LeaveReason { get; set; } = "";
+        public string Branch { get; set; } = ""; public string Department { get; set; } = ""; public string Designation { get; set; } = ""; public string Category { get; set; } = "";
+        public string Unit { get; set; } = ""; public string Division { get; set; } = ""; public string Group { get; set; } = "";
+
+        void FillTeamMemberView(System.Data.DataRow r)
+        {
+            AltRemark = Convert.ToString(r["AltRemark"]);
+            AltActionDate = r["AltActionDate"] is DBNull ? (DateTime?)null : Convert.ToDateTime(r["AltActionDate"]);
+            LeaveReason = Convert.ToString(Db.Scalar("SELECT Remark FROM LeaveReasons WHERE ReasonId = @p0", LeaveReasonId ?? 0));
+            var e = Db.Table("SELECT e.br_code, e.dept, e.designame, e.Categoryid, e.Unitid, e.divisionid, g.GroupName FROM empinfo e LEFT JOIN EmpGroup g ON g.GroupId = e.Groupid WHERE e.emp_code = @p0", EmpCode).Rows[0];
+            Branch = Convert.ToString(e["br_code"]); Department = Convert.ToString(e["dept"]); Designation = Convert.ToString(e["designame"]); Category = Convert.ToString(e["Categoryid"]);
+            Unit = Convert.ToString(e["Unitid"]); Division = Convert.ToString(e["divisionid"]); Group = Convert.ToString(e["GroupName"]);
         }
 
         /// <summary>True when the employee has an application in process or approved on a day from fromDate to toDate.</summary>

@@ -22,6 +22,10 @@ namespace HRUserSetup
         public string AllowEmpFenceNew { get; set; } = "";
         public string NoConMarkInOut { get; set; } = "";
         public string ShowFenceFor { get; set; } = "";
+        // Mobile clock in/out (WebUserSetup; GetAttenSett fills them).
+        public string MobileIOApproval { get; set; } = ""; public string LocMandatory { get; set; } = ""; public string RemarkMandatory { get; set; } = ""; public string ShowCovid { get; set; } = "";
+        public string CaptureMaxTemp { get; set; } = ""; public string ShowMapMarkInOut { get; set; } = ""; public string MarkInOutClientMacTime { get; set; } = ""; public string SaveEmpImgMobile { get; set; } = "";
+        public string CaptureIP { get; set; } = ""; public string MobClockIORejEmail { get; set; } = "";
         public string NomenclatureOT { get; set; } = "";
         public string ClientLogo { get; set; } = "";
         public string AllowUploadingFileUpToX { get; set; } = "";
@@ -108,12 +112,20 @@ namespace HRUserSetup
             return d is DateTime date ? date.ToString("yyyy-MM-dd") : "";
         }
 
+        /// <summary>Virtual ID card items shown (Y) and the QR code's content (EmpCode, else the date).</summary>
+        public string VirtualCompanyLogo { get; set; } = ""; public string VirtualCompanyName { get; set; } = ""; public string VirtualEmployeePhoto { get; set; } = "";
+        public string VirtualEmpCodeAndName { get; set; } = ""; public string VirtualEmployeeGender { get; set; } = ""; public string VirtualEmployeeBloodGroup { get; set; } = "";
+        public string VirtualEmployeeDepartment { get; set; } = ""; public string VirtualEmployeeDesignation { get; set; } = ""; public string VirtualEmployeeBranch { get; set; } = "";
+        public string VirtualEmpOfficeNo { get; set; } = ""; public string VirtualJoiningDate { get; set; } = ""; public string VirtualCompanyAddress { get; set; } = "";
+        public string VirtualCompContactNoAndEmail { get; set; } = ""; public string GenerateQRCode { get; set; } = ""; public string GenerateQRCodeFor { get; set; } = "";
+
         public void GetHRMobileSett()
         {
             var r = Row("DoNotAllowToModifyCCAndUN, MobDocPath");
             if (r == null) return;
             DoNotAllowToModifyCCAndUN = Convert.ToString(r["DoNotAllowToModifyCCAndUN"]);
             MobDocPath = Convert.ToString(r["MobDocPath"]);
+            Fill(Row("VirtualCompanyLogo, VirtualCompanyName, VirtualEmployeePhoto, VirtualEmpCodeAndName, VirtualEmployeeGender, VirtualEmployeeBloodGroup, VirtualEmployeeDepartment, VirtualEmployeeDesignation, VirtualEmployeeBranch, VirtualEmpOfficeNo, VirtualJoiningDate, VirtualCompanyAddress, VirtualCompContactNoAndEmail, GenerateQRCode, GenerateQRCodeFor"));
         }
 
         public void GetOtherWebUserSetup()
@@ -124,7 +136,20 @@ namespace HRUserSetup
             AllowUploadingFileUpToX = Convert.ToString(r["AllowUploadingFileUpToX"]);
             MailUrl = Convert.ToString(r["MailUrl"]);
             UploadZipFile = Convert.ToString(Row("UploadZipFile")["UploadZipFile"]);
+            r = Row("BdaySlfGrade, BdaySlfBranch, BdaySlfDept, BdaySlfDivision, BdaySlfUnit, BdaySlfCategory, BdaySlfGroup, BirthdayRemBeforeDay, BirthdayRemAfterDay, WorkAnvYears");
+            BdaySlfGrade = Convert.ToString(r["BdaySlfGrade"]); BdaySlfBranch = Convert.ToString(r["BdaySlfBranch"]); BdaySlfDept = Convert.ToString(r["BdaySlfDept"]);
+            BdaySlfDivision = Convert.ToString(r["BdaySlfDivision"]); BdaySlfUnit = Convert.ToString(r["BdaySlfUnit"]);
+            BdaySlfCategory = Convert.ToString(r["BdaySlfCategory"]); BdaySlfGroup = Convert.ToString(r["BdaySlfGroup"]);
+            BirthdayRemBeforeDay = r["BirthdayRemBeforeDay"] is DBNull ? 0 : Convert.ToInt32(r["BirthdayRemBeforeDay"]);
+            BirthdayRemAfterDay = r["BirthdayRemAfterDay"] is DBNull ? 0 : Convert.ToInt32(r["BirthdayRemAfterDay"]);
+            WorkAnvYears = Convert.ToString(r["WorkAnvYears"]);
         }
+
+        /// <summary>Birthday/anniversary lists: limit to the viewer's own grade, branch, ... (Y); days before/after today; anniversary years shown (csv); hide onboarding employees (Y, no onboarding table here).</summary>
+        public string BdaySlfGrade { get; set; } = ""; public string BdaySlfBranch { get; set; } = ""; public string BdaySlfDept { get; set; } = ""; public string BdaySlfDivision { get; set; } = "";
+        public string BdaySlfUnit { get; set; } = ""; public string BdaySlfCategory { get; set; } = ""; public string BdaySlfGroup { get; set; } = "";
+        public int BirthdayRemBeforeDay { get; set; } public int BirthdayRemAfterDay { get; set; }
+        public string WorkAnvYears { get; set; } = ""; public string DontShowOnBoardEmp { get; set; } = "";
 
         /// <summary>Whether zip files may be uploaded as documents (Y).</summary>
         public string UploadZipFile { get; set; } = "";

@@ -47,6 +47,9 @@ namespace HRUserSetup
 
         DataRow Row(string columns) => new DBCommon(provider).Table("SELECT " + columns + " FROM WebSetUp").Rows.Cast<DataRow>().FirstOrDefault();
 
+        /// <summary>Birthday list: hide the designation / branch (Y).</summary>
+        public string HideDesignationBday { get; set; } = ""; public string HideBranchBday { get; set; } = "";
+
         public void ReturnWebSetup()
         {
             var r = Row("ApplicationTheme, ShowCompanyCodeList, WebLoginTitle, SMSForForgotPassword, ShowMoodMeter");
@@ -59,6 +62,9 @@ namespace HRUserSetup
             r = Row("ShowAllPrimaryAppr, ShowAllSecondaryAppr");
             ShowAllPrimaryAppr = Convert.ToString(r["ShowAllPrimaryAppr"]);
             ShowAllSecondaryAppr = Convert.ToString(r["ShowAllSecondaryAppr"]);
+            r = Row("HideDesignationBday, HideBranchBday");
+            HideDesignationBday = Convert.ToString(r["HideDesignationBday"]);
+            HideBranchBday = Convert.ToString(r["HideBranchBday"]);
         }
 
         /// <summary>My Approvers: every stage's primary approver (Y, else the first stage's), and the secondary approvers too (Y).</summary>

@@ -348,5 +348,13 @@ namespace SpineCommon
             upload.SaveAs(path);
             return File.Exists(path);
         }
+
+        /// <summary>Whether the body temperature entered is a number within the maximum (0: none); err gets the reason when not.</summary>
+        public static bool ValidateBodyTemp(string temp, decimal max, ref string err)
+        {
+            if (!decimal.TryParse(temp, out decimal t) || t <= 0) { err = "Please enter valid body temperature."; return false; }
+            if (max > 0 && t > max) { err = "Body temperature is more than permissible body temperature (" + max + ")."; return false; }
+            return true;
+        }
     }
 }

@@ -25,10 +25,12 @@ namespace SpineHREss
         public string Branch { get; set; } = "";
         /// <summary>Joining and resignation dates (MinValue when none).</summary>
         public DateTime DoJoin { get; set; }
+        public DateTime ConfirmDate { get; set; }
         public DateTime ResignDate { get; set; }
         public string PanNo { get; set; } = "";
         /// <summary>1 when the employee's shift is assigned automatically (he names it on a regularization).</summary>
         public string EmpAssignAutoShift { get; set; } = "";
+        public object DivisionId { get; set; } public object UnitId { get; set; } public object CategoryId { get; set; } public object GroupId { get; set; }
 
         public EmpInfo(string provider)
         {
@@ -77,11 +79,13 @@ namespace SpineHREss
             Dept = Convert.ToString(r["dept"]);
             wklyoff = Convert.ToString(r["wklyoff"]);
             Grade = Convert.ToString(r["gr_code"]);
+            ConfirmDate = r["confirmdate"] is DBNull ? DateTime.MinValue : Convert.ToDateTime(r["confirmdate"]);
             Branch = Convert.ToString(r["br_code"]);
             DoJoin = r["dojoin"] is DateTime j ? j : DateTime.MinValue;
             ResignDate = r["resigndate"] is DateTime l ? l : DateTime.MinValue;
             PanNo = Convert.ToString(r["pan_no"]);
             EmpAssignAutoShift = Convert.ToString(r["EmpAssignAutoShift"]);
+            DivisionId = r["divisionid"]; UnitId = r["Unitid"]; CategoryId = r["Categoryid"]; GroupId = r["Groupid"];
         }
 
         /// <summary>A section of the profile (ProfileFieldMast.ModelName) as a table of "caption : value" rows of the employee's filled fields; "" when none is filled.</summary>

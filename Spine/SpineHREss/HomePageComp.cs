@@ -154,5 +154,24 @@ namespace SpineHREss
         {
             Db.Exec("UPDATE EmpPassResetReq SET IsAccessed = @p0 WHERE ResetGUID = @p1", IsAccessed, ResetGUID ?? "");
         }
+
+        public int RestrictModuleId { get; set; }
+        public int SubModId { get; set; }
+
+        /// <summary>Whether the module item (e.g. survey, module 2) applies to the employee: to all when it lists no one, else to those listed.</summary>
+        public bool SurveyMastRestriction(int empCode)
+        {
+            return Convert.ToInt32(Db.Scalar("SELECT COUNT(*) FROM ModuleRestriction WHERE RestrictModuleId = @p0 AND SubModId = @p1", RestrictModuleId, SubModId)) == 0
+                || Convert.ToInt32(Db.Scalar("SELECT COUNT(*) FROM ModuleRestriction WHERE RestrictModuleId = @p0 AND SubModId = @p1 AND emp_code = @p2", RestrictModuleId, SubModId, empCode)) > 0;
+        }
+
+        const string RemSelect = "SELECT MONTH({0}) * 100 + DAY({0}) AS mDay, '{1}' AS mType, emp_code, emp_name, emp_t_code, photo, designame AS DesigName, dept, br_code, {0} AS RemDate, DATEDIFF(year, {0}, GETDATE()) AS NoOfYear FROM empinfo WHERE {0} IS NOT NULL AND resigndate IS NULL";
+
+        /// <summary>Birthdays (mType B) and work anniversaries (A) of the serving employees, limited by the caller's "and ..." condition on empinfo.</summary>
+        public DataSet BirthDayReminders1(string filter) =>
+            Db.Table(string.Format(RemSelect, "do_birth", "B") + filter + " UNION ALL " + string.Format(RemSelect, "dojoin", "A") + filter).DataSet;
+
+        /// <summary>Work anniversaries with the completed years (NoOfYear).</summary>
+        public DataSet EmpAnniversaryDayReminders(string filter) => Db.Table(string.Format(RemSelect, "dojoin", "A") + filter).DataSet;
     }
 }

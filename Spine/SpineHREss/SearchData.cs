@@ -50,5 +50,25 @@ namespace SpineHREss
             ds.SelectParameters.Add("p2", TypeCode.Int32, callFrom == "TrainingReq" ? "1" : "0");
             ds.SelectParameters.Add("p3", TypeCode.Int32, empCode.ToString());
         }
+
+        /// <summary>The employees (Code, Employee_Name, Employee_Code) whose approver in the module's workflow is empCode; rows gets their count.</summary>
+        public static void HODEmployeeList(ref int rows, ref SqlDataSource ds, string a3, string moduleId, string empCode, string provider, string a7)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT DISTINCT e.emp_code AS Code, e.emp_name AS Employee_Name, e.emp_t_code AS Employee_Code FROM empinfo e INNER JOIN WorkflowEmpinfo we ON we.emp_code = e.emp_code "
+                + "INNER JOIN WorkFlow_Rule r ON r.Apr_level_Id = we.apr_level_id AND r.WorkModule_ID = @p0 WHERE we.Apr_Emp_Code = @p1 ORDER BY e.emp_name";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, moduleId);
+            ds.SelectParameters.Add("p1", TypeCode.Int32, empCode);
+        }
+
+        /// <summary>The employees (Code, Employee_Name, Employee_Code) within the caller's filter text; rows gets their count.</summary>
+        public static void EmployeeMaster(ref int rows, ref SqlDataSource ds, string where, string provider, string a5)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT empinfo.emp_code AS Code, empinfo.emp_name AS Employee_Name, empinfo.emp_t_code AS Employee_Code FROM empinfo WHERE 1 = 1" + where + " ORDER BY empinfo.emp_name";
+        }
     }
 }

@@ -29,7 +29,9 @@ namespace Site
         {
             var form = Document.Forms.First();
             var values = new List<KeyValuePair<string, string>>();
-            foreach (var e in form.Elements)
+            // A generated page's blank static HTML can leave stray end tags that close the form early: a browser still posts the
+            // controls after it (the form stays their owner), so they are taken too.
+            foreach (var e in Document.QuerySelectorAll("input, select, textarea").Where(c => c.Closest("form") == form || c.Closest("form") == null))
             {
                 string name = e.GetAttribute("name");
                 if (string.IsNullOrEmpty(name) || e.HasAttribute("disabled")) continue;

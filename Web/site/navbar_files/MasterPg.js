@@ -41,10 +41,11 @@ function SetLeaveType(days) {
     LeaveField('txtMyLeave').value = n;
     LeaveField('lblCloseMyLeave').innerText = (Number(LeaveField('lblAvlbMyLeave').innerText) || 0) - n;
 }
+// Other pages' Save buttons call ValidateForm too: there it has nothing to fill.
 function ValidateForm() {
-    var member = LeaveField('drpTeamMember');
+    var member = LeaveField('drpTeamMember'), substitute = LeaveField('hdnIsSubstituteReq');
     SetLeaveTypeData();
-    LeaveField('hdnIsSubstituteReq').value = member && member.value ? 'Y' : 'N';
+    if (substitute) substitute.value = member && member.value ? 'Y' : 'N';
     return true;
 }
 // The virtual PL balance at the from date (the page's GetVirtualLeave method).
@@ -57,7 +58,6 @@ function GetVirtualLeave() {
         success: function (r) { LeaveField('lblVirtualPLBal').innerText = r.d; } });
 }
 // OT pages: hour values are h.mm (minutes as hundredths).
-function validateData() { return true; }
 function checknum(t) { if (isNaN(Number(t.value))) { alert('Please enter a number.'); t.value = ''; } }
 function CalculateTotalOT(total, inOT, outOT) {
     var m = function (t) { var v = Number(t.value) || 0; return Math.floor(v) * 60 + Math.round((v % 1) * 100); }, s = m(inOT) + m(outOT);
@@ -65,8 +65,10 @@ function CalculateTotalOT(total, inOT, outOT) {
 }
 // Time sheet pages: a week must be chosen (AddTimeSheet); the hours between the from and to times as h:mm and as a number, or the typed h:mm as a number;
 // an entry needs a week, a date, a project and hours (AddTimeSheetDailyDetails).
+// Pages without a time sheet list (OTApply, MyApprover, LeaveBalanceDetail) have nothing to check.
 function validateData() {
-    if (LeaveField('drpTimeSheet').value != '') return true;
+    var sheet = LeaveField('drpTimeSheet');
+    if (!sheet || sheet.value != '') return true;
     alert('Please select time sheet.');
     return false;
 }
@@ -89,7 +91,8 @@ function validateDetailEntry() {
     if (msg != '') alert(msg);
     return msg == '';
 }
-// ShiftChangeRequest's remark: at most 255 characters.
+// ShiftChangeRequest's and TrainingReq's remarks: at most 255 characters.
+function keyPress(id) { keyPressChk(id); }
 function keyPressChk(id) {
     var t = document.getElementById(id);
     if (t.value.length > 255) t.value = t.value.substring(0, 255);
@@ -99,3 +102,23 @@ function onlyNumber(id) {
     var k = window.event ? window.event.keyCode : 0;
     return k >= 48 && k <= 57;
 }
+// Surveyfrm: one answer per question (each grid row's radio has its own name); Next needs an answer; Finish hides the buttons while saving.
+function SelectOne(rb) {
+    var all = document.querySelectorAll('input[type=radio][id*=GridView1]');
+    for (var i = 0; i < all.length; i++) if (all[i] != rb) all[i].checked = false;
+}
+function chkRdo() {
+    if (document.querySelector('input[type=radio][id*=GridView1]:checked')) return true;
+    alert('Please select an answer.');
+    return false;
+}
+function phide() {
+    var b = document.querySelectorAll('[id$=btnPrevious],[id$=btnNext]');
+    for (var i = 0; i < b.length; i++) b[i].style.visibility = 'hidden';
+    return true;
+}
+// myloc: the browser's position fills the page's location fields.
+window.addEventListener('load', function () {
+    var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
+    if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
+});

@@ -1,0 +1,54 @@
+using System;
+using System.Collections.Generic;
+using Site;
+using Xunit;
+
+[Collection("site")]
+public class BirthdayTests
+{
+    readonly SiteFixture site;
+    public BirthdayTests(SiteFixture site) { this.site = site; }
+
+    const string P = "ctl00_BodyContentPlaceHolder_";
+
+    Browser Open(string who, string page)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=" + who);
+        return b.Get(page);
+    }
+
+    // Kavya's birthday and 5th work anniversary are today, Arjun's birthday in 3 days (window 3 before, 7 after); Neha works in another branch.
+    [Fact]
+    public void EmployeeSeesOwnBranchBirthdaysAndFiltersAnniversaries()
+    {
+        var b = Open("employee", "BirthdayList.aspx");
+        Assert.Equal("Birthdays", b.Text(P + "lblTopHeader"));
+        var list = b.Document.Body.TextContent;
+        Assert.Contains("Kavya Menon", list);
+        var d = DateTime.Today.AddDays(3);
+        Assert.Contains("Birthday : " + d.ToString("MMM") + "-" + d.Day, list);
+        Assert.DoesNotContain("Neha Joshi", list);
+
+        b.Post(new Dictionary<string, string> { ["ctl00$BodyContentPlaceHolder$drpFilter"] = "A" }, eventTarget: "ctl00$BodyContentPlaceHolder$drpFilter");
+        Assert.Contains("Kavya Menon", b.Html);
+        Assert.DoesNotContain("'date'>Birthday", b.Html);
+        Assert.Contains("'date'>Anniversary", b.Html);
+    }
+
+    [Fact]
+    public void HrSeesEveryBranch()
+    {
+        Assert.Contains("Neha Joshi", Open("hr", "BirthdayList.aspx").Html);
+    }
+
+    // Only anniversaries of the configured years (1,5,10) today: Kavya's 5th, not Arjun's 2nd.
+    [Fact]
+    public void WorkAnniversariesOfConfiguredYearsToday()
+    {
+        var b = Open("employee", "WorkAnniversaryList.aspx");
+        Assert.Equal("Work Anniversaries", b.Text(P + "lblTopHeader"));
+        Assert.Contains("Kavya Menon", b.Html);
+        Assert.DoesNotContain("Arjun Patel", b.Html);
+    }
+}

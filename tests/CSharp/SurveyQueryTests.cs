@@ -1,0 +1,51 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using Site;
+using Xunit;
+
+[Collection("site")]
+public class SurveyQueryTests
+{
+    readonly SiteFixture site;
+    public SurveyQueryTests(SiteFixture site) { this.site = site; }
+
+    const string P = "ctl00$BodyContentPlaceHolder$";
+
+    Browser Open(string who, string path)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=" + who);
+        return b.Get(path);
+    }
+
+    Browser PickSurvey(string who, string id) => Open(who, "SelfService/Surveyfrm.aspx").Post(new Dictionary<string, string> { [P + "cboSurvey"] = id }, eventTarget: P + "cboSurvey");
+
+    // The name of the radio of the given answer on the shown question.
+    static string Radio(Browser b, string answer) => b.Document.QuerySelectorAll("input[type=radio]").First(r => r.ParentElement.TextContent.Contains(answer)).GetAttribute("name");
+
+    [Fact]
+    public void EmployeeAnswersASurveyQuestionByQuestionAndCannotTakeItTwice()
+    {
+        try
+        {
+            var b = PickSurvey("employee", "1");
+            Assert.Equal("How satisfied are you with your work?", b.Text("ctl00_BodyContentPlaceHolder_lblQuestion"));
+            b.Post(new Dictionary<string, string> { [Radio(b, "Not satisfied")] = "rdoSelect" }, P + "btnNext");
+            Assert.Equal("How do you rate team communication?", b.Text("ctl00_BodyContentPlaceHolder_lblQuestion"));
+            string other = Radio(b, "If others");
+            b.Post(new Dictionary<string, string> { [other] = "rdoSelect" }, eventTarget: other);
+            b.Post(new Dictionary<string, string> { [P + "txtOther"] = "Mixed" }, P + "btnFinish");
+            Assert.StartsWith("Thank you for your participation", b.Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+            Assert.Equal("11:112:;12:0:Mixed", site.Scalar("HRDB", "SELECT group_concat(Que_id || ':' || Ans_id || ':' || OtherValue, ';') FROM EmpSurveyAnswer WHERE Emp_code = 1001 AND Qsheet_id = 1"));
+            Assert.StartsWith("Thank you for your participation", PickSurvey("employee", "1").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+        }
+        finally { site.Scalar("HRDB", "DELETE FROM EmpSurveyAnswer WHERE Emp_code = 1001"); }
+    }
+
+    [Fact]
+    public void ASurveyRestrictedToOthersIsRefused()
+    {
+        Assert.Equal("Survey is not define for you.", PickSurvey("employee", "2").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+    }
+}
