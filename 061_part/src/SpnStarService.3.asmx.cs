@@ -91,7 +91,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 //for checking user wise grade, branch department in profile
                 System.Text.StringBuilder customFilter = new StringBuilder();
                 empInfo = new SpineHREss.EmpInfo(Convert.ToString(Session["Provider"]));
-                empInfo.CallFill_EmpInfo(SpineHREss.General.GetCurrentEmp());
+                empInfo.CallFill_EmpInfo(SpineCommon.General.GetCurrentEmp());
 
                 int UserTypeMatch = 0;
                 bool IsEmp = true;
@@ -318,11 +318,11 @@ public partial class SpnStarService : System.Web.Services.WebService
                             htmlBuilder.Append("<img alt='Profile Pic' src='");
                             // The stored photo is used only when its file exists under the
                             // user-data path. Otherwise the default EmpPhoto.jpg is shown.
-                            if (Convert.ToString(view[i]["photo"]).Trim() != "" && SpineHREss.General.CheckFileExists(SpineHREss.General.GetUserDataPath(Spn_Emphoto, Convert.ToString(view[i]["photo"]).Trim())))
+                            if (Convert.ToString(view[i]["photo"]).Trim() != "" && SpineCommon.General.CheckFileExists(SpineCommon.General.GetUserDataPath(Spn_Emphoto, Convert.ToString(view[i]["photo"]).Trim())))
                             {
-                                htmlBuilder.Append(SpineHREss.General.GetImagePath(Spn_Emphoto, Convert.ToString(view[i]["photo"]).Trim(), ""));
+                                htmlBuilder.Append(SpineCommon.General.GetImagePath(Spn_Emphoto, Convert.ToString(view[i]["photo"]).Trim(), ""));
                             }
-                            else { htmlBuilder.Append(SpineHREss.General.GetImagePath(Spn_Emphoto, "EmpPhoto.jpg", "")); }
+                            else { htmlBuilder.Append(SpineCommon.General.GetImagePath(Spn_Emphoto, "EmpPhoto.jpg", "")); }
                             htmlBuilder.Append("'>");
                             htmlBuilder.Append("</div>");
                             htmlBuilder.Append("</div>");

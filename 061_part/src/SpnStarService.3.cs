@@ -17,9 +17,6 @@ using System.Text;
 using Microsoft.VisualBasic;
 using System.Data.SqlClient;
 using HRLeave;
-using Microsoft.Identity.Client;
-using SpineUserSetup;
-using SpineCommonLib;
 using SpineRecruitment;
 
 public partial class SpnStarService : System.Web.Services.WebService

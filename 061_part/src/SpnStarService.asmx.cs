@@ -1,4 +1,5 @@
 using System;
+using SpineCommon;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
@@ -15,7 +16,6 @@ using System.Web.Script.Services;
 
 using SpineHREss;
 
-using SpineUserSetup;
 
 
 

@@ -1,4 +1,5 @@
 using System;
+using SpineCommon;
 using System.Linq;
 using System.Web;
 using System.Web.Services;

@@ -1,4 +1,5 @@
 using System;
+using SpineCommon;
 using System.Data;
 using System.Linq;
 using System.Linq.Expressions;
@@ -10,7 +11,6 @@ using System.Web.UI.HtmlControls;
 using System.Web.Script.Services;
 using AjaxControlToolkit;
 using Microsoft.VisualBasic;
-using Spine;
 using System.Web.Services;
 using System.Web.Security;
 using System.Web.Profile;

@@ -1223,7 +1223,7 @@ public class Expense_ExpenseEntry : System.Web.UI.Page, System.Web.SessionState.
                             dtPost = Convert.ToDateTime(obExpense.AttenProcToDate);
                             string Msg = "";
                             dsLimitResult = obExpense.GetExpenseLimits(General.GetCurrentEmp(), iExpenseId, dtPost, dtPost, Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnCityTypeID.Value)),
-                                                                       Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(ddlTravelType.SelectedValue)), ref Msg);
+                                                                       Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(ddlTravelType.SelectedValue)), out Msg);
                         }
                     }
                     else
@@ -1236,7 +1236,7 @@ public class Expense_ExpenseEntry : System.Web.UI.Page, System.Web.SessionState.
                 {
                     string Msg = "";
                     dsLimitResult = obExpense.GetExpenseLimits(General.GetCurrentEmp(), iExpenseId, dtPost, dtPost, Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnCityTypeID.Value)),
-                                                               Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(ddlTravelType.SelectedValue)), ref Msg);
+                                                               Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(ddlTravelType.SelectedValue)), out Msg);
                 }
                 if (dsLimitResult != null)
                 {

@@ -338,7 +338,7 @@ namespace HRLeave
         public System.Data.DataSet dataL5 { get; set; }
 
         /// <summary>The leave categories (LeaveReasons: ReasonId, Remark) with the caller's condition (e.g. " and Type='L' ").</summary>
-        public void GetLeaveReasonsList(SqlDataSource ds, int a2, string filter)
+        public void GetLeaveReasonsList(ref SqlDataSource ds, int a2, string filter)
         {
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";

@@ -90,11 +90,29 @@ namespace HRUserSetup
         public string SetBackDateExpLimitforApr { get; set; } = "";
 
         /// <summary>The travel-expense settings (WebUserSetup).</summary>
-        public void getTESettings() => Fill(Row("ShowCurrConvTE, ShowAttenDayTypeTE, SetBackDateExpLimitforApr"));
+        public void getTESettings() => Fill(Row("ShowCurrConvTE, ShowAttenDayTypeTE, SetBackDateExpLimitforApr, ShowProjectTE, RestrictFutureDtTE, SetBackDateExpenseLimit, "
+            + "AllowExpenseOnDayType AS mAllowExpenseOnDayType, AllowExpenseonAttenType, AttenTypeforExpense, ShowTravelReqTE, CheckODTE, RestrictDuplicateDtTE, RestrictDuplicateDt, "
+            + "ShowExpJobID, ShowExpInvoiceNo, GSTExpense, DefaultCurrency, LockCurRate, ShowProjectExpItem, NarrationOrRemarkMandatory"));
+
+        // Expense entry (073): project per voucher / per line, future dates, earliest date, day types and attendance types allowed, travel request, OD days only,
+        // one voucher per period, one line a day, job id, invoice no, GST details, default currency (id), rate locked, narration or remark mandatory (all Y/N unless said).
+        public string ShowProjectTE { get; set; } = ""; public string RestrictFutureDtTE { get; set; } = ""; public string SetBackDateExpenseLimit { get; set; } = "";
+        public string mAllowExpenseOnDayType { get; set; } = ""; public string AllowExpenseonAttenType { get; set; } = ""; public string AttenTypeforExpense { get; set; } = "";
+        public string ShowTravelReqTE { get; set; } = ""; public string CheckODTE { get; set; } = ""; public string RestrictDuplicateDtTE { get; set; } = "";
+        public string RestrictDuplicateDt { get; set; } = ""; public string ShowExpJobID { get; set; } = ""; public string ShowExpInvoiceNo { get; set; } = "";
+        public string GSTExpense { get; set; } = ""; public string DefaultCurrency { get; set; } = ""; public string LockCurRate { get; set; } = "";
+        public string ShowProjectExpItem { get; set; } = ""; public string NarrationOrRemarkMandatory { get; set; } = ""; public string TravelExpenseNote { get; set; } = "";
+
+        /// <summary>The notes shown on the request pages (WebUserSetup).</summary>
+        public void GetWebNotesSett() => Fill(Row("TravelExpenseNote"));
 
         // Shift change requests (GetAttenSett): requests a month (0 any), shifts of the attendance group only (Y), past dates (Y), approver's remark mandatory (Y).
         public string MaxNoOfShiftChangeReq { get; set; } = ""; public string ShiftFilterAsAttenGroupShift { get; set; } = "";
         public string AllowPastShiftChangeReq { get; set; } = ""; public string AprRemarkMandShiftChangeReq { get; set; } = "";
+
+        /// <summary>The prefix shown before request numbers (query desk).</summary>
+        public string DisplayReqPrefix { get; set; } = "";
+        public void GetVisitorHRSett() => Fill(Row("DisplayReqPrefix"));
 
         public PayslipUserSetUp() : this(Convert.ToString(HttpContext.Current?.Session?["Provider"])) { }
 
@@ -277,5 +295,8 @@ namespace HRUserSetup
             var r = new DBCommon(provider).Table("SELECT * FROM TimeSheetSetup").Rows.Cast<DataRow>().FirstOrDefault();
             if (r != null) Fill(r);
         }
-    }
+    
+        /// <summary>New-joinee document links carry the employee's code (Y).</summary>
+        public string AttachEmpCodeNewJoinee => Convert.ToString(Row("AttachEmpCodeNewJoinee")?["AttachEmpCodeNewJoinee"]);
+}
 }

@@ -218,5 +218,13 @@ namespace HRUserSetup
                 if (p != null && !(r[c] is DBNull)) p.SetValue(this, Convert.ChangeType(r[c], p.PropertyType), null);
             }
         }
-    }
+    
+        string Flag(string column) => Convert.ToString(Row(column)?[column]);
+        /// <summary>Home page: calendar shows shifts / late marks, weekly attendance box, other documents hidden, new-joinee content scrolls (Y).</summary>
+        public string CalShowShift => Flag("CalShowShift");
+        public string CalShowLateMark => Flag("CalShowLateMark");
+        public string ShowWeeklyAttendanceInMobileHR => Flag("ShowWeeklyAttendanceInMobileHR");
+        public string HideOtherDocs => Flag("HideOtherDocs");
+        public string AllowContentOfNewJoinee => Flag("AllowContentOfNewJoinee");
+}
 }

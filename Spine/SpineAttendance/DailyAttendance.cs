@@ -188,5 +188,9 @@ namespace SpineAttendance
                     "Your mobile clock " + (io == "I" ? "in" : "out") + " of " + entry.ToString("dd-MMM-yyyy hh:mm tt") + " is rejected. " + remark, false);
             return true;
         }
-    }
+    
+        /// <summary>The employee's day marks (DayMark) of the day with their count (mCount).</summary>
+        public System.Data.DataSet DailyCount(DateTime date, int empCode) => new SpineDBCommon.Interface.DBCommon(provider).Table(
+            "SELECT DAType1 AS DayMark, COUNT(*) AS mCount FROM AttenDaily WHERE emp_code = @p0 AND Dt = @p1 GROUP BY DAType1", empCode, date.Date).DataSet;
+}
 }

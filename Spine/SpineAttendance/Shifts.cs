@@ -61,5 +61,10 @@ namespace SpineAttendance
         public System.Data.DataTable BindEmployeeWiseShift(int empCode, string purpose, bool editMode, bool filterGroup, string a5) => new DBCommon(provider).Table(
             "SELECT ShiftId AS shiftid, ShiftName AS shiftcode, CONVERT(varchar(5), CONVERT(datetime, ShiftInTime), 108) + '-' + CONVERT(varchar(5), CONVERT(datetime, ShiftOutTime), 108) AS InOutTime FROM ShiftMast WHERE @p1 = 0 OR ShiftId IN "
             + "(SELECT g.ShiftId FROM AttenGroupShift g INNER JOIN EmpAttenGroup e ON e.AttenGroupId = g.AttenGroupId WHERE e.emp_code = @p0) ORDER BY ShiftName", empCode, filterGroup ? 1 : 0);
-    }
+    
+        /// <summary>The shift of each processed day (AttenDaily) with its times, limited by the caller's "AND ..." condition on empinfo.</summary>
+        public System.Data.DataSet ShiftAllocationFillForCal(string filter, DateTime fromDate, DateTime toDate) => new DBCommon(provider).Table(
+            "SELECT a.Dt, m.ShiftInTime AS InTime, m.ShiftOutTime AS OutTime, m.ShiftCode FROM AttenDaily a INNER JOIN ShiftMast m ON m.ShiftId = a.ShiftId INNER JOIN empinfo ON empinfo.emp_code = a.emp_code "
+            + "WHERE a.Dt >= @p0 AND a.Dt <= @p1" + filter, fromDate.Date, toDate.Date).DataSet;
+}
 }

@@ -319,7 +319,7 @@ namespace SpineCommon
         /// <summary>Whether an attachment of the extension (".pdf") may be uploaded (DocExtensions1).</summary>
         public static bool ValidateUploadFileType(string ext) => DocExtensions1.Split(',').Contains((ext ?? "").ToLower());
 
-        public static void DeleteFile(string path) => File.Delete(path);
+        public static bool DeleteFile(string path) { File.Delete(path); return true; }
 
         /// <summary>True when a requested path names a parent folder or a configuration file: such a download is refused.</summary>
         public static bool IsContain(string path) => (path ?? "").Contains("..") || (path ?? "").ToLower().Contains(".config");

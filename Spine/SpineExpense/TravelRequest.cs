@@ -30,6 +30,11 @@ namespace SpineExpense
 
         DBCommon Db => new DBCommon(provider);
 
+        public string TravelType => Convert.ToString(Db.Scalar("SELECT traveltype FROM TravelTypeMaster WHERE traveltypeid = @p0", TravelTypeID));
+        public string CityName => Convert.ToString(Db.Scalar("SELECT CityName FROM ExpenseCityMaster WHERE CityID = @p0", CityID));
+        public string FromCityName => Convert.ToString(Db.Scalar("SELECT CityName FROM ExpenseCityMaster WHERE CityID = @p0", FromCityID));
+        public DataTable GetCityMaster() => Db.Table("SELECT CityName, CityID FROM ExpenseCityMaster ORDER BY CityName");
+
         public int TravelReqId { get; set; }
         public int emp_code { get; set; }
         public string AppStatus { get; set; } = "";

@@ -173,5 +173,43 @@ namespace SpineHREss
 
         /// <summary>Work anniversaries with the completed years (NoOfYear).</summary>
         public DataSet EmpAnniversaryDayReminders(string filter) => Db.Table(string.Format(RemSelect, "dojoin", "A") + filter).DataSet;
-    }
+    
+        /// <summary>The employee's processed days (AttenDaily) with both halves' types, colours and descriptions, late mark and each type's portion of the day.</summary>
+        public DataSet DailyAttendenceDashboard(int empCode, string fromDate, string toDate, string a4, bool a5) => Db.Table(
+            "SELECT a.Dt AS dt, t1.ColorName AS ColourValue1, t2.ColorName AS ColourValue2, t1.UserAttenType AS UserAttenType1, t2.UserAttenType AS UserAttenType2, t1.TypeDesc AS TypeDesc1, t2.TypeDesc AS TypeDesc2, "
+            + "CASE WHEN a.DAType2 = a.DAType1 THEN '---' ELSE a.DAType2 END AS UDAType2, CASE WHEN a.LateHrs > 0 THEN 1 ELSE 0 END AS LateMark, CASE WHEN a.DAType2 = a.DAType1 THEN 1.0 ELSE 0.5 END AS Portion "
+            + "FROM AttenDaily a LEFT JOIN AttenTypeMaster t1 ON t1.SpineType = a.DAType1 LEFT JOIN AttenTypeMaster t2 ON t2.SpineType = a.DAType2 WHERE a.emp_code = @p0 AND a.Dt >= @p1 AND a.Dt <= @p2 ORDER BY a.Dt",
+            empCode, DateTime.Parse(fromDate).Date, DateTime.Parse(toDate).Date).DataSet;
+
+        /// <summary>The employee's unread notifications.</summary>
+        public DataSet GetAlerts(int empCode) => Db.Table("SELECT noteid, AlertNote FROM EmpAlerts WHERE emp_code = @p0 AND IsViewed = 0 ORDER BY noteid DESC", empCode).DataSet;
+
+        /// <summary>Marks a notification read.</summary>
+        public bool UpdateViewAlert(int noteId) => Db.Exec("UPDATE EmpAlerts SET IsViewed = 1 WHERE noteid = @p0", noteId) > 0;
+
+        /// <summary>Driving licence (D) and passport (P) expiring within 30 days or expired.</summary>
+        public System.Collections.Hashtable ExpiryDateReminder(int empCode)
+        {
+            var h = new System.Collections.Hashtable();
+            var r = Db.Table("SELECT licexpdate, expirydate FROM empinfo WHERE emp_code = @p0", empCode).Rows.Cast<DataRow>().FirstOrDefault();
+            if (r == null) return h;
+            if (r["licexpdate"] is DateTime d && d <= DateTime.Today.AddDays(30)) h["D"] = "Your driving licence expires on " + d.ToString("dd-MMM-yyyy");
+            if (r["expirydate"] is DateTime p && p <= DateTime.Today.AddDays(30)) h["P"] = "Your passport expires on " + p.ToString("dd-MMM-yyyy");
+            return h;
+        }
+
+        /// <summary>The banner image of a holiday on that date at the employee's branch, else "".</summary>
+        public string GetHolidayImage(int empCode, DateTime date) => Convert.ToString(Db.Scalar(
+            "SELECT h.HolidayImage FROM Holidays h, empinfo e WHERE e.emp_code = @p0 AND h.Dt = @p1 AND (h.br_code IS NULL OR h.br_code = e.br_code)", empCode, date.Date));
+
+        /// <summary>The menu of the day: breakfast (B), lunch (L), dinner (D).</summary>
+        public DataSet MealToday(DateTime date, int empCode) => Db.Table("SELECT MealType, MealDesc FROM MealMenu WHERE MealDate = @p0", date.Date).DataSet;
+
+        /// <summary>The thought for the day of the month.</summary>
+        public string ThoughtToday(int day, int month) => Convert.ToString(Db.Scalar("SELECT Thought FROM ThoughtMast WHERE mDay = @p0 AND mMonth = @p1", day, month));
+
+        /// <summary>Serving employees with their group joining date (dojoin), limited by the caller's "and ..." condition on empinfo.</summary>
+        public DataTable getEmpGrpJoininDtl(DateTime fromDate, DateTime toDate, string filter, bool a4) =>
+            Db.Table("SELECT dojoin AS groupjoindt, emp_name, photo, designame AS DesigName, dept AS Dept FROM empinfo WHERE dojoin IS NOT NULL AND resigndate IS NULL " + filter);
+}
 }

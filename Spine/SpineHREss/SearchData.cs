@@ -70,5 +70,24 @@ namespace SpineHREss
             ds.ProviderName = "System.Data.SqlClient";
             ds.SelectCommand = "SELECT empinfo.emp_code AS Code, empinfo.emp_name AS Employee_Name, empinfo.emp_t_code AS Employee_Code FROM empinfo WHERE 1 = 1" + where + " ORDER BY empinfo.emp_name";
         }
+
+        /// <summary>The employee's approved travel requests (RequestID, Purpose, FromCity, ToCity) not yet on an expense voucher.</summary>
+        public static void TravelRequest(ref int rows, ref SqlDataSource ds, int empCode, string a4, string provider, int claimType)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT r.TravelReqId AS RequestID, r.TravelPurpose AS Purpose, f.CityName AS FromCity, c.CityName AS ToCity FROM TravelReq r LEFT JOIN ExpenseCityMaster f ON f.CityID = r.FromCityID "
+                + "LEFT JOIN ExpenseCityMaster c ON c.CityID = r.CityID WHERE r.Emp_code = @p0 AND r.AppStatus = 'A' AND NOT EXISTS (SELECT 1 FROM TravelExpenseMast m WHERE m.TravelReqId = r.TravelReqId) ORDER BY r.FromDate DESC";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
+        }
+
+        /// <summary>The travel types (TravelType, TravelTypeID).</summary>
+        public static void ShowTravelType(ref int rows, ref SqlDataSource ds, string provider, string empCode)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT traveltype AS TravelType, traveltypeid AS TravelTypeID FROM TravelTypeMaster ORDER BY traveltype";
+        }
     }
 }

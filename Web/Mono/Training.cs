@@ -13,3 +13,8 @@ public partial class Training_TrainingApproveList
         base.OnInit(e);
     }
 }
+
+public partial class Training_TrainingList
+{
+    public new System.Web.UI.ValidateRequestMode ValidateRequestMode { get; set; }
+}

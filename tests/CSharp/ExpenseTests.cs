@@ -102,4 +102,51 @@ public class ExpenseTests
         Assert.Equal("Approve Amount can not be Zero", Save(b, "A", "", (Line(b, 0), "0"), (Line(b, 1), "0")).Text(P + "lblErrMsg"));
         Assert.Equal("0", Db("SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 6 AND App_ID = 9001"));
     }
+
+    // Expense/ExpenseEntry.aspx: Suresh Rao (1004) adds unclaimed lines (Domestic, Pune) and submits them as a voucher to Meera Iyer (1005).
+    static string Day(int back) => DateTime.Today.AddDays(-back).ToString("dd-MMM-yy", System.Globalization.CultureInfo.InvariantCulture);
+
+    Browser AddLine(Browser b, int back, string head, string amount, string remark)
+    {
+        b.Post(button: N + "btnAddExpense");
+        b.Post(new Dictionary<string, string> { [N + "ddlTravelType"] = "1", [N + "ddlCity"] = "1" }, eventTarget: N + "ddlCity");
+        b.Post(new Dictionary<string, string> { [N + "txtDate"] = Day(back), [N + "ddExpense"] = head }, eventTarget: N + "ddExpense");
+        return b.Post(new Dictionary<string, string> { [N + "txtAmount"] = amount, [N + "txtRemarks"] = remark }, button: N + "btnSave");
+    }
+
+    Browser Submit(Browser b, string remark)
+    {
+        b.Post(button: N + "btnDone");
+        b.Post(new Dictionary<string, string> { [N + "ddlTravelType1"] = "1", [N + "ddlCity1"] = "1" }, eventTarget: N + "ddlCity1");
+        b.Post(button: N + "btnFilter");
+        var chk = b.Document.QuerySelectorAll("tr").Last(r => r.TextContent.Contains(remark)).QuerySelector("input[name$=chkItem]").GetAttribute("name");
+        b.Post(new Dictionary<string, string> { [chk] = "on" }, button: N + "btnFinalSubmit");
+        return b.Post(new Dictionary<string, string> { [N + "txtNarr"] = remark + " voucher" }, button: N + "btnSaveToDB");
+    }
+
+    [Fact]
+    public void EmployeeAddsALineAndSubmitsItAsAVoucherToTheApprover()
+    {
+        var b = AddLine(As("employee", 1004).Get("Expense/ExpenseEntry.aspx"), 3, "3", "250", "Client lunch");
+        Assert.Equal("Added Amount: 250.00", b.Text(P + "lblAddedAmt"));
+        Submit(b, "Client lunch");
+        Assert.Equal("", b.Text(P + "lblErrorFinal"));
+        string vouch = Db("SELECT VouchNo FROM TravelExpenseMast WHERE Narrration = 'Client lunch voucher'");
+        Assert.Equal("1004 250 1 0 ,1005,", Db("SELECT m.Emp_code || ' ' || m.TotAppAmt || ' ' || w.w_Stage || ' ' || w.Action_ID || ' ' || w.AvlbApproverList FROM TravelExpenseMast m "
+            + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = 6 AND w.App_ID = m.VouchNo WHERE m.VouchNo = " + vouch));
+        Assert.Contains("Client lunch voucher", Approvals().Html);
+        Assert.Contains("Client lunch", Open(vouch).Html);
+    }
+
+    [Fact]
+    public void LinesKeepTheHeadLimitsAndAVoucherMayNotOverlapAnother()
+    {
+        var b = As("employee", 1004).Get("Expense/ExpenseEntry.aspx");
+        Assert.StartsWith("* Meals Expense amount exceeds daily limit", AddLine(b, 2, "3", "600", "Team dinner").Text(P + "lblError1"));
+        Assert.Equal("Added Amount: 100.00", AddLine(b, 2, "3", "100", "Snacks").Text(P + "lblAddedAmt"));
+        Assert.StartsWith("* Meals Expense instance count exceeds daily limit", AddLine(b, 2, "3", "100", "Tea").Text(P + "lblError1"));
+        AddLine(b, 5, "1", "300", "Hotel taxi");
+        Assert.Equal("You have already applied expense request for same Claim Type for the selected period.", Submit(b, "Hotel taxi").Text(P + "lblErrorFinal"));
+        Assert.Equal("0", Db("SELECT VouchNo FROM TravelExpenseTrans WHERE Remarks = 'Hotel taxi'"));
+    }
 }

@@ -48,4 +48,34 @@ public class SurveyQueryTests
     {
         Assert.Equal("Survey is not define for you.", PickSurvey("employee", "2").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
     }
+
+    // The employee's query form (cl = EncodeData("emp")) with the category chosen.
+    Browser Form(string category)
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=employee");
+        b.Get("QryDesk/AddQuery.aspx?cl=ZW1w");
+        b.Post(button: P + "btnAdd");
+        b.Post(new Dictionary<string, string> { [P + "dpQueHRCategory"] = category }, eventTarget: P + "dpQueHRCategory");
+        return b;
+    }
+
+    Browser Save(Browser b, string subject, string query) => b.Post(new Dictionary<string, string> { [P + "txtSubject"] = subject, [P + "txtrQuery"] = query, [P + "ddlQuePriority"] = "4" }, button: P + "btnSave");
+
+    [Fact]
+    public void EmployeeRaisesQueryAndSeesItListed()
+    {
+        var page = Save(Form("1"), "Payslip missing bonus", "The bonus of last month is not on my payslip.");
+        Assert.Contains("Payslip missing bonus", page.Html);
+        Assert.Equal(4L, site.Scalar("HRDB", "SELECT QuePriority FROM HRQueryMast WHERE QuerySub = 'Payslip missing bonus' AND Emp_Code = 1001 AND HeadQueryId = HRQueryId AND QueryHRSubCategoryId = 1"));
+    }
+
+    [Fact]
+    public void QueryNeedsTextAndCategoryApprovers()
+    {
+        Assert.Equal("* Query can not be blank.", Save(Form("1"), "Empty", " ").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+        Assert.Equal("* Approvers are not defined for selected category, Contact your administrator.",
+            Save(Form("2"), "Leave query", "How many days are left?").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+        Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM HRQueryMast WHERE QuerySub IN ('Empty', 'Leave query')"));
+    }
 }

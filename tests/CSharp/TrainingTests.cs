@@ -95,4 +95,57 @@ public class TrainingTests
         Assert.Contains("Floor warden", b.Html);
         Assert.False(b.Has(P + "pnlEdit"));
     }
+
+    // My trainings (Training/TrainingList.aspx): Vikram Das (1006) is invited to Coaching Basics, attended Fire Safety, and First Aid is locked (66_traininglist.sql).
+    const string L = N + "ListView1$";
+
+    Browser MyTrainings()
+    {
+        var b = Session("manager&set=EmpCode:1006");
+        return b.Get("Training/TrainingList.aspx");
+    }
+
+    static string[] Names(Browser b) => b.Document.QuerySelectorAll("[id*=lblTR_NAME]").Select(e => e.TextContent).ToArray();
+
+    // Newest invitation first; the attended row offers the step that is due, a locked one none; the attended filter narrows the list.
+    [Fact]
+    public void EmployeeListsAndFiltersHisTrainings()
+    {
+        var b = MyTrainings();
+        Assert.Equal(new[] { "Coaching Basics", "Fire Safety", "First Aid" }, Names(b));
+        Assert.Equal((true, true), (b.Has(P + "ListView1_ctl02_lnkAttended_1"), b.Has(P + "ListView1_ctl02_lnkCommitments_1")));
+        Assert.False(b.Has(P + "ListView1_ctl03_lnkAttended_2"));
+        b.Post(new Dictionary<string, string> { [N + "cboAttened"] = "Y" }, eventTarget: N + "cboAttened");
+        Assert.Equal(new[] { "Fire Safety" }, Names(b));
+    }
+
+    [Fact]
+    public void EmployeeAcceptsAnInvitation()
+    {
+        var b = MyTrainings().Post(eventTarget: L + "ctl01$lnkAccetInvitation");
+        Assert.Equal("Coaching Basics", b.Text(P + "lblTrainingTitle"));
+        b.Post(new Dictionary<string, string> { [N + "cboWilling"] = "Y" }, button: N + "btnSave");
+        Assert.Equal("Saved successfully.", b.Text(P + "lblMsg"));
+        Assert.Equal("Y", site.Scalar("HRDB", "SELECT TT_WILLING FROM TrainingTrans WHERE TR_ID = 2 AND Emp_code = 1006"));
+    }
+
+    [Fact]
+    public void EmployeeRecordsAttendanceAndFeedback()
+    {
+        var b = MyTrainings().Post(eventTarget: L + "ctl02$lnkAttended");
+        b.Post(new Dictionary<string, string> { [N + "cboAttened1"] = "Y", [N + "txtFeedback"] = "Hands-on drill" }, button: N + "btnSave");
+        Assert.Equal("Y Hands-on drill", site.Scalar("HRDB", "SELECT TT_ATTENDED || ' ' || TT_Feedback FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006"));
+    }
+
+    // Saved with their dates; Clear closes the form without saving.
+    [Fact]
+    public void EmployeeSavesAndClearsCommitments()
+    {
+        var b = MyTrainings().Post(eventTarget: L + "ctl02$lnkCommitments");
+        b.Post(new Dictionary<string, string> { [N + "txtCommitDt"] = "01/03/2026", [N + "txtdedlineDt"] = "30/04/2026", [N + "txtCommitNote"] = "Run a drill" }, button: N + "btnSave");
+        Assert.Equal("2026-03-01 2026-04-30 Run a drill", site.Scalar("HRDB", "SELECT substr(TT_CommitDt, 1, 10) || ' ' || substr(TT_DeadlineDt, 1, 10) || ' ' || TT_CommitNote FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006"));
+        b.Post(eventTarget: L + "ctl02$lnkCommitments").Post(new Dictionary<string, string> { [N + "txtCommitNote"] = "Changed" }, button: N + "btnClear");
+        Assert.False(b.Has(P + "txtCommitNote"));
+        Assert.Equal("Run a drill", site.Scalar("HRDB", "SELECT TT_CommitNote FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006"));
+    }
 }
