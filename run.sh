@@ -11,6 +11,8 @@ cd "$ROOT"
 source ./settings.conf
 OUT=${OUT_DIR:-$ROOT/out}
 export MONO_IOMAP=all
+# Mono would watch every compiled file with an inotify instance of its own (128 a user by default); the site is rebuilt, not edited in place.
+export MONO_MANAGED_WATCHER=disabled
 
 build() {
   [ ! -f package.json ] || [ -d node_modules ] || npm install --no-audit --no-fund --silent
@@ -41,7 +43,8 @@ assemble() {
 
 serve() {
   assemble
-  local pids=()
+  pids=()
+  # pids is global: the EXIT trap also runs after serve has returned.
   trap 'kill ${pids[*]} 2>/dev/null; wait' EXIT
   trap 'exit 0' INT TERM
   dotnet stubs/SqlServer/bin/Release/net10.0/SqlServer.dll --port "$SQL_PORT" --data "$OUT/data" --schema "$OUT/schema" > "$OUT/sqlserver.log" 2>&1 &

@@ -615,7 +615,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                             {
                                 // For training on a future date, a willing flag of 1 is enough.
                                 // For today or earlier dates, the attended flag must be 1.
-                                if (DateTime.Today < new DateTime(dtMonth.Year, dtMonth.Month, i).Date)
+                                if (DateTime.Today < new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date)
                                 {
                                     if (Conversion.Val(Convert.ToString(dv[j]["TT_WILLING"])) == 1)
                                     {
@@ -680,7 +680,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     }
 
                     DataView dvLeaveRecords = new DataView(dtEmpLeavePlanned);
-                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# ";
+                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
                     if (dvLeaveRecords.Count > 0)
                     {
                         for (int j = 0; j < dvLeaveRecords.Count; j++)
@@ -712,7 +712,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     int cp = 0;
                     string weekdef = "";
                     DataView dvLeaveRecords = new DataView(dtLeaveRecords);
-                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# ";
+                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
                     if (dvLeaveRecords.Count > 0)
                     {
                         for (int j = 0; j < dvLeaveRecords.Count; j++)
@@ -732,7 +732,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     // actual-leave mode.
                     if (cp >= 1 && weekdef != "WO" && weekdef != "PH")
                     {
-                        if ((new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date) && IsActualLeave == true)
+                        if ((new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date) && IsActualLeave == true)
                         {
                             // The two setup flags decide which pending marks can appear. The
                             // employee code is taken from the first matching row.
@@ -742,7 +742,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                                 // timesheet week definition with a project assigned allows the
                                 // timesheet mark.
                                 if (objOthExp.getEmpExpenseGroupID(Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))) != 0
-                                    && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
+                                    && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
                                 {
 
                                     if (cssstyles.Trim() != string.Empty)
@@ -755,7 +755,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                                     }
                                 }
                                 else if (objOthExp.getEmpExpenseGroupID(Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))) != 0
-                                    && !ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
+                                    && !ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
                                 {
                                     if (cssstyles.Trim() != string.Empty)
                                     {
@@ -767,7 +767,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                                     }
                                 }
                                 else if (objOthExp.getEmpExpenseGroupID(Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))) == 0
-                                     && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
+                                     && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, Convert.ToInt32(Conversion.Val(Convert.ToString(dvLeaveRecords[0]["emp_code"])))))
                                 {
 
                                     if (cssstyles.Trim() != string.Empty)
@@ -815,7 +815,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                         // to a pending mark.
                         bool processflag = false;
                         DataView dvLeavesRecords = new DataView(dtEmpLeavePlanned);
-                        dvLeavesRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, i).Date + "# ";
+                        dvLeavesRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
                         if (dvLeavesRecords.Count > 0)
                         {
                             for (int j = 0; j < dvLeavesRecords.Count; j++)
@@ -835,25 +835,25 @@ public class ViewPlannerReport : System.Web.UI.Page
                         // the setup flags, the date and the lookups.
                         if (processflag)
                         {
-                            if (IsWeeklyOff == false && IsPaidHoliday == false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date))
+                            if (IsWeeklyOff == false && IsPaidHoliday == false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date))
                             {
                                 // This assignment replaces every class gathered so far for the
                                 // cell.
                                 cssstyles = "pendingTimesheet|pendingExpense";
                             }
-                            else if (IsWeeklyOff == false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "N" && (new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date) && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, mEmpCode))
+                            else if (IsWeeklyOff == false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "N" && (new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date) && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, mEmpCode))
                             {
                                 cssstyles += "pendingTimesheet";
                             }
-                            else if (IsWeeklyOff == false && IsPaidHoliday != false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date) && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, mEmpCode))
+                            else if (IsWeeklyOff == false && IsPaidHoliday != false && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date) && ObjTimeSheet.CheckTSWeekDefAndProjAssigned(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, mEmpCode))
                             {
                                 cssstyles += "pendingTimesheet";
                             }
-                            else if (IsPaidHoliday == false && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "N" && (new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date) && (objOthExp.getEmpExpenseGroupID(mEmpCode) != 0))
+                            else if (IsPaidHoliday == false && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "N" && (new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date) && (objOthExp.getEmpExpenseGroupID(mEmpCode) != 0))
                             {
                                 cssstyles += "pendingExpense";
                             }
-                            else if (IsPaidHoliday == false && IsWeeklyOff != false && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, i).Date < DateTime.Today.Date) && (objOthExp.getEmpExpenseGroupID(mEmpCode) != 0))
+                            else if (IsPaidHoliday == false && IsWeeklyOff != false && Convert.ToString(hdnShowPendingExpense.Value ?? "") == "Y" && Convert.ToString(hdnShowPendingTimeSheet.Value ?? "") == "Y" && (new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date < DateTime.Today.Date) && (objOthExp.getEmpExpenseGroupID(mEmpCode) != 0))
                             {
                                 cssstyles += "pendingExpense";
                             }
@@ -876,7 +876,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                 {
                     if (requestedDtText == "")
                     {
-                        requestedDtText = SpineCommon.GlobalFunctions.FormatDate(new DateTime(dtMonth.Year, dtMonth.Month, i).Date, 133);
+                        requestedDtText = SpineCommon.GlobalFunctions.FormatDate(new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date, 133);
                         str.Append("Request Date: ");
                         str.Append(requestedDtText);
                     }

@@ -112,6 +112,8 @@ namespace HRUserSetup
 
         /// <summary>The prefix shown before request numbers (query desk).</summary>
         public string DisplayReqPrefix { get; set; } = "";
+        /// <summary>Team planner (WebUserSetup, Y/N): employee details, swipe entry for supervisors, pending time sheet and expense marks.</summary>
+        public string ShowEmpDtls { get; set; } = ""; public string ShowSwipeDtls { get; set; } = ""; public string ShowPendingTimeSheet { get; set; } = ""; public string ShowPendingExpense { get; set; } = "";
         public void GetVisitorHRSett() => Fill(Row("DisplayReqPrefix"));
 
         public PayslipUserSetUp() : this(Convert.ToString(HttpContext.Current?.Session?["Provider"])) { }

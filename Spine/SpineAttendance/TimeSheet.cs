@@ -14,6 +14,10 @@ namespace SpineAttendance
         readonly string provider = Convert.ToString(HttpContext.Current?.Session?["Provider"]);
         DBCommon Db => new DBCommon(provider);
 
+        /// <summary>Whether an active time sheet week covers the day and the employee has a project assigned.</summary>
+        public bool CheckTSWeekDefAndProjAssigned(DateTime date, int empCode) =>
+            Db.Scalar("SELECT 1 FROM TimeSheetDef WHERE IsActive = 1 AND FromDt <= @p0 AND ToDt >= @p0 AND EXISTS (SELECT 1 FROM TSEmpProject WHERE emp_code = @p1)", date.Date, empCode) != null;
+
         public int SheetMastId { get; set; }
         public int SheetId { get; set; }
         public int emp_code { get; set; }

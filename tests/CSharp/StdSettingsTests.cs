@@ -21,16 +21,6 @@ public class StdSettingsTests
 
     static string Field(string name) => "ctl00$BodyContentPlaceHolder$" + name;
 
-    // A save that changes web.config restarts the site (as IIS does): go on once the new one answers.
-    Browser Save(System.Func<Browser> post)
-    {
-        string Domain() => site.NewBrowser().Get("TestSession.aspx?domain=1").Html;
-        string before = Domain();
-        var page = post();
-        for (int i = 0; i < 150 && Domain() == before; i++) System.Threading.Thread.Sleep(200);
-        return page;
-    }
-
     [Fact]
     public void ShowsCurrentSettingsToAdminOnly()
     {
@@ -44,7 +34,7 @@ public class StdSettingsTests
     [Fact]
     public void SavesGeoVendorKeyAndLogo()
     {
-        var page = Save(() => Open().Post(new Dictionary<string, string> { [Field("ddlLocationKeyVendor")] = "ArcGIS", [Field("txtGeolocationKey")] = "KEY-123", [Field("txtLogoImagePath")] = @"images\logo2.png" }, Field("btnSave")));
+        var page = Open().Post(new Dictionary<string, string> { [Field("ddlLocationKeyVendor")] = "ArcGIS", [Field("txtGeolocationKey")] = "KEY-123", [Field("txtLogoImagePath")] = @"images\logo2.png" }, Field("btnSave"));
         Assert.Equal("Settings saved successfully", page.Text("ctl00_BodyContentPlaceHolder_lblMsg"));
         Assert.Contains("<add key=\"GeoAPI\" value=\"KEY-123\" />", WebConfig());
         Assert.Contains("<add key=\"LocationKeyVendor\" value=\"ArcGIS\" />", WebConfig());
@@ -56,14 +46,14 @@ public class StdSettingsTests
     [Fact]
     public void SwitchesCaptchaOnAndOff()
     {
-        Save(() => Open().Post(new Dictionary<string, string> { [Field("chkCaptchaCode")] = "on" }, Field("btnSave")));
+        Open().Post(new Dictionary<string, string> { [Field("chkCaptchaCode")] = "on" }, Field("btnSave"));
         Assert.Contains("<add key=\"SetCaptchaAuthentication\" value=\"Y\" />", WebConfig());
         Assert.True(site.NewBrowser().Get("Login.aspx").Has("txtCaptchaCode"));
         var page = Open();
         var box = page.Document.GetElementById("ctl00_BodyContentPlaceHolder_chkCaptchaCode");
         Assert.True(box.HasAttribute("checked"));
         box.RemoveAttribute("checked");
-        Save(() => page.Post(button: Field("btnSave")));
+        page.Post(button: Field("btnSave"));
         Assert.Contains("<add key=\"SetCaptchaAuthentication\" value=\"N\" />", WebConfig());
         Assert.False(site.NewBrowser().Get("Login.aspx").Has("txtCaptchaCode"));
     }
@@ -71,7 +61,7 @@ public class StdSettingsTests
     [Fact]
     public void CopiesMailAndSmsSettingsFromHr()
     {
-        var page = Save(() => Open().Post(button: Field("btnGenerateSMTP")));
+        var page = Open().Post(button: Field("btnGenerateSMTP"));
         Assert.Equal("Data updated successfully.", page.Text("ctl00_BodyContentPlaceHolder_lblMsg"));
         var config = WebConfig();
         Assert.Contains("<network host=\"127.0.0.1\" password=\"mailpass\" port=\"25\" userName=\"hr@acme.example\"", config);

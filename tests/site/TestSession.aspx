@@ -1,11 +1,9 @@
 <%@ Page Language="C#" EnableSessionState="True" %>
 <%-- Test helper, deployed only by the test run. ?as=employee|manager|hr: the session a sign-in of that sample employee leaves
-     (Login's keys, read through the same library calls, as behind the licence check); then ?set=key:value,key:value. ?domain: the running site's id. --%>
+     (Login's keys, read through the same library calls, as behind the licence check); then ?set=key:value,key:value. --%>
 <script runat="server">
-    static readonly string Started = Guid.NewGuid().ToString();
     protected void Page_Load(object sender, EventArgs e)
     {
-        if (Request["domain"] != null) { Response.Write(Started); return; }
         string user = Request["as"] == "employee" ? "EMP1001" : Request["as"] == "manager" ? "MGR1002" : Request["as"] == "hr" ? "HR1003" : null;
         if (user != null) SignIn("ACME", user);
         foreach (var pair in (Request["set"] ?? "").Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries))

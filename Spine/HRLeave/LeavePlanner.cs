@@ -1,0 +1,49 @@
+using System;
+using System.Data;
+using SpineDBCommon.Interface;
+
+namespace HRLeave
+{
+    /// <summary>The team planner: an employee's teams, the members' planned (LeavePlanner) and actual (approved LeaveApp, punches) days.</summary>
+    public class LeavePlanner
+    {
+        readonly string provider;
+        public Exception ex;
+
+        public LeavePlanner(string provider)
+        {
+            this.provider = provider;
+        }
+
+        const string Members = "SELECT emp_code FROM TeamMastTrans WHERE TeamId = @p0 AND (IsPublic = 1 OR emp_code = @p3)";
+
+        public DataTable GetTeamNamesForEmp(int empCode)
+        {
+            try
+            {
+                return new DBCommon(provider).Table("SELECT t.TeamId, t.TeamName FROM TeamMast t INNER JOIN TeamMastTrans m ON m.TeamId = t.TeamId WHERE m.emp_code = @p0 ORDER BY t.TeamName", empCode);
+            }
+            catch (Exception e)
+            {
+                ex = e;
+                return new DataTable();
+            }
+        }
+
+        public DataView GetLeavePlannerDataForTeamEmp(int teamId, DateTime fromDate, DateTime toDate, int empCode)
+        {
+            return new DBCommon(provider).Table("SELECT emp_code AS Emp_code, FromDate AS fromDate, ToDate AS toDate, PlannerType, Remark FROM LeavePlanner "
+                + "WHERE FromDate <= @p2 AND ToDate >= @p1 AND emp_code IN (" + Members + ")", teamId, fromDate.Date, toDate.Date, empCode).DefaultView;
+        }
+
+        /// <summary>Approved leave (LeaveType ---) and OD (O), and days with punches (Module CardPunch, their count).</summary>
+        public DataView GetActualLeavesDataForTeamEmp(int teamId, DateTime fromDate, DateTime toDate, int empCode)
+        {
+            return new DBCommon(provider).Table("SELECT Emp_code, From_Date AS fromDate, To_Date AS toDate, TransNo AS Transno, RefTransNo, LeaveType, "
+                + "CASE WHEN LeaveType = 'O' THEN '' ELSE AppType END AS AppType, 'Leave' AS Module, Remarks AS Remark, 0 AS CardPunch, 0 AS TT_WILLING, 0 AS TT_ATTENDED "
+                + "FROM LeaveApp WHERE AppStatus = 'A' AND RefTransNo IS NULL AND From_Date <= @p2 AND To_Date >= @p1 AND Emp_code IN (" + Members + ") "
+                + "UNION ALL SELECT emp_code, Dt, Dt, 0, NULL, '', '', 'CardPunch', 'Card punch', COUNT(*), 0, 0 FROM SwipeData "
+                + "WHERE Dt >= @p1 AND Dt <= @p2 AND emp_code IN (" + Members + ") GROUP BY emp_code, Dt", teamId, fromDate.Date, toDate.Date, empCode).DefaultView;
+        }
+    }
+}
