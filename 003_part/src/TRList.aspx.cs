@@ -2,7 +2,7 @@ using System;
 using SpineCommon;
 using SpineExpense;
 
-public class TravelDesk_TRList : System.Web.UI.Page
+public partial class TravelDesk_EmpTRList : System.Web.UI.Page
 {
     protected System.Web.UI.WebControls.Label lblTopHeader;
     protected System.Web.UI.WebControls.Label lblHeader;

@@ -350,6 +350,8 @@ public partial class TravelDesk_TRList : System.Web.UI.Page
     {
         HiddenField hdnTravelReqId = (HiddenField)ListView1.Items[ListView1.SelectedIndex].FindControl("hdnTravelReqId");
         int iTravelRequestId = Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnTravelReqId.Value));
+        // The selection rebinds the list, whose source is set up only on the first load.
+        FillTravelReqList();
         if (iTravelRequestId != 0)
         {
             Response.Redirect(Session["AppBaseUrl"] + "/TravelDesk/TREntry.aspx?clfrm=" + General.EncodeData("HOD") + "&req=" + General.EncodeData(getRequestType()) + "&trid=" + General.EncodeData(hdnTravelReqId.Value), false);

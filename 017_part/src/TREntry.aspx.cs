@@ -108,6 +108,7 @@ public partial class TravelDesk_TREntry : System.Web.UI.Page, System.Web.Session
                     {
 
                         pnlAprRemark.Visible = true;
+                        imgDelFile.Visible = false;
                         btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx?cl=" + General.EncodeData("travel");
 
                         if (General.DecodeData(Convert.ToString(Request["req"] ?? "").Trim()) == "I")
@@ -1192,6 +1193,7 @@ public partial class TravelDesk_TREntry : System.Web.UI.Page, System.Web.Session
             else
             {
                 lnkAttachment.Visible = true;
+                imgDelFile.Visible = true;
                 lnkAttachment.Target = "_blank";
                 lnkAttachment.NavigateUrl = General.GetDownloadURL(Travel_DocPath, AttchFile, "", "~/", true);
 

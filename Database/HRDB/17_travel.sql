@@ -64,9 +64,9 @@ GO
 -- Travel requests (module 7) follow one approval stage at level 1.
 INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (7, 1, 1)
 GO
--- Suresh Rao's (1004) tour of next week, and his request on it awaiting Meera Iyer (1005).
+-- Suresh Rao's (1004) tour of next week, and his request on it (with an itinerary attached) awaiting Meera Iyer (1005).
 INSERT INTO TourMaster VALUES (1, 1004, 'TC0001', DATEADD(day, 7, CONVERT(date, GETDATE())), DATEADD(day, 10, CONVERT(date, GETDATE())), 'Vendor audits', 0)
 GO
-INSERT INTO TravelReq (TravelReqId, Emp_code, ReqDate, FromDate, ToDate, TravelLocation, TravelPurpose, AppStatus, IsEditable, TravelRequestGroupId, TravelCategoryId, TravelModeId, JourneyMode, TravelTypeID, CityID, FromCityID, TourId)
-VALUES (1701, 1004, CONVERT(date, GETDATE()), DATEADD(day, 7, CONVERT(date, GETDATE())), DATEADD(day, 8, CONVERT(date, GETDATE())), 'Pune', 'Vendor audit', 'I', 'Y', 1, 1, 1, 2, 1, 1, 2, 1)
+INSERT INTO TravelReq (TravelReqId, Emp_code, ReqDate, FromDate, ToDate, TravelLocation, TravelPurpose, AppStatus, IsEditable, TravelRequestGroupId, TravelCategoryId, TravelModeId, JourneyMode, TravelTypeID, CityID, FromCityID, TourId, ReqTime, Attachment)
+VALUES (1701, 1004, CONVERT(date, GETDATE()), DATEADD(day, 7, CONVERT(date, GETDATE())), DATEADD(day, 8, CONVERT(date, GETDATE())), 'Pune', 'Vendor audit', 'I', 'Y', 1, 1, 1, 2, 1, 1, 2, 1, GETDATE(), 'itinerary1701.pdf')
 GO

@@ -14,11 +14,24 @@ namespace SpineExpense
     {
         readonly string provider = Convert.ToString(HttpContext.Current?.Session?["Provider"]);
 
-        /// <summary>The approver's list of requests for a report type ("H": all).</summary>
+        /// <summary>The approver's list of requests for a status code (I, A, R, L; any other: all).</summary>
         public void GetAdminSqlNew(SqlDataSource ds, string reportType, string empCode)
         {
-            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.TravelRequest, "TravelReq", "TravelReqId", reportType, empCode,
+            string status = reportType == "I" ? "In Process" : reportType == "A" ? "Approved" : reportType == "R" ? "Rejected" : reportType == "L" ? "Lapsed" : "";
+            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.TravelRequest, "TravelReq", "TravelReqId", status, empCode,
                 columns: "TravelReq.*, e.emp_t_code, e.emp_name, (SELECT m.TravelModeName FROM TravelModeMast m WHERE m.TravelModeId = TravelReq.TravelModeId) AS TravelModeName");
+        }
+
+        /// <summary>The employee's own requests with the status code (I, A, R, L), latest first.</summary>
+        public void TravelRequestList(SqlDataSource ds, int empCode, string status)
+        {
+            ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
+            ds.ProviderName = "System.Data.SqlClient";
+            ds.SelectCommand = "SELECT TravelReqId AS TReqID, FromDate, ToDate, TravelLocation, TravelPurpose, (SELECT m.TravelModeName FROM TravelModeMast m WHERE m.TravelModeId = TravelReq.TravelModeId) AS TravelModeName "
+                + "FROM TravelReq WHERE Emp_code = @p0 AND AppStatus = @p1 ORDER BY TravelReqId DESC";
+            ds.SelectParameters.Clear();
+            ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
+            ds.SelectParameters.Add("p1", TypeCode.String, status);
         }
 
         public TravelRequest() { }
@@ -96,7 +109,7 @@ namespace SpineExpense
         }
 
         /// <summary>Saves the request. A new one (TravelReqId 0) gets the next id and enters the travel workflow at stage 1. An approver's decision
-        /// (AppStatus A/R) closes the pending stage (ErrMsg when none awaits); an approval followed by another stage of the employee's approvers stays in process.</summary>
+        /// (AppStatus A/R) closes the pending stage (ErrMsg when none awaits) and writes only the approval columns; an approval followed by another stage of the employee's approvers stays in process.</summary>
         public bool SaveTravelRequest(bool a1, bool a2)
         {
             try
@@ -116,6 +129,8 @@ namespace SpineExpense
                         + "WHERE r.WorkModule_ID = @p0 AND r.w_Stage = (SELECT MAX(w_Stage) FROM WorkFlow_Log WHERE WorkModule_ID = @p0 AND App_ID = @p1) + 1", module, TravelReqId, emp_code) > 0)
                         AppStatus = "I";
                     ApproveDate = AppStatus == "I" ? (DateTime?)null : DateTime.Now;
+                    return db.Exec("UPDATE TravelReq SET AppStatus = @p0, ApproveDate = @p1, AdminFeedback = @p2, ActualApproverCode = @p3 WHERE TravelReqId = @p4",
+                        AppStatus, ApproveDate, AdminFeedback, ActualApproverCode, TravelReqId) > 0;
                 }
                 bool add = TravelReqId == 0;
                 if (add) TravelReqId = Convert.ToInt32(db.Scalar("SELECT ISNULL(MAX(TravelReqId), 0) + 1 FROM TravelReq"));

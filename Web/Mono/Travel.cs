@@ -9,6 +9,11 @@ public partial class TravelDesk_TRList
     protected override void OnInit(System.EventArgs e) { var c = SqlDataSource1.SelectParameters; base.OnInit(e); }
 }
 
+public partial class TravelDesk_EmpTRList
+{
+    protected override void OnInit(System.EventArgs e) { var c = SqlDataSource1.SelectParameters; base.OnInit(e); }
+}
+
 public partial class TravelDesk_TourMaster
 {
     protected override void OnInit(System.EventArgs e) { var c = SqlDataSource1.SelectParameters; base.OnInit(e); }

@@ -1,6 +1,7 @@
 using System;
 using System.Collections.Generic;
 using System.Globalization;
+using System.Linq;
 using System.Text;
 using Site;
 using Xunit;
@@ -66,17 +67,52 @@ public class TravelTests
         Assert.Equal("Vendor audit", b.Document.GetElementById(P + "txtTPurpose").GetAttribute("value"));
         Assert.True(b.Document.GetElementById(P + "txtTPurpose").HasAttribute("disabled"));
         Assert.False(b.Has(P + "btnSave"));
+        Assert.True(b.Has(P + "imgDelFile"));
+    }
+
+    // The postback target of the list row whose hidden or label field holds the request id.
+    static string SelectLink(Browser b, string field, int id) => b.Document.QuerySelectorAll("[id*=" + field + "]")
+        .First(e => (e.GetAttribute("value") ?? e.TextContent) == id.ToString()).Closest("div").QuerySelector("a[id*=lnkSelect]").GetAttribute("href").Split('\'')[1];
+
+    [Fact]
+    public void EmployeeListsHisRequestsByStatusAndOpensOne()
+    {
+        Apply();
+        int id = LastRequest();
+        Assert.DoesNotContain(">" + id + "<", As("1004").Get("TravelDesk/TRList.aspx?rp=" + Enc("Approved")).Html);
+        var b = As("1004").Get("TravelDesk/TRList.aspx?rp=" + Enc("In Process"));
+        Assert.Equal("Recent Applications", b.Text(P + "lblHeader"));
+        Assert.Contains("Purpose: Client meeting", b.Html);
+        b.Post(eventTarget: SelectLink(b, "lblTReqID", id));
+        Assert.EndsWith("/TravelDesk/TREntry.aspx", b.Url.AbsolutePath);
+        Assert.Equal("Request ID - " + id, b.Text(P + "lblTravelID"));
+    }
+
+    [Fact]
+    public void ApproverListsFilterByStatusAndOpenARequest()
+    {
+        Apply();
+        int id = LastRequest();
+        Assert.DoesNotContain("value=\"" + id + "\"", As("1005").Get("TravelDesk/TRApproveList.aspx?rp=" + Enc("Approved Applications")).Html);
+        var b = As("1005").Get("TravelDesk/TRApproveList.aspx?rp=" + Enc("Recent Applications"));
+        b.Post(eventTarget: SelectLink(b, "hdnTravelReqId", id));
+        Assert.EndsWith("/TravelDesk/TREntry.aspx", b.Url.AbsolutePath);
+        Assert.Equal("Request ID - " + id, b.Text(P + "lblTravelID"));
+        Assert.True(b.Has(P + "cboStatus"));
     }
 
     [Fact]
     public void ApproverApprovesFromEntryFormRemarkNeededToReject()
     {
         var b = As("1005").Get("TravelDesk/TREntry.aspx?clfrm=" + Enc("HOD") + "&req=" + Enc("I") + "&trid=" + Enc("1701"));
+        Assert.False(b.Has(P + "imgDelFile"));
+        object reqTime = site.Scalar("HRDB", "SELECT ReqTime FROM TravelReq WHERE TravelReqId = 1701");
         Assert.Equal("* Remark can not be blank for rejected item.", b.Post(new Dictionary<string, string> { [F + "cboStatus"] = "R" }, button: F + "btnSave").Text(P + "lblErrMsg"));
         b.Post(new Dictionary<string, string> { [F + "cboStatus"] = "A", [F + "txtAprRemark"] = "Go ahead" }, button: F + "btnSave");
         Assert.EndsWith("/HodReqHome.aspx", b.Url.AbsolutePath);
         Assert.Equal("A", site.Scalar("HRDB", "SELECT AppStatus FROM TravelReq WHERE TravelReqId = 1701"));
         Assert.Equal(2L, site.Scalar("HRDB", "SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 7 AND App_ID = 1701"));
+        Assert.Equal(("itinerary1701.pdf", reqTime), (site.Scalar("HRDB", "SELECT Attachment FROM TravelReq WHERE TravelReqId = 1701"), site.Scalar("HRDB", "SELECT ReqTime FROM TravelReq WHERE TravelReqId = 1701")));
     }
 
     [Fact]
