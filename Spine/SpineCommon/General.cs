@@ -314,7 +314,9 @@ namespace SpineCommon
         /// <summary>False when the text holds one of the characters > &lt; % /.</summary>
         public static bool IsSpecialCharsAllow(string value) => (value ?? "").IndexOfAny(new[] { '>', '<', '%', '/' }) < 0;
 
-        public static bool ValidateDate(string date) => DateTime.TryParse(date, out _);
+        /// <summary>Whether the text is a date or a time in the program's formats (dd-MMM-yy as FormatDate style 6 writes it, dd-MMM-yyyy, dd/MM/yyyy; HH:mm, HH:mm:ss, hh:mm tt).</summary>
+        public static bool ValidateDate(string date) => DateTime.TryParseExact((date ?? "").Trim(), new[] { "d-MMM-yy", "d-MMM-yyyy", "d/M/yyyy", "H:mm", "H:mm:ss", "hh:mm tt" },
+            System.Globalization.CultureInfo.CurrentCulture, System.Globalization.DateTimeStyles.None, out _);
 
         /// <summary>Whether an attachment of the extension (".pdf") may be uploaded (DocExtensions1).</summary>
         public static bool ValidateUploadFileType(string ext) => DocExtensions1.Split(',').Contains((ext ?? "").ToLower());

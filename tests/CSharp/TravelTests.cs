@@ -135,6 +135,7 @@ public class TravelTests
     {
         var b = As("1001").Get("TravelDesk/TourMaster.aspx");
         b.Post(button: F + "btnAddTour");
+        Assert.Equal("* From Date should be in dd-MMM-yy format.", b.Post(new Dictionary<string, string> { [F + "txtFromDt"] = "31-Feb-27", [F + "txtToDt"] = Day(33) }, button: F + "btnSave").Text(P + "lblErrMsg"));
         Assert.StartsWith("* Tour From date and To date can not be same", b.Post(new Dictionary<string, string> { [F + "txtFromDt"] = Day(30), [F + "txtToDt"] = Day(30) }, button: F + "btnSave").Text(P + "lblErrMsg"));
         b.Post(new Dictionary<string, string> { [F + "txtToDt"] = Day(33), [F + "txtRemark"] = "Expo" }, button: F + "btnSave");
         b.Post(eventTarget: System.Text.RegularExpressions.Regex.Match(b.Document.QuerySelector("a[id*=lnkViewDetail]").GetAttribute("href"), @"'([^']+)'").Groups[1].Value);
