@@ -146,6 +146,8 @@ public partial class SelfService_ReimDetails : System.Web.UI.Page
             obj.ReimVouchEntry(PayHead, ref SqlDataSource3);
         }
 
+        // The heads' grid is bound again with the selection: its source gets its command here too.
+        getReimData();
         ScriptManager.RegisterStartupScript(this.Page, this.GetType(), "CallMyFunction", "javascript:MyFunction(); ", true);
     }
 

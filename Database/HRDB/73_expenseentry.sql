@@ -24,3 +24,16 @@ UPDATE WebUserSetup SET ShowProjectTE = 'N', RestrictFutureDtTE = 'Y', SetBackDa
 GO
 UPDATE CurrencyMast SET ConvRate = 1
 GO
+-- Ravi Kumar's (1001) vouchers of 29_hodreqhome.sql, 1 in process with Anita Sharma (1002) and 2 approved: their lines as the entry page writes them.
+UPDATE TravelExpenseTrans SET SerialNo = 1, ExpenseID = 1, ExpenseDt = DATEADD(day, -3, CONVERT(date, GETDATE())), ClaimedAmt = 1000, ApproveAmt = 1000, DisApproveAmt = 0, Remarks = 'Airport taxi',
+    ConvRate = 1, VouchDoc = '', VouchPayBillDoc = '', TravelTypeID = 1, CityID = 1, EntryEmpCode = 1001, ClaimType = 0 WHERE VouchNo = 1
+GO
+INSERT INTO TravelExpenseTrans (VouchNo, CurrencyId, SerialNo, ExpenseID, ExpenseDt, ClaimedAmt, ApproveAmt, DisApproveAmt, Remarks, ConvRate, VouchDoc, VouchPayBillDoc, TravelTypeID, CityID, EntryEmpCode, ClaimType)
+VALUES (1, 1, 2, 2, DATEADD(day, -2, CONVERT(date, GETDATE())), 1500, 1500, 0, 'Hotel', 1, '', '', 1, 1, 1001, 0)
+GO
+UPDATE TravelExpenseTrans SET SerialNo = 1, ExpenseID = 1, ExpenseDt = DATEADD(day, -45, CONVERT(date, GETDATE())), ClaimedAmt = 800, ApproveAmt = 800, DisApproveAmt = 0, Remarks = 'Train fare',
+    ConvRate = 1, VouchDoc = '', VouchPayBillDoc = '', TravelTypeID = 1, CityID = 2, EntryEmpCode = 1001, ClaimType = 0 WHERE VouchNo = 2
+GO
+-- Meera Iyer (1005) gets the mail of the vouchers she is to approve.
+UPDATE empinfo SET EmailAdd = 'meera.iyer@acme.example' WHERE emp_code = 1005
+GO

@@ -94,21 +94,22 @@ namespace SpineExpense
         public void GetExpenseCityTypeDetails(int cityId) =>
             ExpenseCityTypeID = Convert.ToInt32(objDB.Scalar("SELECT CityTypeID FROM ExpenseCityMaster WHERE CityID = @p0", cityId) ?? 0);
 
-        /// <summary>The head's limits (DailyAmt, MonthlyAmt, YearlyAmt); the amounts already approved on other vouchers on the day, in the month and the year of expDate (Day/Month/Year, amount); the period's approved lines.</summary>
+        /// <summary>The head's limits (DailyAmt, MonthlyAmt, YearlyAmt); the amounts already approved on the employee's vouchers on the day, in the month and the year of expDate (Day/Month/Year, amount);
+        /// in the same shape, the amounts still pending: his unclaimed lines and the lines of his vouchers in process.</summary>
         public DataSet GetExpenseLimits(int empCode, int expenseId, DateTime fromDate, DateTime expDate, int cityTypeId, int travelTypeId, out string chkCutoff)
         {
             chkCutoff = "0";
             var ds = new DataSet();
             void Add(DataTable t, string n) { t.TableName = n; ds.Tables.Add(t); }
             Add(objDB.Table("SELECT DailyAmt, MonthlyAmt, YearlyAmt, AllowAddAmt FROM ExpenseLimit WHERE ExpenseID = @p0", expenseId).Copy(), "T1");
-            const string approved = "FROM TravelExpenseTrans t INNER JOIN TravelExpenseMast m ON m.VouchNo = t.VouchNo WHERE m.Emp_code = @p0 AND t.ExpenseID = @p1 "
-                + "AND NOT EXISTS (SELECT 1 FROM WorkFlow_Log w WHERE w.WorkModule_ID = 6 AND w.App_ID = m.VouchNo AND w.Action_ID <> 2)";
-            Add(objDB.Table("SELECT 'Day', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + approved + " AND t.ExpenseDt = @p2 "
-                + "UNION ALL SELECT 'Month', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + approved + " AND t.ExpenseDt BETWEEN @p3 AND @p4 "
-                + "UNION ALL SELECT 'Year', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + approved + " AND t.ExpenseDt BETWEEN @p5 AND @p6",
+            DataTable Sums(string lines) => objDB.Table("SELECT 'Day', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + lines + " AND t.ExpenseDt = @p2 "
+                + "UNION ALL SELECT 'Month', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + lines + " AND t.ExpenseDt BETWEEN @p3 AND @p4 "
+                + "UNION ALL SELECT 'Year', ISNULL(SUM(t.ApproveAmt * ISNULL(t.ConvRate, 1)), 0) " + lines + " AND t.ExpenseDt BETWEEN @p5 AND @p6",
                 empCode, expenseId, expDate.Date, new DateTime(expDate.Year, expDate.Month, 1), new DateTime(expDate.Year, expDate.Month, 1).AddMonths(1).AddDays(-1),
-                new DateTime(expDate.Year, 1, 1), new DateTime(expDate.Year, 12, 31)).Copy(), "T2");
-            Add(objDB.Table("SELECT t.ExpenseDt, t.ApproveAmt " + approved + " AND t.ExpenseDt BETWEEN @p2 AND @p3", empCode, expenseId, fromDate.Date, expDate.Date).Copy(), "T3");
+                new DateTime(expDate.Year, 1, 1), new DateTime(expDate.Year, 12, 31)).Copy();
+            const string lines = "FROM TravelExpenseTrans t LEFT JOIN TravelExpenseMast m ON m.VouchNo = t.VouchNo WHERE ISNULL(m.Emp_code, t.EntryEmpCode) = @p0 AND t.ExpenseID = @p1 ";
+            Add(Sums(lines + "AND t.VouchNo <> 0 AND NOT EXISTS (SELECT 1 FROM WorkFlow_Log w WHERE w.WorkModule_ID = 6 AND w.App_ID = m.VouchNo AND w.Action_ID <> 2)"), "T2");
+            Add(Sums(lines + "AND (t.VouchNo = 0 OR EXISTS (SELECT 1 FROM WorkFlow_Log w WHERE w.WorkModule_ID = 6 AND w.App_ID = t.VouchNo AND w.Action_ID = 0))"), "T3");
             return ds;
         }
 
@@ -326,7 +327,7 @@ namespace SpineExpense
             return true;
         }
 
-        /// <summary>The employee's submission: a new voucher holding the selected unclaimed lines, its first workflow stage opened.</summary>
+        /// <summary>The employee's submission: a new voucher holding the selected unclaimed lines in its city, its first workflow stage opened, mailed to that stage's approvers.</summary>
         bool SubmitVoucher()
         {
             VouchNo = Convert.ToInt32(objDB.Scalar("SELECT ISNULL(MAX(VouchNo), 0) + 1 FROM TravelExpenseMast"));
@@ -334,9 +335,15 @@ namespace SpineExpense
                 + "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13)", VouchNo, EmpCode, AppDate, ExpFromDate.Date, ExpToDate.Date, TotAppAmt, TotApproveAmt, TotDissallowAmt,
                 ExpenseReasonId ?? 0, (object)GroupId ?? DBNull.Value, (object)TravelReqId ?? DBNull.Value, TravelTypeID, Narrration, (int)ClaimType);
             foreach (DataRow r in dtMobExpenseDetails.Rows)
-                objDB.Exec("UPDATE TravelExpenseTrans SET VouchNo = @p0 WHERE VouchNo = 0 AND SerialNo = @p1 AND EntryEmpCode = @p2", VouchNo, r["SerialNo"], EmpCode);
+                objDB.Exec("UPDATE TravelExpenseTrans SET VouchNo = @p0, CityID = @p3 WHERE VouchNo = 0 AND SerialNo = @p1 AND EntryEmpCode = @p2", VouchNo, r["SerialNo"], EmpCode, ExpenseCityID);
             objDB.Exec("INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, AvlbApproverList, Apr_Emp_Code) SELECT r.WorkModule_ID, @p1, @p2, r.w_Stage, 0, ',' + CAST(we.Apr_Emp_Code AS nvarchar(20)) + ',', we.Apr_Emp_Code "
                 + "FROM WorkFlow_Rule r INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p2 WHERE r.WorkModule_ID = @p0 AND r.w_Stage = 1", (int)WorkFlowRules.Modules.Expense, VouchNo, EmpCode);
+            string body = EmpName_WF + " (" + EmpTcode_WF + ") has submitted expense voucher " + VouchNo + " for " + GlobalFunctions.FormatDate(ExpFromDate, 6) + " to " + GlobalFunctions.FormatDate(ExpToDate, 6)
+                + ", amount " + TotAppAmt + ".\r\nNarration: " + Narrration;
+            string from = string.IsNullOrEmpty(EmpEmail_WF) ? Convert.ToString(objDB.Scalar("SELECT AdminEmailAdd FROM WebUserSetup")) : EmpEmail_WF;
+            foreach (DataRow r in objDB.Table("SELECT e.EmailAdd FROM WorkFlow_Log w INNER JOIN empinfo e ON w.AvlbApproverList LIKE '%,' + CAST(e.emp_code AS nvarchar(20)) + ',%' "
+                + "WHERE w.WorkModule_ID = @p0 AND w.App_ID = @p1 AND w.Action_ID = 0 AND e.EmailAdd <> ''", (int)WorkFlowRules.Modules.Expense, VouchNo).Rows)
+                GlobalFunctions.SendEMail(from, Convert.ToString(r[0]), "Expense voucher of " + EmpName_WF, body, false);
             return true;
         }
     }

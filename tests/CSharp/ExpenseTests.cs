@@ -19,7 +19,7 @@ public class ExpenseTests
     Browser As(string who, int emp)
     {
         var b = site.NewBrowser();
-        b.Get("TestSession.aspx?as=" + who + "&set=EmpCode:" + emp);
+        b.Get("TestSession.aspx?as=" + who + "&set=EmpCode:" + emp + (emp == 1004 ? ",EmpName:Suresh Rao,EmpTCode:EMP1004" : ""));
         return b;
     }
 
@@ -46,6 +46,7 @@ public class ExpenseTests
         Assert.Contains("Medical", b.Text(P + "GridView1"));
         Assert.Contains("Available For Claim", b.Html);
         b.Post(eventTarget: N + "GridView1", eventArgument: "Select$1");
+        Assert.Contains("Medical", b.Text(P + "GridView1"));
         Assert.Contains("June , 2024", b.Text(P + "GridView2"));
         Assert.Contains("Pharmacy bills", b.Text(P + "GridView3"));
     }
@@ -95,6 +96,20 @@ public class ExpenseTests
     }
 
     [Fact]
+    public void ApproverRejectsASampleVoucher()
+    {
+        var b = As("manager", 1002).Get("Expense/ExpenseApproveList.aspx?rp=" + Enc("Recent Applications"));
+        try
+        {
+            Save(b, "R", "Duplicate claim", (Item(b, "1") + "$chkItem", "on"));
+            Assert.Equal("", b.Text(P + "lblErrMsg"));
+            Assert.Equal("0 2500 3", Db("SELECT m.TotApproveAmt || ' ' || m.TotDissallowAmt || ' ' || w.Action_ID FROM TravelExpenseMast m INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = 6 AND w.App_ID = m.VouchNo WHERE m.VouchNo = 1"));
+        }
+        // The approver's home counts (HodReqHomeTests) read the sample voucher in process.
+        finally { site.Scalar("HRDB", "UPDATE WorkFlow_Log SET Action_ID = 0 WHERE WorkModule_ID = 6 AND App_ID = 1"); }
+    }
+
+    [Fact]
     public void ApprovedAmountsMustNotExceedTheClaimOrAllBeZero()
     {
         var b = Open("9001");
@@ -135,7 +150,12 @@ public class ExpenseTests
         Assert.Equal("1004 250 1 0 ,1005,", Db("SELECT m.Emp_code || ' ' || m.TotAppAmt || ' ' || w.w_Stage || ' ' || w.Action_ID || ' ' || w.AvlbApproverList FROM TravelExpenseMast m "
             + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = 6 AND w.App_ID = m.VouchNo WHERE m.VouchNo = " + vouch));
         Assert.Contains("Client lunch voucher", Approvals().Html);
-        Assert.Contains("Client lunch", Open(vouch).Html);
+        Assert.Equal("1", Db("SELECT group_concat(CityID) FROM TravelExpenseTrans WHERE VouchNo = " + vouch));
+        Assert.Contains("To: meera.iyer@acme.example", site.LastMail());
+        Assert.Contains("Suresh Rao (EMP1004) has submitted expense voucher " + vouch, site.LastMail());
+        var o = Open(vouch);
+        Assert.Contains("Client lunch", o.Html);
+        Assert.Equal("Pune", o.Text(P + "lblCity"));
     }
 
     [Fact]
@@ -145,6 +165,8 @@ public class ExpenseTests
         Assert.StartsWith("* Meals Expense amount exceeds daily limit", AddLine(b, 2, "3", "600", "Team dinner").Text(P + "lblError1"));
         Assert.Equal("Added Amount: 100.00", AddLine(b, 2, "3", "100", "Snacks").Text(P + "lblAddedAmt"));
         Assert.StartsWith("* Meals Expense instance count exceeds daily limit", AddLine(b, 2, "3", "100", "Tea").Text(P + "lblError1"));
+        Assert.Equal("Added Amount: 1500.00", AddLine(b, 6, "1", "1500", "Morning taxi").Text(P + "lblAddedAmt"));
+        Assert.StartsWith("* Taxi Expense amount exceeds daily limit", AddLine(b, 6, "1", "1500", "Evening taxi").Text(P + "lblError1"));
         AddLine(b, 5, "1", "300", "Hotel taxi");
         Assert.Equal("You have already applied expense request for same Claim Type for the selected period.", Submit(b, "Hotel taxi").Text(P + "lblErrorFinal"));
         Assert.Equal("0", Db("SELECT VouchNo FROM TravelExpenseTrans WHERE Remarks = 'Hotel taxi'"));
