@@ -19,7 +19,7 @@ ALTER TABLE WebUserSetup ADD ShowProjectTE char(1) NULL, RestrictFutureDtTE char
     ShowProjectExpItem char(1) NULL, NarrationOrRemarkMandatory char(1) NULL, TravelExpenseNote nvarchar(1000) NULL, ExpLimitOnAttenCycle char(1) NULL
 GO
 UPDATE WebUserSetup SET ShowProjectTE = 'N', RestrictFutureDtTE = 'Y', SetBackDateExpenseLimit = '', AllowExpenseOnDayType = '', AllowExpenseonAttenType = 'N', AttenTypeforExpense = '',
-    ShowTravelReqTE = 'N', CheckODTE = 'N', RestrictDuplicateDtTE = 'Y', RestrictDuplicateDt = 'N', ShowExpJobID = 'N', ShowExpInvoiceNo = 'N', GSTExpense = 'N', DefaultCurrency = '1',
+    ShowTravelReqTE = 'N', CheckODTE = 'N', RestrictDuplicateDtTE = 'Y', RestrictDuplicateDt = 'N', ShowExpJobID = 'N', ShowExpInvoiceNo = 'N', GSTExpense = 'Y', DefaultCurrency = '1',
     LockCurRate = 'N', ShowProjectExpItem = 'N', NarrationOrRemarkMandatory = 'N', TravelExpenseNote = '', ExpLimitOnAttenCycle = 'N'
 GO
 UPDATE CurrencyMast SET ConvRate = 1

@@ -159,6 +159,29 @@ public class ExpenseTests
     }
 
     [Fact]
+    public void GSTDetailsSaveWithTheTotalThePagesScriptComputes()
+    {
+        var b = As("employee", 1004).Get("Expense/ExpenseEntry.aspx");
+        b.Post(button: N + "btnAddExpense");
+        b.Post(new Dictionary<string, string> { [N + "ddlTravelType"] = "1", [N + "ddlCity"] = "1" }, eventTarget: N + "ddlCity");
+        b.Post(new Dictionary<string, string> { [N + "txtDate"] = Day(7), [N + "ddExpense"] = "2" }, eventTarget: N + "ddExpense");
+        // The total box is read-only: the page's GST boxes call calcGSTVal from the master's script, run here as a browser runs it.
+        Assert.Equal("readonly", b.Document.GetElementById(P + "lblTotal").GetAttribute("readonly"));
+        Assert.Equal("calcGSTVal();", b.Document.GetElementById(P + "txtIGST").GetAttribute("onchange"));
+        string src = b.Document.QuerySelector("script[src*=MasterPg]").GetAttribute("src"), js = site.NewBrowser().Get(src.TrimStart('/')).Html;
+        var file = System.IO.Path.GetTempFileName();
+        System.IO.File.WriteAllText(file, "const f = { txtGrossAmt: { value: '1000' }, txtIGST: { value: '180' }, txtSGST: { value: '0.00' }, txtCGST: { value: '' }, txtUGST: { value: '0.00' }, lblTotal: {} };"
+            + "global.window = { addEventListener() {} }; global.document = { querySelector: s => f[s.slice(6, -2)] };\n" + js + "\ncalcGSTVal(); process.stdout.write(f.lblTotal.value);");
+        var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node", file) { RedirectStandardOutput = true });
+        string total = node.StandardOutput.ReadToEnd();
+        Assert.Equal("1180.00", total);
+        b.Post(new Dictionary<string, string> { [N + "txtAmount"] = "1180", [N + "txtRemarks"] = "Hotel with GST", [N + "chkshowGSTCreditdetails"] = "on", [N + "txtVendorName"] = "Sea View",
+            [N + "txtGSTNo"] = "27ABCDE1234F1Z5", [N + "txtGrossAmt"] = "1000", [N + "txtIGST"] = "180", [N + "lblTotal"] = total }, button: N + "btnSave");
+        Assert.Equal("Added Amount: 1180.00", b.Text(P + "lblAddedAmt"));
+        Assert.Equal("Sea View 180 1000", Db("SELECT VendorName || ' ' || IGSTAmt || ' ' || GST_GrossAmt FROM TravelExpenseTrans WHERE Remarks = 'Hotel with GST'"));
+    }
+
+    [Fact]
     public void LinesKeepTheHeadLimitsAndAVoucherMayNotOverlapAnother()
     {
         var b = As("employee", 1004).Get("Expense/ExpenseEntry.aspx");

@@ -147,7 +147,7 @@
                 <asp:TextBox ID="txtExpConvRate" runat="server" AutoPostBack="true" OnTextChanged="txtExpConvRate_TextChanged"></asp:TextBox>
                 Rate <asp:Label ID="lblRate" runat="server"></asp:Label> / <asp:Label ID="lblUnit" runat="server"></asp:Label>
                 <asp:TextBox ID="txtUnitVale" runat="server" AutoPostBack="true" OnTextChanged="txtUnitVale_TextChanged"></asp:TextBox>
-                <asp:Label ID="Label5" runat="server" Text="Amount *"></asp:Label> <asp:TextBox ID="txtAmount" runat="server" Enabled="false"></asp:TextBox>
+                <asp:Label ID="Label5" runat="server" Text="Amount *"></asp:Label> <asp:TextBox ID="txtAmount" runat="server" Enabled="false" onchange="calcFinalAmt();"></asp:TextBox>
                 <asp:Label ID="lblFinalAmount" runat="server" Text="Final Amount"></asp:Label> <asp:TextBox ID="txtExpFnlAmt" runat="server"></asp:TextBox>
                 <asp:Label ID="lblProjectExpItem" runat="server" Text="Project" Visible="false"></asp:Label> <asp:DropDownList ID="ddlProjectExpItem" runat="server" Visible="false"></asp:DropDownList>
                 <div id="divJobID" runat="server"><asp:Label ID="Label9" runat="server" Text="Job ID"></asp:Label> <asp:TextBox ID="txtJobID" runat="server"></asp:TextBox></div>
@@ -158,16 +158,16 @@
                 <asp:HyperLink ID="lnkPAymentbill" runat="server"></asp:HyperLink> <asp:ImageButton ID="imgDelPAyFile" runat="server" ImageUrl="~/images/remove.jpg" OnClick="imgDelPAyFile_Click" />
                 <asp:Label ID="LabelRemarks" runat="server" Text="Remarks"></asp:Label> <asp:TextBox ID="txtRemarks" runat="server" TextMode="MultiLine"></asp:TextBox>
                 <div id="divVendor" runat="server">
-                    <asp:CheckBox ID="chkshowGSTCreditdetails" runat="server" Text="GST credit details" />
+                    <asp:CheckBox ID="chkshowGSTCreditdetails" runat="server" Text="GST credit details" onclick="ShowGSTDetails();" />
                     <div id="dvGSTDetails" runat="server">
                         <asp:Label ID="Label11" runat="server" Text="Vendor"></asp:Label> <asp:TextBox ID="txtVendorName" runat="server"></asp:TextBox>
                         <asp:Label ID="Label12" runat="server" Text="Location"></asp:Label> <asp:TextBox ID="txtLocation" runat="server"></asp:TextBox>
                         <asp:Label ID="Label13" runat="server" Text="GSTIN"></asp:Label> <asp:TextBox ID="txtGSTNo" runat="server"></asp:TextBox>
-                        <asp:Label ID="Label14" runat="server" Text="Gross"></asp:Label> <asp:TextBox ID="txtGrossAmt" runat="server"></asp:TextBox>
-                        <asp:Label ID="Label15" runat="server" Text="IGST"></asp:Label> <asp:TextBox ID="txtIGST" runat="server"></asp:TextBox>
-                        <asp:Label ID="Label16" runat="server" Text="SGST"></asp:Label> <asp:TextBox ID="txtSGST" runat="server"></asp:TextBox>
-                        <asp:Label ID="Label17" runat="server" Text="CGST"></asp:Label> <asp:TextBox ID="txtCGST" runat="server"></asp:TextBox>
-                        <asp:Label ID="Label18" runat="server" Text="UGST"></asp:Label> <asp:TextBox ID="txtUGST" runat="server"></asp:TextBox>
+                        <asp:Label ID="Label14" runat="server" Text="Gross"></asp:Label> <asp:TextBox ID="txtGrossAmt" runat="server" onchange="calcGSTVal();"></asp:TextBox>
+                        <asp:Label ID="Label15" runat="server" Text="IGST"></asp:Label> <asp:TextBox ID="txtIGST" runat="server" onchange="calcGSTVal();"></asp:TextBox>
+                        <asp:Label ID="Label16" runat="server" Text="SGST"></asp:Label> <asp:TextBox ID="txtSGST" runat="server" onchange="calcGSTVal();"></asp:TextBox>
+                        <asp:Label ID="Label17" runat="server" Text="CGST"></asp:Label> <asp:TextBox ID="txtCGST" runat="server" onchange="calcGSTVal();"></asp:TextBox>
+                        <asp:Label ID="Label18" runat="server" Text="UGST"></asp:Label> <asp:TextBox ID="txtUGST" runat="server" onchange="calcGSTVal();"></asp:TextBox>
                         <asp:Label ID="Label19" runat="server" Text="Total"></asp:Label> <asp:TextBox ID="lblTotal" runat="server"></asp:TextBox>
                         <asp:CheckBox ID="chkGstRegvendor" runat="server" Text="Registered" /> <asp:CheckBox ID="chkUnRegvendor" runat="server" Text="Unregistered" />
                         <asp:CheckBox ID="chkCompRegvendor" runat="server" Text="Composition" />
@@ -178,7 +178,7 @@
                 <asp:Button ID="btnCancel" runat="server" Text="Cancel" OnClick="btnCancel_Click" />
                 <asp:Button ID="btnDone" runat="server" Text="Done" OnClick="btnDone_Click" />
             </asp:Panel>
-            <div id="div1" runat="server">
+            <div id="div1" runat="server" style="display:none">
                 <asp:Literal ID="Literal1" runat="server"></asp:Literal>
                 <asp:Label ID="lblwarningMsg" runat="server"></asp:Label> <asp:Label ID="lblwarningMsg1" runat="server"></asp:Label>
                 <asp:Button ID="btnSaveEpense" runat="server" Text="Yes" OnClick="btnSave_Click" /> <asp:Button ID="btnCancle" runat="server" Text="No" OnClick="btnCancle_Click" />

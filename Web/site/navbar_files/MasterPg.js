@@ -122,3 +122,16 @@ window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
     if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
 });
+// ExpenseEntry: the final amount is the amount at the conversion rate (as the server's CalculateFinalAmt); the GST total is the gross amount and its taxes;
+// the GST details show while their box is ticked; ShowPopup asks whether to claim past a head's limit.
+function calcFinalAmt() {
+    var a = parseFloat(LeaveField('txtAmount').value), r = parseFloat(LeaveField('txtExpConvRate').value);
+    LeaveField('txtExpFnlAmt').value = isNaN(a) || isNaN(r) ? '0.00' : (a * r).toFixed(2);
+}
+function calcGSTVal() {
+    var s = 0;
+    ['txtGrossAmt', 'txtIGST', 'txtSGST', 'txtCGST', 'txtUGST'].forEach(function (id) { s += parseFloat(LeaveField(id).value) || 0; });
+    LeaveField('lblTotal').value = s.toFixed(2);
+}
+function ShowGSTDetails() { LeaveField('dvGSTDetails').style.display = LeaveField('chkshowGSTCreditdetails').checked ? 'block' : 'none'; }
+function ShowPopup() { LeaveField('div1').style.display = 'block'; }
