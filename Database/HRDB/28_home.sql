@@ -63,7 +63,7 @@ GO
 UPDATE WorkFlow_Module SET WorkModule_Name = 'Mobile In/Out Request' WHERE WorkModule_ID = 11
 GO
 INSERT INTO WorkFlow_Module (WorkModule_ID, ModuleID, WorkModule_Name) VALUES (2, 'TRAINING', 'Training'), (3, 'OD', 'OD Application'), (4, 'COPLUS', 'CO+ Application'),
-    (5, 'SWIPE', 'Swipe Request'), (6, 'EXPENSE', 'Expense'), (7, 'TRAVEL', 'TravelDesk'), (8, 'SHORTTIMEOFF', 'Short Time Off'), (9, 'SHIFTCHANGE', 'Shift Change Request'), (10, 'OT', 'OTApproval')
+    (5, 'SWIPE', 'Swipe Request'), (6, 'EXPENSE', 'Expense'), (7, 'TRAVEL', 'TravelDesk'), (8, 'SHORTTIMEOFF', 'Short Time Off'), (9, 'OT', 'OTApproval'), (10, 'SHIFTCHANGE', 'Shift Change Request')
 GO
 -- The employees' moods of the day (the home page's mood meter, shown when WebSetUp.ShowMoodMeter is 'Y').
 CREATE TABLE EmpMoodMeter (

@@ -21,8 +21,8 @@ ALTER TABLE WebUserSetup ADD MaxNoOfShiftChangeReq int NULL, ShiftFilterAsAttenG
 GO
 UPDATE WebUserSetup SET MaxNoOfShiftChangeReq = 0, ShiftFilterAsAttenGroupShift = 'N', AllowPastShiftChangeReq = 'N', AprRemarkMandShiftChangeReq = 'N'
 GO
--- Shift changes (module 9) go to the first-level approver.
-INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (9, 1, 1)
+-- Shift changes (module 10) go to the first-level approver.
+INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (10, 1, 1)
 GO
 -- Kiran Shah (1090) works the General shift; Meera Iyer (1005) approves him.
 INSERT INTO empinfo (emp_code, emp_t_code, emp_name, gr_code, br_code, dept, designame, dojoin, apr_emp_code, webflag, MobiFlag, WebUserGroupIds)
@@ -41,7 +41,7 @@ VALUES (9091, 1090, DATEADD(day, 40, CONVERT(date, GETDATE())), CONVERT(date, GE
     (9094, 1090, DATEADD(day, -20, CONVERT(date, GETDATE())), DATEADD(day, -25, CONVERT(date, GETDATE())), 2, 'X', 1, 2, 'Shutdown work', 'A', 'Y')
 GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList)
-VALUES (9, 9091, 1090, 1, 0, 1005, NULL, ',1005,'), (9, 9092, 1090, 1, 0, 1005, NULL, ',1005,'), (9, 9093, 1090, 1, 0, 1005, NULL, ',1005,'), (9, 9095, 1090, 1, 0, 1005, NULL, ',1005,'), (9, 9094, 1090, 1, 2, 1005, 1005, ',1005,')
+VALUES (10, 9091, 1090, 1, 0, 1005, NULL, ',1005,'), (10, 9092, 1090, 1, 0, 1005, NULL, ',1005,'), (10, 9093, 1090, 1, 0, 1005, NULL, ',1005,'), (10, 9095, 1090, 1, 0, 1005, NULL, ',1005,'), (10, 9094, 1090, 1, 2, 1005, 1005, ',1005,')
 GO
 INSERT INTO AttenDayLock (emp_code, dt) VALUES (1090, DATEADD(day, 14, CONVERT(date, GETDATE())))
 GO

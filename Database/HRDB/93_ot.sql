@@ -32,8 +32,8 @@ UPDATE WebUserSetup SET OTEmpRemarkMandatory = 'N', OTRemarkMandatory = 'Y', OTt
 GO
 INSERT INTO LeaveReasons (ReasonId, Remark, Type) VALUES (9301, 'Month-end stock count', 'T'), (9302, 'Urgent dispatch', 'T')
 GO
--- OT (module 10) goes to the first-level approver: Suresh Rao (1004) to Meera Iyer (1005).
-INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (10, 1, 1)
+-- OT (module 9) goes to the first-level approver: Suresh Rao (1004) to Meera Iyer (1005).
+INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (9, 1, 1)
 GO
 -- Suresh's days: 2 days ago 0.30 early and 2.00 late (OT 2.30), 4 days ago 1.00 late (requested, in process), 5 days ago no OT, 6 days ago on the night shift, 8 days ago 3.00 late (approved), 9 days ago 1.00 late.
 INSERT INTO AttenDaily VALUES
@@ -55,5 +55,5 @@ SELECT 9302, 1004, DATEADD(day, -7, CONVERT(date, GETDATE())), a.Dt, 'GEN', '190
 FROM AttenDaily a WHERE a.emp_code = 1004 AND a.Dt = DATEADD(day, -8, CONVERT(date, GETDATE()))
 GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList, Feedback_Apr)
-VALUES (10, 9301, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (10, 9302, 1004, 1, 2, 1005, 1005, ',1005,', 'Fine')
+VALUES (9, 9301, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (9, 9302, 1004, 1, 2, 1005, 1005, ',1005,', 'Fine')
 GO

@@ -90,8 +90,8 @@ namespace SpineAttendance
         /// <summary>The approver's requests already acted on (ReqId), rejected ones left out when avoidRejected.</summary>
         public DataSet DataEditable(int empCode, bool a2, bool avoidRejected)
         {
-            return Db.Table("SELECT DISTINCT OTReq.ReqId FROM OTReq INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = 10 AND w.App_ID = OTReq.ReqId AND w.emp_code = OTReq.Emp_code "
-                + "WHERE OTReq.IsEditable = 'N' AND (w.Apr_Emp_Code = @p0 OR w.Apr_Emp_Code_Actual = @p0) AND (@p1 = 0 OR OTReq.AppStatus <> 'R')", empCode, avoidRejected ? 1 : 0).DataSet;
+            return Db.Table("SELECT DISTINCT OTReq.ReqId FROM OTReq INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = @p2 AND w.App_ID = OTReq.ReqId AND w.emp_code = OTReq.Emp_code "
+                + "WHERE OTReq.IsEditable = 'N' AND (w.Apr_Emp_Code = @p0 OR w.Apr_Emp_Code_Actual = @p0) AND (@p1 = 0 OR OTReq.AppStatus <> 'R')", empCode, avoidRejected ? 1 : 0, (int)WorkFlowRules.Modules.OTApproval).DataSet;
         }
 
         public int ReqId { get; set; }

@@ -20,7 +20,7 @@ namespace SpineWorkFlow
         public enum Modules
         {
             Leave = 1, Training = 2, OD = 3, COPlus = 4, Swipe = 5, Expense = 6, TravelRequest = 7,
-            ShortTimeOff = 8, mdlShiftChange = 9, OTApproval = 10, MIOReq = 11, SwipeRequest = Swipe, cOtApprov = OTApproval, TimeSheet = 12, Expenses = Expense
+            ShortTimeOff = 8, OTApproval = 9, mdlShiftChange = 10, MIOReq = 11, SwipeRequest = Swipe, cOtApprov = OTApproval, TimeSheet = 12, Expenses = Expense
         }
 
         /// <summary>The approver's rows: pending ones where he is among the available approvers, acted ones that he (or his stand-in) acted on.</summary>

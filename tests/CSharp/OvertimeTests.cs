@@ -38,7 +38,7 @@ public class OvertimeTests
         Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("ot"), b.Url.PathAndQuery);
         var id = site.Scalar("HRDB", "SELECT MAX(ReqId) FROM OTReq WHERE Emp_code = 1004");
         Assert.Equal("I 2.3 9302 Stock audit GEN", site.Scalar("HRDB", "SELECT AppStatus || ' ' || OTHrsByEMP || ' ' || OTCategoryId || ' ' || Remark || ' ' || ShiftCode FROM OTReq WHERE ReqId = $id", ("$id", id)));
-        Assert.Equal("0 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = $id", ("$id", id)));
+        Assert.Equal("0 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = $id", ("$id", id)));
     }
 
     [Fact]
@@ -72,7 +72,7 @@ public class OvertimeTests
         fields[item + "txtManagerRemark"] = "Only the count";
         b.Post(fields, button: F + "btnSave");
         Assert.Equal("A 0.45 Only the count", site.Scalar("HRDB", "SELECT AppStatus || ' ' || AprOTHrs || ' ' || Apr_Rmrk FROM OTReq WHERE ReqId = 9301"));
-        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9301"));
+        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9301"));
         (b, item) = Approvals("Approved", "9302");
         Assert.Equal("Fine", b.Document.QuerySelector("[name='" + item + "txtManagerRemark']").TextContent);
     }

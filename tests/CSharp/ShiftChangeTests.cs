@@ -45,7 +45,7 @@ public class ShiftChangeTests
         Assert.EndsWith("/EmpReqHome.aspx?cl=" + Enc("shiftchange"), b.Url.ToString());
         var trans = Convert.ToInt32(Db("SELECT MAX(TransNo) FROM ShiftChangeReq WHERE Emp_code = 1090 AND Remark = 'Night project'"));
         Assert.Equal("1-2-I", Db($"SELECT ShiftId_curr || '-' || ShiftId_new || '-' || AppStatus FROM ShiftChangeReq WHERE TransNo = {trans}"));
-        Assert.Equal(",1005,", Db($"SELECT AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = {trans} AND Action_ID = 0"));
+        Assert.Equal(",1005,", Db($"SELECT AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = {trans} AND Action_ID = 0"));
     }
 
     [Fact]
@@ -61,6 +61,10 @@ public class ShiftChangeTests
         Assert.Equal("* Only future date's entries are allowed.", Save(Apply(), Day(-1), "2", "x").Text(P + "lblErrMsg"));
         Assert.Equal("* Can not make shift change request as selected date is locked by admin.", Save(Apply(), Day(14), "2", "x").Text(P + "lblErrMsg"));
         Assert.Equal("* You have already made a request for selected date.", Save(Apply(), Day(16), "2", "x").Text(P + "lblErrMsg"));
+        // Shift change checks its own rule (module 10), not OT's (9).
+        Db("DELETE FROM WorkFlow_Rule WHERE WorkModule_ID = 10");
+        try { Assert.Equal("Workflow is not properly defined, Contact your administrator.", Save(Apply(), Day(21), "2", "x").Text(P + "lblErrMsg")); }
+        finally { Db("INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (10, 1, 1)"); }
     }
 
     [Fact]
@@ -85,7 +89,7 @@ public class ShiftChangeTests
         Assert.Equal("Recent Applications", b.Text(P + "lblHeader"));
         b.Post(new Dictionary<string, string> { [Tick(b, "9091")] = "on", [F + "drpAppStatus"] = "A", [F + "txtRemark"] = "Ok" }, F + "btnSave");
         Assert.EndsWith("/HodReqHome.aspx?cl=" + Enc("ApproveShift"), b.Url.ToString());
-        Assert.Equal("2-Ok", Db("SELECT Action_ID || '-' || Feedback_Apr FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9091"));
+        Assert.Equal("2-Ok", Db("SELECT Action_ID || '-' || Feedback_Apr FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9091"));
         Assert.Equal(1L, Db("SELECT COUNT(*) FROM EmpShift WHERE emp_code = 1090 AND ShiftId = 2"));
     }
 
@@ -95,6 +99,6 @@ public class ShiftChangeTests
         var b = As("manager", 1005, "Atten/ShiftChangeApproveList.aspx?rp=" + Enc("In Process"));
         b.Post(new Dictionary<string, string> { [Tick(b, "9093")] = "on", [F + "drpAppStatus"] = "A" }, F + "btnSave");
         Assert.StartsWith("* Can not approve shift change request for Kiran Shah-EMP1090 on ", b.Text(P + "lblErrMsg"));
-        Assert.Equal(0L, Db("SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9093"));
+        Assert.Equal(0L, Db("SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9093"));
     }
 }
