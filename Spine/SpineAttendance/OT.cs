@@ -23,6 +23,21 @@ namespace SpineAttendance
             WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.OTApproval, "OTReq", "ReqId", reportType, empCode, columns: Columns);
         }
 
+        /// <summary>The employee's own requests of a report type ("In process", "Approved", ...).</summary>
+        public void GetEmpSql(ref SqlDataSource ds, int empCode, string reportType)
+        {
+            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.OTApproval, "OTReq", "ReqId", reportType, empCode.ToString(), " AND OTReq.Emp_code = @p4", true, Columns);
+            ds.SelectParameters.Add("p4", TypeCode.Int32, empCode.ToString());
+        }
+
+        /// <summary>Deletes the employee's (EmpCode) request ReqId with its workflow rows, if it is still in process and editable.</summary>
+        public bool DeleteOTRequest()
+        {
+            if (Db.Exec("DELETE FROM OTReq WHERE ReqId = @p0 AND Emp_code = @p1 AND AppStatus = 'I' AND IsEditable = 'Y'", ReqId, EmpCode) == 0) return false;
+            Db.Exec("DELETE FROM WorkFlow_Log WHERE WorkModule_ID = @p0 AND App_ID = @p1", (int)WorkFlowRules.Modules.OTApproval, ReqId);
+            return true;
+        }
+
         const string Columns = "OTReq.*, e.emp_t_code, e.emp_name, (SELECT r.Remark FROM LeaveReasons r WHERE r.ReasonId = OTReq.OTCategoryId) AS OTCategory";
 
         DBCommon Db => new DBCommon(provider);

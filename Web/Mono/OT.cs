@@ -16,3 +16,12 @@ public partial class Atten_OT_OTApproveList
         base.OnInit(e);
     }
 }
+
+public partial class Atten_OT_OTEmpList
+{
+    protected override void OnInit(System.EventArgs e)
+    {
+        var created = SqlDataSource1.SelectParameters;
+        base.OnInit(e);
+    }
+}

@@ -76,4 +76,27 @@ public class OvertimeTests
         (b, item) = Approvals("Approved", "9302");
         Assert.Equal("Fine", b.Document.QuerySelector("[name='" + item + "txtManagerRemark']").TextContent);
     }
+
+    // The employee's own requests of each status, reached by the OT home's links (93_ot.sql: 9303 in process, 9302 approved, 9304 rejected).
+    [Fact]
+    public void EmployeeListsHisRequestsByStatusAndDeletesAnInProcessOne()
+    {
+        var b = Open("employee&set=EmpCode:1004", "../../EmpReqHome.aspx?cl=" + Enc("ot"));
+        var link = new[] { "navRecent", "navApproved", "navRejected", "navLapsed" }.Select(id => b.Document.GetElementById(P + id).GetAttribute("href")).ToArray();
+        b.Get(link[1]);
+        Assert.Equal(("OT", "Approved Applications", "/EmpReqHome.aspx?cl=" + Enc("ot")), (b.Text(P + "lblTopHeader"), b.Text(P + "lblHeader"), b.Document.GetElementById(P + "btnBack").GetAttribute("href")));
+        Assert.Contains("<b>Category : </b> Urgent dispatch<br><b>Remark : </b>Dispatch", b.Html);
+        Assert.Equal("2.30", b.Document.QuerySelector("[id$='lblOTHrsByHOD_0']").TextContent);
+        Assert.False(b.Has(P + "btnDelete"));
+        Assert.True(b.Document.QuerySelector("input[name$='$chkItem']").HasAttribute("disabled"));
+        Assert.Contains("Late loading", b.Get(link[2]).Html);
+        Assert.Equal("Details not found.", b.Get(link[3]).Text(P + "lblMsg"));
+        b.Get(link[0]);
+        Assert.Equal("Recent Applications", b.Text(P + "lblHeader"));
+        Assert.DoesNotContain("Dispatch", b.Html);
+        var tick = b.Document.QuerySelector("input[name$='$hdnReqId'][value='9303']").GetAttribute("name").Replace("$hdnReqId", "$chkItem");
+        b = b.Post(new Dictionary<string, string> { [tick] = "on" }, button: F + "btnDelete");
+        Assert.Equal("0 0", site.Scalar("HRDB", "SELECT (SELECT COUNT(*) FROM OTReq WHERE ReqId = 9303) || ' ' || (SELECT COUNT(*) FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9303)"));
+        Assert.DoesNotContain("Audit prep", b.Html);
+    }
 }
