@@ -475,6 +475,7 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
     {
         try
         {
+            txtOTHours.Text = hdnOTHours.Value;
             if (validateData())
             {
                 DailyAttendance objAttendanceLock = new DailyAttendance(Convert.ToString(Session["Provider"]));

@@ -68,3 +68,7 @@ GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList, Feedback_Apr)
 VALUES (9, 9303, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (9, 9304, 1004, 1, 3, 1005, 1005, ',1005,', 'Not needed')
 GO
+-- 10 days ago Suresh left 2.00 late (OT 2.00): he claims only part of it.
+INSERT INTO AttenDaily VALUES (1004, DATEADD(day, -10, CONVERT(date, GETDATE())), 1, DATEADD(minute, 540, CAST(DATEADD(day, -10, CONVERT(date, GETDATE())) AS datetime)),
+    DATEADD(minute, 1200, CAST(DATEADD(day, -10, CONVERT(date, GETDATE())) AS datetime)), 11.00, 2.00, 'P', '---', 0, -2.00)
+GO

@@ -99,4 +99,35 @@ public class OvertimeTests
         Assert.Equal("0 0", site.Scalar("HRDB", "SELECT (SELECT COUNT(*) FROM OTReq WHERE ReqId = 9303) || ' ' || (SELECT COUNT(*) FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9303)"));
         Assert.DoesNotContain("Audit prep", b.Html);
     }
+
+    // Runs the site's MasterPg.js in node over the page's In, Out and total boxes and hidden total, calls Save's validateData and returns the hidden total.
+    static string SaveScript(string masterJs, string inOT, string outOT, string total)
+    {
+        var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node") { RedirectStandardInput = true, RedirectStandardOutput = true });
+        node.StandardInput.Write($"var f = {{ '.InOTHrs': {{ value: '{inOT}' }}, '.OutOTHrs': {{ value: '{outOT}' }}, '.TotalOTHrs': {{ value: '{total}' }}, '[id$=\"hdnOTHours\"]': {{ value: '{total}' }} }};\n"
+            + "var document = { querySelector: function (s) { return f[s] || null; }, addEventListener: function () {} }, window = { addEventListener: function () {} };\n"
+            + masterJs + "\nvalidateData(); console.log(f['[id$=\"hdnOTHours\"]'].value);\n");
+        node.StandardInput.Close();
+        string output = node.StandardOutput.ReadToEnd().Trim();
+        node.WaitForExit();
+        return output;
+    }
+
+    [Fact]
+    public void AnEditedClaimSavesTheTotalOfItsInAndOutHours()
+    {
+        var b = ApplyFor(-10);
+        string Box(string id) => b.Document.GetElementById(P + id).GetAttribute("value");
+        Assert.Equal(("2.00", "0.00", "2.00", "2.00"), (b.Text(P + "lblOTHrs"), Box("txtInOtHours"), Box("txtOutOTHours"), Box("hdnOTHours")));
+        // The served page loads MasterPg.js, Save calls its validateData, and the boxes carry the classes it reads; the total box is disabled (never posted).
+        Assert.Contains("<script src=\"/navbar_files/MasterPg.js\"", b.Html);
+        Assert.Equal("return validateData();", b.Document.GetElementById(P + "btnSave").GetAttribute("onclick"));
+        Assert.Equal((true, true, true), (b.Document.GetElementById(P + "txtInOtHours").ClassList.Contains("InOTHrs"), b.Document.GetElementById(P + "txtOutOTHours").ClassList.Contains("OutOTHrs"),
+            b.Document.GetElementById(P + "txtOTHours").ClassList.Contains("TotalOTHrs") && b.Document.GetElementById(P + "txtOTHours").HasAttribute("disabled")));
+        string js = site.NewBrowser().Get("navbar_files/MasterPg.js").Html, total = SaveScript(js, "0.00", "1.00", "2.00");
+        Assert.Equal(("1.00", "1.30"), (total, SaveScript(js, "0.45", "0.45", "2.00")));
+        b.Post(new Dictionary<string, string> { [F + "txtInOtHours"] = "0.00", [F + "txtOutOTHours"] = "1.00", [F + "hdnOTHours"] = total, [F + "drpOTCategory"] = "9301" }, button: F + "btnSave");
+        Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("ot"), b.Url.PathAndQuery);
+        Assert.Equal("0 1 1 2", site.Scalar("HRDB", "SELECT InOTHrsByEMP || ' ' || OutOTHrsByEMP || ' ' || OTHrsByEMP || ' ' || OTHrsActual FROM OTReq WHERE ReqId = (SELECT MAX(ReqId) FROM OTReq)"));
+    }
 }

@@ -65,8 +65,9 @@ function CalculateTotalOT(total, inOT, outOT) {
 }
 // Time sheet pages: a week must be chosen (AddTimeSheet); the hours between the from and to times as h:mm and as a number, or the typed h:mm as a number;
 // an entry needs a week, a date, a project and hours (AddTimeSheetDailyDetails).
-// Pages without a time sheet list (OTApply, MyApprover, LeaveBalanceDetail) have nothing to check.
+// OTApply's Save posts its total (CalculateOTHrs); MyApprover and LeaveBalanceDetail have nothing to check.
 function validateData() {
+    CalculateOTHrs();
     var sheet = LeaveField('drpTimeSheet');
     if (!sheet || sheet.value != '') return true;
     alert('Please select time sheet.');
@@ -122,3 +123,11 @@ window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
     if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
 });
+// OTApply: the total OT (h.mm) of the In and Out OT boxes, shown in the disabled total box and kept in hdnOTHours, which Save posts.
+function CalculateOTHrs() {
+    var total = document.querySelector('.TotalOTHrs');
+    if (!total) return;
+    CalculateTotalOT(total, document.querySelector('.InOTHrs'), document.querySelector('.OutOTHrs'));
+    LeaveField('hdnOTHours').value = total.value;
+}
+document.addEventListener('change', function (e) { if (e.target.matches('.InOTHrs, .OutOTHrs')) CalculateOTHrs(); });
