@@ -8,6 +8,11 @@ UPDATE ShortLeaveReq SET Req_Date = WorkLogDate, LeaveReqType = 1, Leave_Minutes
 GO
 UPDATE ShortLeaveReq SET Req_Date = WorkLogDate, LeaveReqType = 2, Leave_Minutes = 45, AppStatus = 'A', Appr_Date = WorkLogDate, Appr_Emp_Code = 1002, Remark = 'Doctor visit' WHERE TransNo = 2
 GO
+-- Settings: the request types that may be asked for (Y), the remark mandatory (Y).
+ALTER TABLE WebUserSetup ADD AllowForLateComing char(1) NULL, AllowForEarlyGoing char(1) NULL, AllowBreakBtwnWrkHrs char(1) NULL, ShortTimeRemarkMandatory char(1) NULL
+GO
+UPDATE WebUserSetup SET AllowForLateComing = 'Y', AllowForEarlyGoing = 'Y', AllowBreakBtwnWrkHrs = 'Y', ShortTimeRemarkMandatory = 'N'
+GO
 -- Short time off (module 8) goes to the first-level approver.
 INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (8, 1, 1)
 GO

@@ -109,6 +109,9 @@ namespace HRUserSetup
         // Shift change requests (GetAttenSett): requests a month (0 any), shifts of the attendance group only (Y), past dates (Y), approver's remark mandatory (Y).
         public string MaxNoOfShiftChangeReq { get; set; } = ""; public string ShiftFilterAsAttenGroupShift { get; set; } = "";
         public string AllowPastShiftChangeReq { get; set; } = ""; public string AprRemarkMandShiftChangeReq { get; set; } = "";
+        // Short time off requests (GetAttenSett): late coming, early going, a break between working hours may be asked for (Y); the remark is mandatory (Y).
+        public string AllowForLateComing { get; set; } = ""; public string AllowForEarlyGoing { get; set; } = ""; public string AllowBreakBtwnWrkHrs { get; set; } = "";
+        public string ShortTimeRemarkMandatory { get; set; } = "";
 
         /// <summary>The prefix shown before request numbers (query desk).</summary>
         public string DisplayReqPrefix { get; set; } = "";

@@ -34,11 +34,19 @@ public partial class ShortTime_ShortTimeOffEntry : Page
         if (IsPostBack) return;
         hdnCallFrom.Value = General.DecodeData(Request["reqfr"]);
         hdnEmpCode.Value = General.GetCurrentEmp().ToString();
-        lblHeader.Text = "Short Time Off";
+        lblTopHeader.Text = "Short Time Off";
+        lblHeader.Text = "Apply";
         btnBack.NavigateUrl = Session["AppBaseUrl"] + "/EmpReqHome.aspx?cl=" + General.EncodeData("ShortTime");
-        ddlLeaveRequestType.Items.Add(new ListItem("Late Coming", "1"));
-        ddlLeaveRequestType.Items.Add(new ListItem("Early Going", "2"));
-        ddlLeaveRequestType.Items.Add(new ListItem("Break Between Working Hours", "3"));
+        var setup = new HRUserSetup.PayslipUserSetUp(Convert.ToString(Session["Provider"]));
+        setup.GetAttenSett();
+        hdnAllowForLateComing.Value = setup.AllowForLateComing;
+        hdnAllowForEarlyGoing.Value = setup.AllowForEarlyGoing;
+        hdnAllowBreakBtwnWrkHrs.Value = setup.AllowBreakBtwnWrkHrs;
+        hdnIsRemarkMendatory.Value = setup.ShortTimeRemarkMandatory;
+        // The request types the settings allow.
+        if (hdnAllowForLateComing.Value == "Y") ddlLeaveRequestType.Items.Add(new ListItem("Late Coming", "1"));
+        if (hdnAllowForEarlyGoing.Value == "Y") ddlLeaveRequestType.Items.Add(new ListItem("Early Going", "2"));
+        if (hdnAllowBreakBtwnWrkHrs.Value == "Y") ddlLeaveRequestType.Items.Add(new ListItem("Break Between Working Hours", "3"));
         lvnote.Visible = divGridDetails.Visible = trNightShiftDate.Visible = false;
     }
 
@@ -104,6 +112,8 @@ public partial class ShortTime_ShortTimeOffEntry : Page
         else if ((ddlLeaveRequestType.SelectedValue == "3" || txtFromTime.Text.Trim() + txtToTime.Text.Trim() != "")
             && (!TimeSpan.TryParse(txtFromTime.Text, out from) || !TimeSpan.TryParse(txtToTime.Text, out to) || to <= from))
             lblErrMsg.Text = "* Please enter a valid from and to time.";
+        else if (hdnIsRemarkMendatory.Value == "Y" && txtRemark.Text.Trim() == "")
+            lblErrMsg.Text = "* Remark can not be blank.";
         else if (txtRemark.Text.Trim().Length > 255)
             lblErrMsg.Text = "* Remark should not be more than 255 characters.";
         else if (!General.SpecialChars(txtRemark.Text.Trim()))

@@ -64,6 +64,25 @@ public class ShortTimeOffTests
     }
 
     [Fact]
+    public void EntryOffersTheTypesTheSettingsAllowAndAsksForAMandatoryRemark()
+    {
+        Value("UPDATE WebUserSetup SET AllowForEarlyGoing = 'N', ShortTimeRemarkMandatory = 'Y'");
+        try
+        {
+            var b = Entry();
+            string Hidden(string id) => b.Document.GetElementById(P + id).GetAttribute("value");
+            Assert.Equal(("Short Time Off", "Y", "N", "Y", "Y"), (b.Text(P + "lblTopHeader"), Hidden("hdnAllowForLateComing"), Hidden("hdnAllowForEarlyGoing"), Hidden("hdnAllowBreakBtwnWrkHrs"), Hidden("hdnIsRemarkMendatory")));
+            Assert.Equal(new[] { "1", "3" }, b.Document.QuerySelectorAll("#" + P + "ddlLeaveRequestType option").Select(o => o.GetAttribute("value")).ToArray());
+            b.Post(new Dictionary<string, string> { { Body + "txtReqDate", Day(0) }, { Body + "ddlLeaveRequestType", "1" }, { Body + "txtMinutes", "20" }, { Body + "txtRemark", " " } }, button: Body + "btnSave");
+            Assert.Equal("* Remark can not be blank.", b.Text(P + "lblErrMsg"));
+        }
+        finally
+        {
+            Value("UPDATE WebUserSetup SET AllowForEarlyGoing = 'Y', ShortTimeRemarkMandatory = 'N'");
+        }
+    }
+
+    [Fact]
     public void EmployeeListsOwnRequestsOfAStatus()
     {
         var b = Open("employee", "EmpShortTimeOffList.aspx?rp=" + SpineCommon.General.EncodeData("In Process"));
