@@ -38,7 +38,7 @@ public class OvertimeTests
         Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("ot"), b.Url.PathAndQuery);
         var id = site.Scalar("HRDB", "SELECT MAX(ReqId) FROM OTReq WHERE Emp_code = 1004");
         Assert.Equal("I 2.3 9302 Stock audit GEN", site.Scalar("HRDB", "SELECT AppStatus || ' ' || OTHrsByEMP || ' ' || OTCategoryId || ' ' || Remark || ' ' || ShiftCode FROM OTReq WHERE ReqId = $id", ("$id", id)));
-        Assert.Equal("0 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = $id", ("$id", id)));
+        Assert.Equal("0 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = $id", ("$id", id)));
     }
 
     [Fact]
@@ -72,8 +72,62 @@ public class OvertimeTests
         fields[item + "txtManagerRemark"] = "Only the count";
         b.Post(fields, button: F + "btnSave");
         Assert.Equal("A 0.45 Only the count", site.Scalar("HRDB", "SELECT AppStatus || ' ' || AprOTHrs || ' ' || Apr_Rmrk FROM OTReq WHERE ReqId = 9301"));
-        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9301"));
+        Assert.Equal("2 1005", site.Scalar("HRDB", "SELECT Action_ID || ' ' || Apr_Emp_Code_Actual FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9301"));
         (b, item) = Approvals("Approved", "9302");
         Assert.Equal("Fine", b.Document.QuerySelector("[name='" + item + "txtManagerRemark']").TextContent);
+    }
+
+    // The employee's own requests of each status, reached by the OT home's links (93_ot.sql: 9303 in process, 9302 approved, 9304 rejected).
+    [Fact]
+    public void EmployeeListsHisRequestsByStatusAndDeletesAnInProcessOne()
+    {
+        var b = Open("employee&set=EmpCode:1004", "../../EmpReqHome.aspx?cl=" + Enc("ot"));
+        var link = new[] { "navRecent", "navApproved", "navRejected", "navLapsed" }.Select(id => b.Document.GetElementById(P + id).GetAttribute("href")).ToArray();
+        b.Get(link[1]);
+        Assert.Equal(("OT", "Approved Applications", "/EmpReqHome.aspx?cl=" + Enc("ot")), (b.Text(P + "lblTopHeader"), b.Text(P + "lblHeader"), b.Document.GetElementById(P + "btnBack").GetAttribute("href")));
+        Assert.Contains("<b>Category : </b> Urgent dispatch<br><b>Remark : </b>Dispatch", b.Html);
+        Assert.Equal("2.30", b.Document.QuerySelector("[id$='lblOTHrsByHOD_0']").TextContent);
+        Assert.False(b.Has(P + "btnDelete"));
+        Assert.True(b.Document.QuerySelector("input[name$='$chkItem']").HasAttribute("disabled"));
+        Assert.Contains("Late loading", b.Get(link[2]).Html);
+        Assert.Equal("Details not found.", b.Get(link[3]).Text(P + "lblMsg"));
+        b.Get(link[0]);
+        Assert.Equal("Recent Applications", b.Text(P + "lblHeader"));
+        Assert.DoesNotContain("Dispatch", b.Html);
+        var tick = b.Document.QuerySelector("input[name$='$hdnReqId'][value='9303']").GetAttribute("name").Replace("$hdnReqId", "$chkItem");
+        b = b.Post(new Dictionary<string, string> { [tick] = "on" }, button: F + "btnDelete");
+        Assert.Equal("0 0", site.Scalar("HRDB", "SELECT (SELECT COUNT(*) FROM OTReq WHERE ReqId = 9303) || ' ' || (SELECT COUNT(*) FROM WorkFlow_Log WHERE WorkModule_ID = 9 AND App_ID = 9303)"));
+        Assert.DoesNotContain("Audit prep", b.Html);
+    }
+
+    // Runs the site's MasterPg.js in node over the page's In, Out and total boxes and hidden total, calls Save's validateData and returns the hidden total.
+    static string SaveScript(string masterJs, string inOT, string outOT, string total)
+    {
+        var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node") { RedirectStandardInput = true, RedirectStandardOutput = true });
+        node.StandardInput.Write($"var f = {{ '.InOTHrs': {{ value: '{inOT}' }}, '.OutOTHrs': {{ value: '{outOT}' }}, '.TotalOTHrs': {{ value: '{total}' }}, '[id$=\"hdnOTHours\"]': {{ value: '{total}' }} }};\n"
+            + "var document = { querySelector: function (s) { return f[s] || null; }, addEventListener: function () {} }, window = { addEventListener: function () {} };\n"
+            + masterJs + "\nvalidateData(); console.log(f['[id$=\"hdnOTHours\"]'].value);\n");
+        node.StandardInput.Close();
+        string output = node.StandardOutput.ReadToEnd().Trim();
+        node.WaitForExit();
+        return output;
+    }
+
+    [Fact]
+    public void AnEditedClaimSavesTheTotalOfItsInAndOutHours()
+    {
+        var b = ApplyFor(-10);
+        string Box(string id) => b.Document.GetElementById(P + id).GetAttribute("value");
+        Assert.Equal(("2.00", "0.00", "2.00", "2.00"), (b.Text(P + "lblOTHrs"), Box("txtInOtHours"), Box("txtOutOTHours"), Box("hdnOTHours")));
+        // The served page loads MasterPg.js, Save calls its validateData, and the boxes carry the classes it reads; the total box is disabled (never posted).
+        Assert.Contains("<script src=\"/navbar_files/MasterPg.js\"", b.Html);
+        Assert.Equal("return validateData();", b.Document.GetElementById(P + "btnSave").GetAttribute("onclick"));
+        Assert.Equal((true, true, true), (b.Document.GetElementById(P + "txtInOtHours").ClassList.Contains("InOTHrs"), b.Document.GetElementById(P + "txtOutOTHours").ClassList.Contains("OutOTHrs"),
+            b.Document.GetElementById(P + "txtOTHours").ClassList.Contains("TotalOTHrs") && b.Document.GetElementById(P + "txtOTHours").HasAttribute("disabled")));
+        string js = site.NewBrowser().Get("navbar_files/MasterPg.js").Html, total = SaveScript(js, "0.00", "1.00", "2.00");
+        Assert.Equal(("1.00", "1.30"), (total, SaveScript(js, "0.45", "0.45", "2.00")));
+        b.Post(new Dictionary<string, string> { [F + "txtInOtHours"] = "0.00", [F + "txtOutOTHours"] = "1.00", [F + "hdnOTHours"] = total, [F + "drpOTCategory"] = "9301" }, button: F + "btnSave");
+        Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("ot"), b.Url.PathAndQuery);
+        Assert.Equal("0 1 1 2", site.Scalar("HRDB", "SELECT InOTHrsByEMP || ' ' || OutOTHrsByEMP || ' ' || OTHrsByEMP || ' ' || OTHrsActual FROM OTReq WHERE ReqId = (SELECT MAX(ReqId) FROM OTReq)"));
     }
 }
