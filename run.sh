@@ -23,7 +23,7 @@ build() {
 assemble() {
   rm -rf "$OUT/site" && mkdir -p "$OUT/site/bin" "$OUT/mail" "$OUT/data"
   cp -r Web/site/. "$OUT/site/"
-  sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@SMS_PORT@#$SMS_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
+  sed -i -e "s#@SQL_PORT@#$SQL_PORT#g" -e "s#@SMS_PORT@#$SMS_PORT#g" -e "s#@GEO_PORT@#$GEO_PORT#g" -e "s#@MAIL_DIR@#$OUT/mail#g" "$OUT/site/web.config"
   # The code names it web.config and Web.config (one file on Windows).
   ln -s web.config "$OUT/site/Web.config"
   grep -v '^#' Web/pages.txt | while read -r src dst; do
@@ -51,6 +51,8 @@ serve() {
   pids+=($!)
   until grep -q listening "$OUT/sqlserver.log"; do kill -0 "${pids[0]}" || { cat "$OUT/sqlserver.log"; exit 1; }; sleep 0.2; done
   dotnet stubs/SmsGateway/bin/Release/net10.0/SmsGateway.dll --port "$SMS_PORT" --log "$OUT/sms.log" > "$OUT/smsgateway.log" 2>&1 &
+  pids+=($!)
+  dotnet stubs/GeoCoder/bin/Release/net10.0/GeoCoder.dll --port "$GEO_PORT" > "$OUT/geocoder.log" 2>&1 &
   pids+=($!)
   fastcgi-mono-server4 /applications=/:"$OUT/site" /socket=tcp:127.0.0.1:"$FCGI_PORT" > "$OUT/mono.log" 2>&1 &
   pids+=($!)

@@ -7,6 +7,13 @@ GO
 ALTER TABLE Attendence ADD EntryDate datetime NULL, OriIn_Out nvarchar(1) NULL, MobEmpRemark nvarchar(100) NULL, UserMacName nvarchar(300) NULL, EmpImage nvarchar(200) NULL,
     ContainmentZone int NULL, BodyTemp decimal(5, 2) NULL, ReqFrom int NULL, AppStatus nvarchar(1) NULL, Apr_Remark nvarchar(100) NULL
 GO
+-- The sample marks of 12_empreqhome.sql and 29_hodreqhome.sql as the program stores its own: the day in EntryDt / Dt, the time in EntryTime / EntryDate, made by the
+-- user (ReqFrom 1). Ravi's requests: clocked in at 9 today (his mark), a week and two weeks ago; clocked out at 6 a week ago (approved) and at 1 today.
+UPDATE LocationStatusList SET EntryTime = EntryDt, EntryDt = CONVERT(date, EntryDt), ReqFrom = 1 WHERE EntryTime IS NULL
+GO
+UPDATE Attendence SET EntryDate = DATEADD(hour, CASE SrNo WHEN 4 THEN 18 WHEN 5 THEN 13 ELSE 9 END, Dt), OriIn_Out = CASE WHEN SrNo IN (4, 5) THEN 'O' ELSE 'I' END,
+    ReqFrom = 1, AppStatus = CASE SrNo WHEN 4 THEN 'A' ELSE 'I' END WHERE EntryDate IS NULL
+GO
 ALTER TABLE WebUserSetup ADD MobileIOApproval char(1) NULL, LocMandatory char(1) NULL, RemarkMandatory char(1) NULL, ShowCovid char(1) NULL, CaptureMaxTemp nvarchar(10) NULL,
     ShowMapMarkInOut char(1) NULL, MarkInOutClientMacTime char(1) NULL, SaveEmpImgMobile char(1) NULL, CaptureIP char(1) NULL, MobClockIORejEmail char(1) NULL
 GO

@@ -14,13 +14,15 @@ namespace SpineAttendance
             this.provider = provider;
         }
 
-        /// <summary>Binds the clock marks (LocationStatusList), latest first, to the data source: the caller's filter text, an optional date range, and for an approver only the marks of the employees who report to him.</summary>
+        /// <summary>Binds the clock marks (LocationStatusList), latest first, to the data source: the caller's filter text (on the mark, or on its request, Attendence), an optional date range,
+        /// and for an approver only the marks of the employees who report to him.</summary>
         public void fillLocationStatusList(ref SqlDataSource ds, string filter, string fromDate, string toDate, bool forApprover, int aprEmpCode)
         {
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";
             ds.SelectParameters.Clear();
-            string sql = "SELECT LocationStatusList.*, empinfo.emp_t_code, empinfo.emp_name FROM LocationStatusList INNER JOIN empinfo ON empinfo.emp_code = LocationStatusList.emp_code WHERE 1 = 1" + filter;
+            string sql = "SELECT LocationStatusList.*, empinfo.emp_t_code, empinfo.emp_name FROM LocationStatusList INNER JOIN empinfo ON empinfo.emp_code = LocationStatusList.emp_code "
+                + "LEFT JOIN Attendence ON Attendence.Emp_code = LocationStatusList.emp_code AND Attendence.EntryDate = LocationStatusList.EntryTime WHERE 1 = 1" + filter;
             if (fromDate != "" && toDate != "")
             {
                 sql += " AND LocationStatusList.EntryDt BETWEEN @FromDt AND @ToDt";
@@ -127,8 +129,8 @@ namespace SpineAttendance
         public bool DoNotSaveBodyTemp { get; set; }
         public string ClientIPAdd { get; set; } = "";
 
-        /// <summary>Saves a clock mark. When mobile in/out approval is on (WebUserSetup.MobileIOApproval Y) and the employee marks for himself, the mark also becomes
-        /// a request (Attendence, In/Out "I"/"O") that enters the mobile in/out workflow at stage 1.</summary>
+        /// <summary>Saves a clock mark. When mobile in/out approval is on (WebUserSetup.MobileIOApproval Y) the mark also becomes a request (Attendence, In/Out "I"/"O"):
+        /// the employee's own enters the mobile in/out workflow at stage 1; one his manager or HR makes (AvoidSetupWhileAprReq) is approved, a punch at once.</summary>
         public bool saveLocationStatusList()
         {
             var db = new SpineDBCommon.Interface.DBCommon(provider);
@@ -141,12 +143,15 @@ namespace SpineAttendance
                 EmpImage, MobEmpRemark, ReqFrom, AppliedBy, AppliedByEmpCode, temp, ContainmentZone, ClientIPAdd);
             var setup = new HRUserSetup.PayslipUserSetUp(provider);
             setup.GetAttenSett();
-            if (setup.MobileIOApproval != "Y" || AvoidSetupWhileAprReq || Location_InOutFlag == 0) return true;
+            if (setup.MobileIOApproval != "Y" || Location_InOutFlag == 0) return true;
             int srNo = Convert.ToInt32(db.Scalar("SELECT ISNULL(MAX(SrNo), 0) + 1 FROM Attendence"));
             db.Exec("INSERT INTO Attendence (SrNo, Emp_code, Dt, EntryDate, OriIn_Out, MobEmpRemark, UserMacName, EmpImage, ContainmentZone, BodyTemp, ReqFrom, AppStatus) "
-                + "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, 'I')", srNo, Location_emp_code, day, at, Location_InOutFlag == 1 ? "I" : "O", MobEmpRemark,
-                Location_locationInfo, EmpImage, ContainmentZone, temp, ReqFrom);
-            db.Exec(NextStage + "1", (int)SpineWorkFlow.WorkFlowRules.Modules.MIOReq, srNo, Location_emp_code);
+                + "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11)", srNo, Location_emp_code, day, at, Location_InOutFlag == 1 ? "I" : "O", MobEmpRemark,
+                Location_locationInfo, EmpImage, ContainmentZone, temp, ReqFrom, AvoidSetupWhileAprReq ? "A" : "I");
+            if (AvoidSetupWhileAprReq)
+                db.Exec("INSERT INTO SwipeData (emp_code, Dt, Entry_Time, In_Out) VALUES (@p0, @p1, @p2, @p3)", Location_emp_code, day, at, Location_InOutFlag == 1 ? "In" : "Out");
+            else
+                db.Exec(NextStage + "1", (int)SpineWorkFlow.WorkFlowRules.Modules.MIOReq, srNo, Location_emp_code);
             return true;
         }
 

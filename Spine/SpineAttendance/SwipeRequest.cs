@@ -170,6 +170,8 @@ namespace SpineAttendance
             var db = Db;
             int module = (int)WorkFlowRules.Modules.Swipe;
             object date(DateTime v) => v == DateTime.MinValue ? (object)null : v;
+            // The page passes the times alone (on today's date): they are stored on the request's day.
+            object onDay(DateTime v) => v == DateTime.MinValue ? (object)null : FromDate.Date + v.TimeOfDay;
             const string nextStage = "INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, AvlbApproverList, Apr_Emp_Code) SELECT r.WorkModule_ID, @p1, @p2, r.w_Stage, 0, "
                 + "',' + CAST(we.Apr_Emp_Code AS nvarchar(20)) + ',', we.Apr_Emp_Code FROM WorkFlow_Rule r INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p2 "
                 + "WHERE r.WorkModule_ID = @p0 AND r.w_Stage = ";
@@ -185,7 +187,7 @@ namespace SpineAttendance
             Transno = Convert.ToInt32(db.Scalar("SELECT ISNULL(MAX(TransNo), 0) + 1 FROM SwipeReq"));
             db.Exec("INSERT INTO SwipeReq (TransNo, Emp_code, FromDate, appDate, ReqType, SwipeReqCatId, InOutMode, InTime, OutTime, Remark, AppStatus, IsEditable, UserAttenType, DocName, AutoShiftId) "
                 + "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14)", Transno, EmpCode, FromDate.Date, date(App_date), (int)SwipeReqType, SwipeReqCatId, InOutMode,
-                date(InTime), date(OutTime), Remark, AppStatus, IsEditable, SwipeCategoryUserAttenType, DocName, AutoShiftKey ? UserSelectedAutoShiftId : null);
+                onDay(InTime), onDay(OutTime), Remark, AppStatus, IsEditable, SwipeCategoryUserAttenType, DocName, AutoShiftKey ? UserSelectedAutoShiftId : null);
             db.Exec(nextStage + "1", module, Transno, EmpCode);
             return true;
         }

@@ -1,6 +1,10 @@
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
 using System.Text;
+using System.Text.Json;
 using Site;
 using Xunit;
 
@@ -16,15 +20,51 @@ public class LocationTests
 
     static string Enc(string s) => Convert.ToBase64String(Encoding.UTF8.GetBytes(s)).TrimEnd('=').Replace('+', '-').Replace('/', '_');
 
-    // The clock page as the attendance home links it; the browser's location script fills the hidden fields.
-    Browser Clock(string inOut, string lat, string lng)
+    // The clock page as the attendance home links it; the browser's position fills the coordinates, the page's script (ClockScript) the rest.
+    Browser Clock(string inOut, string lat, string lng, string who = "employee&set=EmpCode:1004", string req = null, string emp = null, bool camera = false)
     {
         var b = site.NewBrowser();
-        b.Get("TestSession.aspx?as=employee&set=EmpCode:1004");
-        b.Get("myloc.aspx?rp=" + Enc(inOut) + "&IsView=" + Enc("1"));
+        b.Get("TestSession.aspx?as=" + who);
+        b.Get("myloc.aspx?rp=" + Enc(inOut) + "&IsView=" + Enc("1") + (req == null ? "" : "&Req=" + Enc(req)));
         if (!b.Has(P + "btnAddNew")) return b;
-        return b.Post(new Dictionary<string, string> { [N + "hdnLat"] = lat, [N + "hdnLog"] = lng, [N + "hdnCity"] = "Andheri East, Mumbai", [N + "ddlFence"] = "1", [N + "txtRemark"] = "At desk" },
-            eventTarget: N + "btnAddNew");
+        // A manager or HR chooses the team member (the list posts back and brings his fences).
+        if (emp != null) b.Post(new Dictionary<string, string> { [N + "ddlEmplist"] = emp }, eventTarget: N + "ddlEmplist");
+        var fields = ClockScript(b, lat, lng, emp, camera);
+        if (b.Document.QuerySelector("#" + P + "ddlFence option[value='1']") != null) fields[N + "ddlFence"] = "1";
+        fields[N + "txtRemark"] = "At desk";
+        return b.Post(fields, eventTarget: N + "btnAddNew");
+    }
+
+    // Runs the clock page's own script (MasterPg.js, which the served page loads) in node over the served page's fields: the position's place name from the
+    // reverse-geocoding service the settings name, then the clock button's take_snapshot (chosen employee, camera frame). Returns the fields it fills.
+    Dictionary<string, string> ClockScript(Browser b, string lat, string lng, string emp, bool camera)
+    {
+        Assert.Contains("<script src=\"/navbar_files/MasterPg.js\"", b.Html);
+        Assert.Equal("return take_snapshot();", b.Document.GetElementById(P + "btnAddNew").GetAttribute("onclick"));
+        var page = new Dictionary<string, object>();
+        foreach (var e in b.Document.QuerySelectorAll("[id^=" + P + "]"))
+            page[e.Id.Substring(P.Length)] = e is AngleSharp.Html.Dom.IHtmlSelectElement s
+                ? new { value = s.Value, options = s.Options.Select(o => new { value = o.Value, selected = o.Value == emp }).ToArray() } : (object)new { value = e.GetAttribute("value") ?? "" };
+        if (camera) page["camEmp"] = new { videoWidth = 4, videoHeight = 3 };
+        var fields = JsonSerializer.Deserialize<Dictionary<string, string>>(Node(JsonSerializer.Serialize(page), "hdnLat.value = '" + lat + "'; hdnLog.value = '" + lng + "'; "
+            + (camera ? "hdnIsCameraLoaded.value = '1'; " : "") + "await GetCity(hdnLat.value, hdnLog.value); take_snapshot();"));
+        return new[] { "hdnLat", "hdnLog", "hdnCity", "hdnSelectedEmp", "hdnImage" }.ToDictionary(f => N + f, f => fields[f]);
+    }
+
+    // node with a page of these fields (id suffix: value, options) as document; a canvas gives a fixed frame. Prints the fields' values after the code.
+    static string Node(string page, string code)
+    {
+        string script = "const f = JSON.parse(process.env.PAGE); Object.assign(global, f); global.window = { addEventListener() {} }; global.navigator = {};"
+            + "global.document = { querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null, getElementById: id => f[id] || null,"
+            + " createElement: () => ({ getContext: () => ({ drawImage() {} }), toDataURL: t => 'data:' + t + ';base64,/9j/2wBD' }) };"
+            + "eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
+            + "(async () => { " + code + " process.stdout.write(JSON.stringify(Object.fromEntries(Object.entries(f).map(([k, v]) => [k, v.value])))); })();";
+        var start = new ProcessStartInfo("node", new[] { "-e", script }) { WorkingDirectory = SiteFixture.Root, RedirectStandardOutput = true };
+        start.Environment["PAGE"] = page;
+        var node = Process.Start(start);
+        string output = node.StandardOutput.ReadToEnd();
+        node.WaitForExit();
+        return output;
     }
 
     // No consecutive mark: the direction Suresh may clock now.
@@ -40,7 +80,7 @@ public class LocationTests
         var dir = Next();
         var b = Clock(dir, "19.075", "72.875");
         Assert.Contains("/myloc.aspx", b.Url.PathAndQuery);
-        Assert.Equal("[Mumbai Office]-Andheri East, Mumbai", site.Scalar("HRDB", string.Format(Latest, "locationInfo")));
+        Assert.Equal("[Mumbai Office]-Kurla, Mumbai", site.Scalar("HRDB", string.Format(Latest, "locationInfo")));
         Assert.Equal((dir == "in" ? 1L : 2L, 1L), ((long)site.Scalar("HRDB", string.Format(Latest, "InOutFlag")), (long)site.Scalar("HRDB", string.Format(Latest, "FenceFlag"))));
         // With mobile in/out approval on, the mark is a request awaiting Meera (1005).
         Assert.Equal(1005L, site.Scalar("HRDB", "SELECT w.Apr_Emp_Code FROM Attendence a INNER JOIN WorkFlow_Log w ON w.App_ID = a.SrNo AND w.WorkModule_ID = 11 WHERE a.Emp_code = 1004 AND w.Action_ID = 0 ORDER BY a.SrNo DESC LIMIT 1"));
@@ -50,6 +90,74 @@ public class LocationTests
         Assert.Equal("A", site.Scalar("HRDB", "SELECT AppStatus FROM Attendence WHERE SrNo = $s", ("$s", srNo)));
         Assert.Equal(before + 1, site.Scalar("HRDB", punches));
     }
+
+    // Meera (1005) clocks her team member Suresh (1004) in, Priya (HR, 1003) clocks Ravi (1001): no approval, a punch at once; each lands on her list of clocks.
+    [Fact]
+    public void ManagerAndHRClockAChosenTeamMemberIntoAPunchAndOpenTheirLists()
+    {
+        const string punches = "SELECT COUNT(*) FROM SwipeData WHERE emp_code = 1004";
+        var before = (long)site.Scalar("HRDB", punches);
+        Assert.Equal("Please Select Employee.", Clock("in", "19.075", "72.875", "manager&set=EmpCode:1005", "HOD").Text(P + "lblMsgErrClock"));
+        var b = Clock("in", "19.075", "72.875", "manager&set=EmpCode:1005", "HOD", "1004");
+        Assert.Equal("/myloc.aspx?rp=" + Enc("out") + "&IsView=" + Enc("0") + "&Req=" + Enc("HOD"), b.Url.PathAndQuery);
+        Assert.Equal(("Suresh Rao", "In", "By Manager"), (Item(b, "lblEmpName"), Item(b, "lblInOut"), Item(b, "lblAppliedBy")));
+        Assert.Equal("1 1 1005 [Mumbai Office]-Kurla, Mumbai", site.Scalar("HRDB", string.Format(Latest, "InOutFlag || ' ' || AppliedBy || ' ' || AppliedByEmpCode || ' ' || locationInfo")));
+        Assert.Equal("A", site.Scalar("HRDB", "SELECT AppStatus FROM Attendence WHERE Emp_code = 1004 ORDER BY SrNo DESC LIMIT 1"));
+        Assert.Equal(before + 1, site.Scalar("HRDB", punches));
+
+        b = Clock("in", "19.075", "72.875", "hr", "HR", "1001");
+        Assert.Equal("/myloc.aspx?rp=" + Enc("out") + "&IsView=" + Enc("0") + "&Req=" + Enc("HR"), b.Url.PathAndQuery);
+        Assert.Equal(("Ravi Kumar", "By HR"), (Item(b, "lblEmpName"), Item(b, "lblAppliedBy")));
+        Assert.Equal("2 1003", site.Scalar("HRDB", "SELECT AppliedBy || ' ' || AppliedByEmpCode FROM LocationStatusList WHERE emp_code = 1001 ORDER BY rowid DESC LIMIT 1"));
+    }
+
+    // The first (latest) item of the clock list.
+    static string Item(Browser b, string id) => b.Document.QuerySelector("[id$=" + id + "_0]")?.TextContent.Trim();
+
+    [Fact]
+    public void PhotoIsTakenWhenTheSettingAsksForOne()
+    {
+        site.Scalar("HRDB", "UPDATE WebUserSetup SET SaveEmpImgMobile = 'Y'");
+        try
+        {
+            var dir = Next();
+            Assert.StartsWith("Can not save record as Camera is not loaded properly", Clock(dir, "19.075", "72.875").Text(P + "lblMsgErrClock"));
+            Clock(dir, "19.075", "72.875", camera: true);
+            var file = (string)site.Scalar("HRDB", string.Format(Latest, "EmpImage"));
+            Assert.StartsWith("EmpImg_", file);
+            Assert.Equal("data:image/jpeg;base64,/9j/2wBD", File.ReadAllText(Path.Combine(SiteFixture.Out, "site", "UserData", "EmpMobImg", file)));
+            Decide("R"); // leaves no mark pending (HodReqHomeTests counts them)
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE WebUserSetup SET SaveEmpImgMobile = 'N'");
+        }
+    }
+
+    // Anita (1002) approves Ravi's sample mark of 9 this morning (29_hodreqhome.sql) on the week list HodReqHome links: it becomes his punch.
+    [Fact]
+    public void ManagerApprovesTheSampleMarkIntoAPunch()
+    {
+        var a = site.NewBrowser();
+        a.Get("TestSession.aspx?as=manager");
+        a.Get("HodReqHome.aspx?cl=" + Enc("attendance"));
+        a.Get(a.Document.GetElementById(P + "navRecent").GetAttribute("href").TrimStart('/'));
+        var check = a.Document.QuerySelector("input[type=hidden][value='1'][name$=hdnSrNo]").GetAttribute("name").Replace("hdnSrNo", "chkItem");
+        try
+        {
+            a.Post(new Dictionary<string, string> { [check] = "on", [N + "ddlActionBot"] = "A", [N + "txtRemarkBottom"] = "Seen" }, button: N + "btnSave");
+            Assert.Equal("A", site.Scalar("HRDB", "SELECT AppStatus FROM Attendence WHERE SrNo = 1"));
+            Assert.Equal(1L, site.Scalar("HRDB", Punch.Replace("DELETE", "SELECT COUNT(*)"), ("$d", DateTime.Today.ToString("yyyy-MM-dd"))));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE Attendence SET AppStatus = 'I', Apr_Remark = NULL WHERE SrNo = 1");
+            site.Scalar("HRDB", "UPDATE WorkFlow_Log SET Action_ID = 0, Apr_Emp_Code_Actual = NULL, Feedback_Apr = NULL WHERE WorkModule_ID = 11 AND App_ID = 1");
+            site.Scalar("HRDB", Punch, ("$d", DateTime.Today.ToString("yyyy-MM-dd")));
+        }
+    }
+
+    const string Punch = "DELETE FROM SwipeData WHERE emp_code = 1001 AND date(Dt) = $d AND strftime('%H:%M', Entry_Time) = '09:00' AND In_Out = 'In'";
 
     [Fact]
     public void ClockingOutsideTheChosenFenceIsRefused()

@@ -34,6 +34,13 @@ public class StdSettingsTests
     [Fact]
     public void SavesGeoVendorKeyAndLogo()
     {
+        // The clock page's place names need the geocoding stand-in's address back.
+        string geo = Open().Document.GetElementById("ctl00_BodyContentPlaceHolder_txtGeolocationKey").GetAttribute("value");
+        try { Saves(); } finally { Open().Post(new Dictionary<string, string> { [Field("ddlLocationKeyVendor")] = "ArcGIS", [Field("txtGeolocationKey")] = geo }, Field("btnSave")); }
+    }
+
+    void Saves()
+    {
         var page = Open().Post(new Dictionary<string, string> { [Field("ddlLocationKeyVendor")] = "ArcGIS", [Field("txtGeolocationKey")] = "KEY-123", [Field("txtLogoImagePath")] = @"images\logo2.png" }, Field("btnSave"));
         Assert.Equal("Settings saved successfully", page.Text("ctl00_BodyContentPlaceHolder_lblMsg"));
         Assert.Contains("<add key=\"GeoAPI\" value=\"KEY-123\" />", WebConfig());

@@ -49,8 +49,29 @@ public class SwipeTests
         Save(b, Day(-1));
         Assert.Equal("/EmpReqHome.aspx?cl=" + Enc("swipe"), b.Url.PathAndQuery);
         var trans = site.Scalar("HRDB", "SELECT TransNo FROM SwipeReq WHERE Emp_code = 1004 AND Remark = 'Card left at home'");
-        Assert.Equal("0 1 I I P 09:00", site.Scalar("HRDB", "SELECT ReqType || ' ' || SwipeReqCatId || ' ' || InOutMode || ' ' || AppStatus || ' ' || UserAttenType || ' ' || strftime('%H:%M', InTime) FROM SwipeReq WHERE TransNo = $t", ("$t", trans)));
+        // The time on the request's day.
+        Assert.Equal("0 1 I I P 09:00 1", site.Scalar("HRDB", "SELECT ReqType || ' ' || SwipeReqCatId || ' ' || InOutMode || ' ' || AppStatus || ' ' || UserAttenType || ' ' || strftime('%H:%M', InTime) "
+            + "|| ' ' || (date(InTime) = date(FromDate)) FROM SwipeReq WHERE TransNo = $t", ("$t", trans)));
         Assert.Equal("0 ,1005,", site.Scalar("HRDB", "SELECT Action_ID || ' ' || AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 5 AND App_ID = $t", ("$t", trans)));
+    }
+
+    // The page's Save runs ValidateForm (MasterPg.js, which the served page loads): a browser posts no request without a reason.
+    [Fact]
+    public void SaveNeedsAReason()
+    {
+        var b = Apply();
+        Assert.Contains("<script src=\"/navbar_files/MasterPg.js\"", b.Html);
+        Assert.Equal("return ValidateForm();", b.Document.GetElementById(P + "btnSave").GetAttribute("onclick"));
+        string Validate(string reason)
+        {
+            string script = "const f = { txtReason: { value: process.argv[1] } }; global.window = { addEventListener() {} }; global.alert = m => process.stdout.write(m + ' ');"
+                + "global.document = { querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null }; eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
+                + "process.stdout.write(String(ValidateForm()));";
+            var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node", new[] { "-e", script, reason }) { WorkingDirectory = SiteFixture.Root, RedirectStandardOutput = true });
+            return node.StandardOutput.ReadToEnd();
+        }
+        Assert.Equal("Please enter reason. false", Validate(" "));
+        Assert.Equal("true", Validate("Card left at home"));
     }
 
     [Fact]

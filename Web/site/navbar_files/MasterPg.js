@@ -120,5 +120,86 @@ function phide() {
 // myloc: the browser's position fills the page's location fields.
 window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
-    if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
+    if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; GetCity(lat.value, lng.value); });
+    StartClockPage();
 });
+// myloc (the clock page) and fenceApplicationReq: the place name of the position, the camera's photo, the chosen team members, the client's time, number boxes.
+// The place name of the coordinates (hdnCity), from the reverse-geocoding service whose address the settings give (GeoAPI, vendor ArcGIS).
+function GetCity(lat, lng) {
+    var city = LeaveField('hdnCity'), key = LeaveField('hdnKey'), owner = LeaveField('hdnKeyOwner');
+    if (!city || !key || key.value == '' || owner.value.toUpperCase() != 'ARCGIS') return Promise.resolve();
+    return fetch(key.value + (key.value.indexOf('?') < 0 ? '?' : '&') + 'lat=' + encodeURIComponent(lat) + '&lon=' + encodeURIComponent(lng))
+        .then(function (r) { return r.json(); }).then(function (place) { if (place.name) city.value = place.name; }, function () { });
+}
+// The camera's picture beside the photo box when the photo setting is on; hdnIsCameraLoaded tells that it runs. The client's clock when its time is used.
+function StartClockPage() {
+    var img = LeaveField('imgEmp'), emp = LeaveField('ddlEmplist');
+    if (emp) emp.addEventListener('change', SetSelectedEmp);
+    if (LeaveField('hdnMacTimeEnabled') && LeaveField('hdnMacTimeEnabled').value == 'Y') { displayTime(); setInterval(displayTime, 1000); }
+    if (!img || LeaveField('hdnSaveEmpImgMobile').value != 'Y' || !navigator.mediaDevices) return;
+    var video = document.createElement('video');
+    video.id = 'camEmp'; video.autoplay = true; video.muted = true; video.setAttribute('playsinline', ''); video.width = video.height = 190;
+    img.parentNode.insertBefore(video, img);
+    navigator.mediaDevices.getUserMedia({ video: true }).then(function (stream) { video.srcObject = stream; LeaveField('hdnIsCameraLoaded').value = '1'; });
+}
+// A manager or HR clocks the employees chosen in the list (comma separated).
+function SetSelectedEmp() {
+    var emp = LeaveField('ddlEmplist'), chosen = [];
+    if (!emp || LeaveField('hdnReqFrom').value == '') return;
+    for (var i = 0; i < emp.options.length; i++) if (emp.options[i].selected && emp.options[i].value != '') chosen.push(emp.options[i].value);
+    LeaveField('hdnSelectedEmp').value = chosen.join(',');
+}
+// The clock button: the chosen employees, the camera's frame as a data URL (hdnImage, shown in imgEmp), the client's time; then the postback.
+function take_snapshot() {
+    SetSelectedEmp();
+    var video = document.getElementById('camEmp');
+    if (video && LeaveField('hdnIsCameraLoaded').value == '1') {
+        var canvas = document.createElement('canvas');
+        canvas.width = video.videoWidth; canvas.height = video.videoHeight;
+        canvas.getContext('2d').drawImage(video, 0, 0);
+        LeaveField('hdnImage').value = LeaveField('imgEmp').src = canvas.toDataURL('image/jpeg');
+    }
+    if (LeaveField('hdnMacTimeEnabled').value == 'Y') displayTime();
+    return true;
+}
+// The client's time as the server reads it (M/d/yyyy h:mm:ss AM).
+function displayTime() {
+    var now = new Date(), h = now.getHours(), two = function (n) { return ('0' + n).slice(-2); };
+    var text = (now.getMonth() + 1) + '/' + now.getDate() + '/' + now.getFullYear() + ' ' + (h % 12 || 12) + ':' + two(now.getMinutes()) + ':' + two(now.getSeconds()) + (h < 12 ? ' AM' : ' PM');
+    LeaveField('hdnMacdatetime').value = text;
+    if (LeaveField('lblMacDateTime')) LeaveField('lblMacDateTime').innerText = text;
+}
+// The history's Refresh: both dates, the to date not before the from date.
+function ValidateList() {
+    var f = Date.parse(LeaveField('txtFromDate').value), t = Date.parse(LeaveField('txtToDate').value);
+    var msg = isNaN(f) ? 'Please enter from date.' : isNaN(t) ? 'Please enter to date.' : t < f ? 'To date should not be before from date.' : '';
+    if (msg != '') alert(msg);
+    return msg == '';
+}
+// The body temperature's warning after a clock (the server's startup script).
+function showSnackBar() {
+    var bar = document.getElementById('snackbar');
+    bar.className = 'show';
+    setTimeout(function () { bar.className = ''; }, 5000);
+}
+function RoundDecimalVal(places, id) {
+    var box = LeaveField(id);
+    box.value = (Number(box.value) || 0).toFixed(places);
+}
+// Keys typed in number boxes: digits, one point (and a leading minus in the fence coordinates).
+function OnlyNumberWithDecimal(id) {
+    var k = window.event ? window.event.keyCode : 0;
+    return (k >= 48 && k <= 57) || (k == 46 && LeaveField(id).value.indexOf('.') < 0);
+}
+function onlyNumberNew(e) {
+    var k = e.which || e.keyCode, box = e.target || e.srcElement;
+    return k < 32 || (k >= 48 && k <= 57) || (k == 46 && box.value.indexOf('.') < 0) || (k == 45 && box.value == '');
+}
+// AddSwipeRequest's Save: the reason is required; other pages' ValidateForm runs as before.
+ValidateForm = (function (other) {
+    return function () {
+        var reason = LeaveField('txtReason');
+        if (reason && reason.value.trim() == '') { alert('Please enter reason.'); return false; }
+        return other();
+    };
+})(ValidateForm);
