@@ -289,7 +289,7 @@ namespace SpineCommon
         /// <summary>The link that downloads a file of a user-data folder (FileDownloadPage.aspx); appDir "Y" for a file under the site.</summary>
         public static string GetDownloadURL(string path, string file, string appDir, string prefix, bool a5)
         {
-            return prefix + "FileDownloadPage.aspx?fpath=" + EncodeData((path ?? "") + file) + "&fname=" + EncodeData(file) + (string.IsNullOrEmpty(appDir) ? "" : "&appd=" + EncodeData(appDir));
+            return prefix + "FileDownloadPage.aspx?fpath=" + EncodeData(Path.Combine(path ?? "", (file ?? "").TrimStart('/', '\\'))) + "&fname=" + EncodeData(file) + (string.IsNullOrEmpty(appDir) ? "" : "&appd=" + EncodeData(appDir));
         }
 
         /// <summary>The month number ("01".."12") of a month's name, full or short.</summary>

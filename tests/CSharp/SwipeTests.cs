@@ -72,6 +72,9 @@ public class SwipeTests
         string item = Item(b, "9702");
         string Of(string id) => In(b, item, id);
         Assert.Equal(("O", Day(-5), "In 09:00 AM", "Out 06:00 PM", "View Document"), (Of("lblReqType"), Of("lblFromDate"), Of("lblInTime"), Of("lblOutTime"), Of("lnkDoc")));
+        var doc = new Uri(b.Url, System.Net.WebUtility.HtmlDecode(b.Document.QuerySelector("[id^=" + item.Replace('$', '_') + "_lnkDoc]").GetAttribute("href")));
+        Assert.Equal(System.IO.File.ReadAllBytes(System.IO.Path.Combine(SiteFixture.Root, "Web/site/UserData/SwipeDoc/visit.pdf")),
+            new System.Net.Http.HttpClient(new System.Net.Http.HttpClientHandler { CookieContainer = b.Cookies }).GetAsync(doc).Result.Content.ReadAsByteArrayAsync().Result);
         b = Session("employee").Get("Atten/SwipeRequestList.aspx?rp=" + Enc("Rejected"));
         Assert.Equal(("Rejected Applications", "S", "Out 06:00 PM"), (b.Text(P + "lblHeader"), In(b, N + "ListView1$ctl01", "lblReqType"), In(b, N + "ListView1$ctl01", "lblOutTime")));
         Assert.Equal("Details not found.", Session("employee").Get("Atten/SwipeRequestList.aspx?rp=" + Enc("Lapsed")).Text(P + "lblMsg"));

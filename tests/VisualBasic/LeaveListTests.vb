@@ -87,6 +87,8 @@ Public Class LeaveListTests
         Dim doc = b.Document.GetElementById(Id(b, "7701", "lnkLeaveDoc"))
         Assert.Equal("View Document", doc.TextContent)
         Assert.Equal("../FileDownloadPage.aspx?fpath=" & Enc("/LeaveReq/Leave_EMP1001_7701_travel_tickets.pdf") & "&fname=" & Enc("Leave_EMP1001_7701_travel_tickets.pdf"), doc.GetAttribute("href"))
+        Dim reply = New Net.Http.HttpClient(New Net.Http.HttpClientHandler With {.CookieContainer = b.Cookies}).GetAsync(New Uri(b.Url, doc.GetAttribute("href"))).Result
+        Assert.Equal(IO.File.ReadAllBytes(IO.Path.Combine(SiteFixture.Root, "Web/site/UserData/LeaveReq/Leave_EMP1001_7701_travel_tickets.pdf")), reply.Content.ReadAsByteArrayAsync().Result)
         Assert.False(b.Has(Id(b, "7702", "lnkLeaveDoc")))
     End Sub
 
