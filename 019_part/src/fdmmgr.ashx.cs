@@ -47,6 +47,19 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
                 {
                     bFlag = true;
                 }
+                // My Documents' uploads and Form 16 Part B carry "_<code>_", the letters "_<code>", Form 16 Part A and the official Part B the PAN.
+                else if ((pageType == "mydoc" || pageType == "form16-partb") && fName.Contains("_" + strEmpTCode + "_"))
+                {
+                    bFlag = true;
+                }
+                else if (pageType == "letterwriting" && fName.Contains("_" + strEmpTCode))
+                {
+                    bFlag = true;
+                }
+                else if ((pageType == "form16-parta" || pageType == "form16-partb-gov") && IsOwnPan(fName, iEmpId))
+                {
+                    bFlag = true;
+                }
 
                 else if (pageType == "mydochr" && General.ValidateRoleEmp("3,18") == 0)
                 {
@@ -84,6 +97,14 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
             context.Response.BinaryWrite(System.IO.File.ReadAllBytes(fi.FullName));
             context.ApplicationInstance.CompleteRequest();
         }
+    }
+
+    private static bool IsOwnPan(string fileName, int empCode)
+    {
+        SpineHREss.EmpInfo emp = new SpineHREss.EmpInfo(Convert.ToString(HttpContext.Current.Session["Provider"]));
+        emp.CallFill_EmpInfo(empCode);
+        string pan = Convert.ToString(emp.PanNo ?? "");
+        return pan != "" && fileName.StartsWith(pan + "_");
     }
 
     private static bool IsInsideUserData(string fullPath)

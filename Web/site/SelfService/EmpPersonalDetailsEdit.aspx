@@ -11,7 +11,7 @@
     </script>
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="BodyContentPlaceHolder" runat="server">
-    <asp:ScriptManager ID="ScriptManager1" runat="server" />
+    <asp:ScriptManager ID="ScriptManager1" runat="server" EnablePartialRendering="false" />
     <h3><asp:Label ID="lblTopHeader" runat="server" CssClass="lblTopHeader"></asp:Label>
         <asp:Label ID="lblHeader" runat="server" CssClass="lblHeader"></asp:Label></h3>
     <div class="backbutton padTop"><asp:HyperLink ID="btnBack" CssClass="backArrow" runat="server">Back</asp:HyperLink></div>
