@@ -562,7 +562,7 @@ public partial class SelfService_MyDocuments : System.Web.UI.Page
                 return;
             }
 
-            if (General.SaveFile(fileuploadctrl, General.GetUserDataPath(SelfServiceMyDoc_MileStone_DocPath, fileName)) == false)
+            if (General.SaveFile(fileuploadctrl, General.GetUserDataPath(SelfServiceMyDoc_EmpDoc_DocPath, fileName)) == false)
             {
                 lblStatus.Text = "Record not deleted";
                 lblStatus.BackColor = System.Drawing.Color.Red;

@@ -1,5 +1,7 @@
-// Stand-in for AjaxControlToolkit (not served by NuGet here): a file input whose file, posted with the form, raises UploadedComplete on the server.
+// Stand-in for AjaxControlToolkit (not served by NuGet here): a file input whose file, posted with the form, raises UploadedComplete on the server;
+// in the browser a chosen file is posted at once with the form's fields, and the client's started, complete and error functions are called.
 using System;
+using System.Linq;
 using System.Web;
 using System.Web.UI;
 
@@ -31,6 +33,8 @@ namespace AjaxControlToolkit
         {
             base.OnPreRender(e);
             Page.Form.Enctype = "multipart/form-data";
+            if (Visible && Enabled)
+                ExtenderControlBase.Register(this, "AjaxControlToolkit.upload(" + string.Join(",", new[] { ClientID, OnClientUploadStarted, OnClientUploadComplete, OnClientUploadError }.Select(s => System.Web.HttpUtility.JavaScriptStringEncode(s ?? "", true))) + ");");
         }
 
         protected override void OnLoad(EventArgs e)

@@ -31,19 +31,24 @@ namespace AjaxControlToolkit
         {
             base.OnPreRender(e);
             string call = Enabled && Visible ? ClientCall() : null;
-            if (call == null) return;
+            if (call != null) Register(this, call);
+        }
+
+        // Registers the toolkit's client script once and the control's call at start-up.
+        internal static void Register(Control control, string call)
+        {
             if (script == null)
                 using (var r = new StreamReader(typeof(ExtenderControlBase).Assembly.GetManifestResourceStream("AjaxControlToolkit.Toolkit.js")))
                     script = r.ReadToEnd();
             // Mono's ScriptManager registers nothing when the page has none.
-            if (ScriptManager.GetCurrent(Page) == null)
+            if (ScriptManager.GetCurrent(control.Page) == null)
             {
-                Page.ClientScript.RegisterClientScriptBlock(typeof(ExtenderControlBase), "AjaxControlToolkit", script, true);
-                Page.ClientScript.RegisterStartupScript(typeof(ExtenderControlBase), ClientID, call, true);
+                control.Page.ClientScript.RegisterClientScriptBlock(typeof(ExtenderControlBase), "AjaxControlToolkit", script, true);
+                control.Page.ClientScript.RegisterStartupScript(typeof(ExtenderControlBase), control.ClientID, call, true);
                 return;
             }
-            ScriptManager.RegisterClientScriptBlock(this, typeof(ExtenderControlBase), "AjaxControlToolkit", script, true);
-            ScriptManager.RegisterStartupScript(this, typeof(ExtenderControlBase), ClientID, call, true);
+            ScriptManager.RegisterClientScriptBlock(control, typeof(ExtenderControlBase), "AjaxControlToolkit", script, true);
+            ScriptManager.RegisterStartupScript(control, typeof(ExtenderControlBase), control.ClientID, call, true);
         }
     }
 }

@@ -1,4 +1,4 @@
-// Stand-in for AjaxControlToolkit (not served by NuGet here): client side of ModalPopupExtender and PasswordStrength.
+// Stand-in for AjaxControlToolkit (not served by NuGet here): client side of ModalPopupExtender, PasswordStrength and AsyncFileUpload.
 window.AjaxControlToolkit = window.AjaxControlToolkit || (function () {
     var modals = {}, strengths = {};
     function hide(popup, bg) { popup.style.display = 'none'; if (bg.parentNode) bg.parentNode.removeChild(bg); }
@@ -57,8 +57,27 @@ window.AjaxControlToolkit = window.AjaxControlToolkit || (function () {
     }
     document.addEventListener('input', function (e) { var c = strengths[e.target.id]; if (c) update(e.target, c); }, true);
 
+    // A chosen file is posted at once with the form's fields (the server raises UploadedComplete); then the page's complete or error function.
+    function upload(input, c) {
+        var file = input.files[0], form = input.form, xhr = new XMLHttpRequest(), message = '';
+        var args = { get_fileName: function () { return file.name; }, get_length: function () { return file.size; },
+            get_contentType: function () { return file.type; }, get_errorMessage: function () { return message; } };
+        if (window[c.started]) window[c.started](input, args);
+        xhr.open('POST', form.action);
+        xhr.onloadend = function () {
+            input.value = '';
+            if (xhr.status != 200) message = 'Upload failed (' + (xhr.status || 'no answer') + ').';
+            var done = window[message ? c.error : c.complete];
+            if (done) done(input, args);
+        };
+        xhr.send(new FormData(form));
+    }
+    var uploads = {};
+    document.addEventListener('change', function (e) { var c = uploads[e.target.id]; if (c && e.target.files.length) upload(e.target, c); }, true);
+
     return {
         modal: function (target, popup, bg) { modals[target] = { popup: popup, bg: bg }; },
-        strength: function (target, c) { strengths[target] = c; }
+        strength: function (target, c) { strengths[target] = c; },
+        upload: function (id, started, complete, error) { uploads[id] = { started: started, complete: complete, error: error }; }
     };
 })();

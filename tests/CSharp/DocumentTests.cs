@@ -53,24 +53,94 @@ public class DocumentTests
         Assert.Contains("Remark : passport.pdf Authorized : No", Text(b));
     }
 
+    // The page's own script (MasterPg.js), run by node, as a click on the upload icon: what it puts in hdnMMID1, and whether it opened the popup (Button1).
+    static string ClickUploadIcon(string href)
+    {
+        string script = "const icon={getAttribute:()=>'" + href + "'};let popup=false;const el={hdnMMID1:{value:''},Button1:{click(){popup=true}}};const on=[];"
+            + "global.window={addEventListener(){}};global.document={addEventListener:(t,f)=>t=='click'&&on.push(f),getElementById:i=>el[i]};"
+            + "eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js','utf8'));"
+            + "on.forEach(f=>f({target:{closest:s=>s=='a.link'?icon:null},preventDefault(){}}));process.stdout.write(el.hdnMMID1.value+' '+popup)";
+        var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node", "-e \"" + script + "\"") { WorkingDirectory = SiteFixture.Root, RedirectStandardOutput = true });
+        return node.StandardOutput.ReadToEnd();
+    }
+
     [Fact]
-    public void UploadedDocumentIsSavedAndRecordedAgainstItsChecklistItem()
+    public void MyDocumentsUploadsFromTheIconAndItsLinkOpensTheFileUntilRemoved()
     {
         var b = Open("employee", "SelfService/MyDocuments.aspx");
+        // The served page holds the scripts: the icon's click (MasterPg.js), the popup on Button1 and the upload that calls the page's functions (toolkit).
+        Assert.Contains("navbar_files/MasterPg.js", b.Html);
+        Assert.Contains("AjaxControlToolkit.modal(\"Button1\",\"ctl00_BodyContentPlaceHolder_pnlUpload\"", b.Html);
+        Assert.Contains("AjaxControlToolkit.upload(\"ctl00_BodyContentPlaceHolder_fileuploadctrl\",\"Uploading\",\"uploadComplete\",\"uploadError\")", b.Html);
+        var icon = b.Document.QuerySelectorAll("a.link[id*='uploadLink']").Last();
+        var clicked = ClickUploadIcon(icon.GetAttribute("href")).Split(' ');
+        Assert.Equal((Convert.ToBase64String(Encoding.UTF8.GetBytes("3$Degree Certificate")), "true"), (clicked[0], clicked[1]));
+        // The toolkit posts the form's fields with the chosen file.
         var form = new MultipartFormDataContent();
-        foreach (var i in b.Document.QuerySelectorAll("input[type=hidden]:not(#hdnMMID1)")) form.Add(new StringContent(i.GetAttribute("value") ?? ""), i.GetAttribute("name"));
-        form.Add(new StringContent(Convert.ToBase64String(Encoding.UTF8.GetBytes("3$Degree Certificate"))), P + "hdnMMID1");
+        foreach (var i in b.Document.QuerySelectorAll("input[type=hidden]")) form.Add(new StringContent(i.Id == "hdnMMID1" ? clicked[0] : i.GetAttribute("value") ?? ""), i.GetAttribute("name"));
         form.Add(new ByteArrayContent(Encoding.ASCII.GetBytes("%PDF-1.4 degree")), P + "fileuploadctrl", "degree.pdf");
+        string saved = Path.Combine(SiteFixture.Out, "site/UserData/EmpDoc/ACME_EMP1001_degree.pdf");
         try
         {
             Assert.Equal(HttpStatusCode.OK, new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies }).PostAsync(b.Url, form).Result.StatusCode);
             Assert.Equal("ACME_EMP1001_degree.pdf", site.Scalar("HRDB", "SELECT ME_DOCNAME FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3"));
-            Assert.Equal("%PDF-1.4 degree", File.ReadAllText(Path.Combine(SiteFixture.Out, "site/UserData/MileStone/ACME_EMP1001_degree.pdf")));
-            Assert.Contains("Remark : degree.pdf Authorized : No", Text(b.Get("SelfService/MyDocuments.aspx")));
+            Assert.Equal("%PDF-1.4 degree", File.ReadAllText(saved));
+            b.Get("SelfService/MyDocuments.aspx");
+            Assert.Contains("Remark : degree.pdf Authorized : No", Text(b));
+            var link = WebUtility.HtmlDecode(b.Document.QuerySelectorAll("a[id*='HyperLink1']").Last().GetAttribute("href"));
+            Assert.Equal("%PDF-1.4 degree", Fetch(b, link).Content.ReadAsStringAsync().Result);
+            Assert.Equal(HttpStatusCode.Forbidden, Fetch(Open("manager", "SelfService/MyDocuments.aspx"), link).StatusCode);
+            b.Post(eventTarget: b.Document.QuerySelectorAll("a[id*='lnkRemoveDoc']").Last().GetAttribute("href").Split('\'')[1]);
+            Assert.False(File.Exists(saved));
+            Assert.Equal("", site.Scalar("HRDB", "SELECT ME_DOCNAME FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3"));
         }
         finally
         {
             site.Scalar("HRDB", "DELETE FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3");
+            File.Delete(saved);
+        }
+    }
+
+    [Fact]
+    public void HrLettersAndForm16PartsOpenForTheirOwnerOnly()
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=employee&set=IsWebPayrollDB:True");
+        var letter = WebUtility.HtmlDecode(b.Get("SelfService/MyDocuments.aspx").Document.QuerySelector("a[id*='GridView2'][id*='HyperLink1']").GetAttribute("href"));
+        Assert.Equal(Sample("Output/LetterWriting/Confirmation/Confirmation_EMP1001.pdf"), Fetch(b, letter).Content.ReadAsByteArrayAsync().Result);
+        var links = Links(b.Get("DownloadDocs_Pay.aspx?reqfr=" + Enc("taxprojection")));
+        var form16 = new[] { "Form16/2023-2024/PartA/ABCPK1234F_2024-25.pdf", "Form16/2023-2024/HRDB_EMP1001_2023-2024.pdf", "Form16/2023-2024/Form16_GOV/ABCPK1234F_PARTB_2024-25.pdf" };
+        foreach (var file in form16)
+            Assert.Equal(Sample(file), Fetch(b, links.Single(l => l.Href.Contains("fpath=" + Enc("/" + file) + "&")).Href).Content.ReadAsByteArrayAsync().Result);
+        var other = site.NewBrowser();
+        other.Get("TestSession.aspx?as=manager&set=IsWebPayrollDB:True");
+        Assert.Equal(HttpStatusCode.Forbidden, Fetch(other, letter).StatusCode);
+        Assert.Equal(HttpStatusCode.Forbidden, Fetch(other, links.First().Href).StatusCode);
+    }
+
+    [Fact]
+    public void PassportDocumentOfAnEditRequestIsUploadedAndOpens()
+    {
+        var b = Open("employee", "SelfService/EmpPersonalDetailsEdit.aspx?mod=MTg");
+        Assert.Null(b.Document.Forms[0].GetAttribute("enctype"));
+        // Attach Document is a full postback: the form that comes back, holding the file box, posts files.
+        b.Post(button: P + "FormView1$btnAttachDoc");
+        Assert.Equal("multipart/form-data", b.Document.Forms[0].GetAttribute("enctype"));
+        var form = new MultipartFormDataContent();
+        foreach (var i in b.Document.QuerySelectorAll("input[type=hidden], input[type=text]")) form.Add(new StringContent(i.GetAttribute("value") ?? ""), i.GetAttribute("name"));
+        form.Add(new StringContent("Upload"), P + "btnUploaddoc");
+        form.Add(new ByteArrayContent(Encoding.ASCII.GetBytes("%PDF-1.4 passport")), P + "FileUpload1", "pp.pdf");
+        var reply = new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies }).PostAsync(new Uri(b.Url, b.Document.Forms[0].GetAttribute("action")), form).Result;
+        var page = new AngleSharp.Html.Parser.HtmlParser().ParseDocument(reply.Content.ReadAsStringAsync().Result);
+        var link = WebUtility.HtmlDecode(page.GetElementById("ctl00_BodyContentPlaceHolder_FormView1_lnkbtnDoc").GetAttribute("href"));
+        Assert.StartsWith("../fdm.aspx?fpath=", link);
+        try
+        {
+            Assert.Equal("%PDF-1.4 passport", Fetch(b, link).Content.ReadAsStringAsync().Result);
+        }
+        finally
+        {
+            foreach (var f in Directory.GetFiles(Path.Combine(SiteFixture.Out, "site/UserData/EmpAttachment/PassportDocReq"))) File.Delete(f);
         }
     }
 

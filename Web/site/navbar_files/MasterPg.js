@@ -122,3 +122,15 @@ window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
     if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
 });
+// MyDocuments: the upload icon (a.link) carries its checklist item; it goes to hdnMMID1 and the hidden Button1 opens the upload popup (pnlUpload).
+document.addEventListener('click', function (e) {
+    var icon = e.target.closest && e.target.closest('a.link'), item = document.getElementById('hdnMMID1');
+    if (!icon || !item) return;
+    e.preventDefault();
+    item.value = icon.getAttribute('href');
+    document.getElementById('Button1').click();
+});
+function Uploading(sender, args) { LeaveField('lblStatus').textContent = 'Uploading ' + args.get_fileName() + ' ...'; }
+function uploadError(sender, args) { LeaveField('lblStatus').textContent = args.get_errorMessage(); }
+// The list shows the upload once the page is loaded again.
+function uploadComplete(sender, args) { window.location.replace(window.location.href); }
