@@ -123,7 +123,8 @@ public class DocumentTests
     {
         var b = Open("employee", "SelfService/EmpPersonalDetailsEdit.aspx?mod=MTg");
         Assert.Null(b.Document.Forms[0].GetAttribute("enctype"));
-        // Attach Document is a full postback: the form that comes back, holding the file box, posts files.
+        // Attach Document is a full postback (no partial rendering script): the form that comes back, holding the file box, posts files.
+        Assert.DoesNotContain("PageRequestManager._initialize", b.Html);
         b.Post(button: P + "FormView1$btnAttachDoc");
         Assert.Equal("multipart/form-data", b.Document.Forms[0].GetAttribute("enctype"));
         var form = new MultipartFormDataContent();
