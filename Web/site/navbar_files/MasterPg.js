@@ -225,3 +225,15 @@ ValidateForm = (function (other) {
         return other();
     };
 })(ValidateForm);
+// MyDocuments: the upload icon (a.link) carries its checklist item; it goes to hdnMMID1 and the hidden Button1 opens the upload popup (pnlUpload).
+document.addEventListener('click', function (e) {
+    var icon = e.target.closest && e.target.closest('a.link'), item = document.getElementById('hdnMMID1');
+    if (!icon || !item) return;
+    e.preventDefault();
+    item.value = icon.getAttribute('href');
+    document.getElementById('Button1').click();
+});
+function Uploading(sender, args) { LeaveField('lblStatus').textContent = 'Uploading ' + args.get_fileName() + ' ...'; }
+function uploadError(sender, args) { LeaveField('lblStatus').textContent = args.get_errorMessage(); }
+// The list shows the upload once the page is loaded again.
+function uploadComplete(sender, args) { window.location.replace(window.location.href); }
