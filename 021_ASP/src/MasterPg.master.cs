@@ -34,9 +34,8 @@ public partial class MasterPg : System.Web.UI.MasterPage
 
             try
             {
-                // An error here, such as a missing GeoAPI setting, also skips
-                // ProcessModePageAccess, so no restriction data is rebuilt on this load.
-                hdnGeoAPIval.Value = ConfigurationManager.AppSettings["GeoAPI"].ToString(); 
+                // A missing GeoAPI setting (cleared in StdSettings) leaves the field empty.
+                hdnGeoAPIval.Value = Convert.ToString(ConfigurationManager.AppSettings["GeoAPI"]); 
                 ProcessModePageAccess();
             }
             catch (Exception ex)

@@ -15,11 +15,13 @@ namespace SpineCommon
     {
         static HttpContext Context => HttpContext.Current;
 
-        /// <summary>The theme of the web setup's ApplicationTheme (Session SpineThemeId).</summary>
+        /// <summary>The theme the user chose on the master (Session or cookie EmpTheme) where a theme class has that name, else the web setup's ApplicationTheme (Session SpineThemeId).</summary>
         public static string MobileTheme
         {
             get
             {
+                string chosen = Convert.ToString(Context.Session?["EmpTheme"] ?? Context.Request.Cookies["EmpTheme"]?["EmpTheme"]);
+                if (new[] { "Blue", "Green", "Orange", "Red" }.Contains(chosen)) return chosen;
                 switch (Convert.ToString(Context.Session?["SpineThemeId"]))
                 {
                     case "2": return "Green";

@@ -38,6 +38,12 @@ public class MasterPgTests
         b.Post(new Dictionary<string, string> { ["ctl00$rdoColList"] = "Red" }, eventTarget: "ctl00$rdoColList$2");
         Assert.Equal("/homepage.aspx", b.Url.AbsolutePath);
         Assert.Equal("EmpTheme=Red", b.Cookies.GetCookies(b.Url)["EmpTheme"].Value);
+        Assert.Contains("App_Themes/Red/mobired.css", b.Get("ChangePassword.aspx").Html);
+        // A new session takes the choice from the cookie; Maroon has no theme class and falls back to the web setup's (Blue).
+        b.Get("TestSession.aspx?as=employee");
+        Assert.Contains("App_Themes/Red/mobired.css", b.Get("ChangePassword.aspx").Html);
+        b.Post(new Dictionary<string, string> { ["ctl00$rdoColList"] = "Maroon" }, eventTarget: "ctl00$rdoColList$3");
+        Assert.Contains("App_Themes/Blue/mobiblue.css", b.Get("ChangePassword.aspx").Html);
     }
 
     [Fact]
@@ -54,6 +60,10 @@ public class MasterPgTests
         // The employee-side lock of leave pages (ProcessModeSetup, Database/HRDB/21_master.sql) from today to tomorrow.
         string day(int n) => DateTime.Today.AddDays(n).ToString("dd-MMM-yyyy", System.Globalization.CultureInfo.InvariantCulture);
         site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'Y', WFProcessModeFromDate = $f, WFProcessModeToDate = $t", ("$f", day(0)), ("$t", day(1)));
+        // The admin has cleared the Geo-location key in Standard Settings, which removes the GeoAPI setting.
+        var settings = Open("hr", "StdSettings.aspx");
+        string key = settings.Document.GetElementById("ctl00_BodyContentPlaceHolder_txtGeolocationKey").GetAttribute("value") ?? "";
+        settings.Post(new Dictionary<string, string> { ["ctl00$BodyContentPlaceHolder$txtGeolocationKey"] = "" }, "ctl00$BodyContentPlaceHolder$btnSave");
         try
         {
             var page = Open("employee", "Leave/EmpLeaveList.aspx?&rp=UmVjZW50IEFwcGxpY2F0aW9ucw");
@@ -63,6 +73,8 @@ public class MasterPgTests
         finally
         {
             site.Scalar("HRDB", "UPDATE ProcessModeSetup SET WFProcessModeEmp = 'N', WFProcessModeFromDate = NULL, WFProcessModeToDate = NULL");
+            settings = Open("hr", "StdSettings.aspx");
+            settings.Post(new Dictionary<string, string> { ["ctl00$BodyContentPlaceHolder$txtGeolocationKey"] = key }, "ctl00$BodyContentPlaceHolder$btnSave");
         }
     }
 }

@@ -68,5 +68,14 @@ public class StdSettingsTests
         Assert.Matches("<add key=\"SMSUrl\" value=\"http://127.0.0.1:\\d+/sms\" />", config);
         Assert.Contains("<add key=\"SenderIdPre\" value=\"sender\" />", config);
         Assert.Contains("<add key=\"MobNoPre\" value=\"91\" />", config);
+        // Mail still reaches the pickup folder: Login's forgot-password link (059) mails the reset link.
+        int mails = Directory.GetFiles(Path.Combine(SiteFixture.Out, "mail")).Length;
+        var b = site.NewBrowser();
+        b.Get("Login.aspx");
+        b.Post(new Dictionary<string, string> { ["dpComp"] = "ACME", ["userid"] = "EMP1001" }, eventTarget: "lnkForgotPass");
+        var sent = b.Post(new Dictionary<string, string> { ["txtUser"] = "EMP1001" }, button: "btnSave");
+        Assert.StartsWith("Password reset link been sent", sent.Text("lblMsg"));
+        Assert.Equal(mails + 1, Directory.GetFiles(Path.Combine(SiteFixture.Out, "mail")).Length);
+        Assert.Matches(@"Login\.aspx\?reset=[\w-]+", site.LastMail());
     }
 }
