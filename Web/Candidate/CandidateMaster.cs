@@ -36,6 +36,25 @@ public partial class CandidateMaster
         SqlDataSource5.SelectCommand = "SELECT AdvId, NewsPaperName FROM CandidateAdvertisement";
     }
 
+    const string cols = "Title, CandidateName, MiddleName, LastName, Gender, DOB, PanNumber, AadharNo, MobileNo, EmailId, Address1, City, PinCode, HighestQualification, ExpYears, ExpMonths, SkillSet";
+
+    /// <summary>A saved candidate's form opens with what was saved (the columns the save writes).</summary>
+    protected override void OnLoad(EventArgs e)
+    {
+        base.OnLoad(e);
+        if (IsPostBack || candidateId == -1) return;
+        DataTable saved = Sql("SELECT " + cols + ", PrefLocation, MedicalRemark, RefContactName, RefContactNo, RefRelation, LanguagesKnown FROM CandidateMaster WHERE CandidateId = @p0", candidateId);
+        if (saved.Rows.Count == 0) return;
+        Control[] fields = { dp_CanTitle, txt_CanName, txt_CanMiddleName, txt_CanLastName, dp_Gender, txt_CanDob, txtPanNo, txtAadharNo, txt_CanMobile1, txt_CanEmail, txt_CanAdd1, txt_CanCity, txt_CanPinCode,
+            txtHighestQuali, txtYears, txtMonths, txtSkillSet, txt_PrefLocation, txtMediRemark, txtEmergCPName, txtEmergCPNo, txtEmergCPRelation, txtLanguagesKnwn };
+        for (int i = 0; i < fields.Length; i++)
+        {
+            string value = Convert.ToString(saved.Rows[0][i]);
+            if (fields[i] is TextBox box) box.Text = value;
+            else if (((DropDownList)fields[i]).Items.FindByValue(value) != null) ((DropDownList)fields[i]).SelectedValue = value;
+        }
+    }
+
     protected override void OnPreRender(EventArgs e)
     {
         base.OnPreRender(e);
@@ -70,7 +89,6 @@ public partial class CandidateMaster
         object[] values = { dp_CanTitle.SelectedValue, txt_CanName.Text.Trim(), txt_CanMiddleName.Text.Trim(), txt_CanLastName.Text.Trim(), dp_Gender.SelectedValue, txt_CanDob.Text.Trim(),
             txtPanNo.Text.Trim().ToUpper(), txtAadharNo.Text.Trim(), txt_CanMobile1.Text.Trim(), txt_CanEmail.Text.Trim(), txt_CanAdd1.Text.Trim(), txt_CanCity.Text.Trim(), txt_CanPinCode.Text.Trim(),
             txtHighestQuali.Text.Trim(), txtYears.Text.Trim(), txtMonths.Text.Trim(), txtSkillSet.Text.Trim() };
-        const string cols = "Title, CandidateName, MiddleName, LastName, Gender, DOB, PanNumber, AadharNo, MobileNo, EmailId, Address1, City, PinCode, HighestQualification, ExpYears, ExpMonths, SkillSet";
         if (candidateId == -1)
         {
             id = Sql("INSERT INTO CandidateMaster (" + cols + ") VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, @p16); SELECT MAX(CandidateId) FROM CandidateMaster", values).Rows[0][0];

@@ -42,6 +42,17 @@ public class CandidateTests
     }
 
     [Fact]
+    public void SavedProfileOpensFilledAndSavesWithoutLosingData()
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?set=CandidateID:1");
+        b.Get("Candidate/dashboard.aspx");
+        Assert.Equal("Arjun", b.Document.GetElementById("ctl00_ContentPlaceHolder1_txt_CanName").GetAttribute("value"));
+        b.Post(button: P + "btnSave");
+        Assert.Equal(1L, site.Scalar("HRDB", "SELECT COUNT(*) FROM CandidateMaster WHERE CandidateId = 1 AND Title = 'Mr.' AND CandidateName = 'Arjun' AND LastName = 'Mehta' AND Gender = 'M' AND MobileNo = '9876500001' AND EmailId = 'arjun@example.com'"));
+    }
+
+    [Fact]
     public void NewCandidateStepsThroughTheFormAndSavesIt()
     {
         var b = Candidate("MobNo:", 1);
