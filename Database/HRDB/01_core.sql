@@ -238,7 +238,7 @@ INSERT INTO CompanyList (CompanyId, CompanyCode, CompanyName, DBName) VALUES (1,
 GO
 -- The web version before 6.0.9: the first sign-in upgrades it.
 INSERT INTO user_info (CompanyId, CompanyName, Logo1, Logo2, WebVersion, upgradeno, WebLastUpdate, PayLastUpdate, da_upgradeno, dar_upgradeno, eds_upgradeno, DbTypeId, IsWebPayroll)
-VALUES (1, 'Acme Industries Ltd', 'CompanyLogo\logo1.png', 'CompanyLogo\logo1.png', '6.0.8', 6802, '2024-04-01', '2024-04-01', 6400, 6400, 6400, 1, 0)
+VALUES (1, 'Acme Industries Ltd', 'logo1.png', 'logo1.png', '6.0.8', 6802, '2024-04-01', '2024-04-01', 6400, 6400, 6400, 1, 0)
 GO
 INSERT INTO empinfo (emp_code, emp_t_code, emp_name, NickName, EmailAdd, AltEmailId, Mobile, gr_code, br_code, dept, divisionid, Unitid, Categoryid, Groupid, designame, dojoin, resigndate, apr_emp_code, webflag, MobiFlag, WebUserGroupIds, NewEmployee, MarkWebAtten, IsMobileMarkInOut, photo)
 VALUES (1001, 'EMP1001', 'Ravi Kumar', 'Ravi', 'ravi.kumar@acme.example', 'ravi@home.example', '9800010001', 'G1', 'MUM', 'Sales', 1, 1, 1, 1, 'Sales Executive', '2020-06-01', NULL, 1002, 1, 1, '1', 0, 1, 0, NULL)

@@ -18,6 +18,8 @@ INSERT INTO ProfileFieldMast (ModelId, ModelName, FieldName, DisplayName, SrNo) 
 (4, 'Contact Info Profile', 'mob_tel', 'Mobile Tel No.', 3),
 (4, 'Contact Info Profile', 'loc_add1', 'Local Address 1', 4),
 (4, 'Contact Info Profile', 'per_add1', 'Permanent Address 1', 5),
+(4, 'Contact Info Profile', 'pincode', 'Local PIN', 6),
+(4, 'Contact Info Profile', 'p_pin', 'Permanent PIN', 7),
 (5, 'Personal Details Profile', 'do_birth', 'Date of Birth', 1),
 (5, 'Personal Details Profile', 'sex', 'Gender', 2),
 (5, 'Personal Details Profile', 'marital_status', 'Marital Status', 3),
@@ -35,7 +37,7 @@ INSERT INTO ProfileFieldMast (ModelId, ModelName, FieldName, DisplayName, SrNo) 
 (12, 'Driving Licenses Details', 'licissuedate', 'Issue Date', 2),
 (12, 'Driving Licenses Details', 'licexpdate', 'Expiry Date', 3)
 GO
-UPDATE empinfo SET email = 'ravi.kumar@acme.example', mob_tel = '9800010001', loc_add1 = '12 Marine Drive, Mumbai', per_add1 = '4 Temple Road, Pune', do_birth = '1994-08-15', sex = 'Male', marital_status = 'U',
+UPDATE empinfo SET email = 'ravi.kumar@acme.example', mob_tel = '9800010001', loc_add1 = '12 Marine Drive, Mumbai', per_add1 = '4 Temple Road, Pune', do_birth = '1994-08-15', sex = 'M', marital_status = 'U',
     father_name = 'Suresh Kumar', bloodgroup = 'B+ve', nationality = 'Indian', passportno = 'P1234567', issueddate = '2019-05-10', expirydate = '2029-05-09',
     issueplace = 'Mumbai', drvlicenseno = 'MH01 20150012345', licissuedate = '2015-03-01', licexpdate = '2035-02-28', pan_no = 'ABCPK1234F',
     pf_empcode = 'MH/BAN/12345/1001', esic_empcode_t = '3100123456' WHERE emp_code = 1001

@@ -1,5 +1,5 @@
 <%@ Page Language="C#" MasterPageFile="~/MasterPg.master" AutoEventWireup="true" Inherits="DownloadDocs" %>
-<%-- Payslip and tax projection downloads; written plainly (the markup was missing): the controls the code-behind uses. --%>
+<%-- Payslip, tax projection and Form 16 downloads; written plainly (the markup was missing): the controls the code-behind uses. --%>
 <asp:Content ID="Content2" ContentPlaceHolderID="BodyContentPlaceHolder" runat="server">
     <div class="container">
         <h3><asp:Label ID="lblTopHeader" runat="server" /><asp:Label ID="lblHeader" runat="server" CssClass="lblHeader" /></h3>
@@ -11,7 +11,7 @@
             </LayoutTemplate>
             <ItemTemplate>
                 <tr>
-                    <td><asp:Label ID="lblDocTitle" runat="server" Text='<%# (string)Eval("DocType") == "CTC" ? "CTC" : "Payslip" %>' /><asp:Label ID="lblReqType" runat="server" Text='<%# Eval("DocType") %>' Visible="false" /></td>
+                    <td><asp:Label ID="lblDocTitle" runat="server" Text='<%# (string)Eval("DocType") == "CTC" ? "CTC" : (string)Eval("DocType") == "F.B2" ? "Form 16 Part B Tax Format" : "Payslip" %>' /><asp:Label ID="lblReqType" runat="server" Text='<%# Eval("DocType") %>' Visible="false" /></td>
                     <td><asp:Label ID="lblPeriod" runat="server" Text='<%# Eval("Period") %>' /><asp:HyperLink ID="hlnkDwn" runat="server" Text='<%# Eval("DownloadLink") %>' /></td>
                 </tr>
             </ItemTemplate>

@@ -96,6 +96,24 @@ public class DocumentTests
     }
 
     [Fact]
+    public void Form16PartsOfAYearFolderAreTitledByPart()
+    {
+        string dir = Path.Combine(SiteFixture.Out, "site", "UserData", "TaxProjection", "20242025");
+        var added = new[] { "F16-EMP1001^202404.pdf", "T_F16-EMP1001^202404.pdf" }.Select(f => Path.Combine(dir, f)).Where(f => !File.Exists(f)).ToArray();
+        foreach (var f in added) File.WriteAllText(f, "%PDF-1.4");
+        try
+        {
+            var b = Open("employee", "DownloadDocs.aspx?reqfr=" + Enc("taxprojection"));
+            var titles = b.Document.QuerySelectorAll("span[id*='lblDocTitle']").Select(s => s.TextContent).ToArray();
+            Assert.Equal(new[] { "Tax Projection", "Form 16 Part B", "Form 16 Part B Tax Format" }, titles);
+        }
+        finally
+        {
+            foreach (var f in added) File.Delete(f);
+        }
+    }
+
+    [Fact]
     public void WebPayrollDocumentsComeThroughTheOwnersDownloadHandler()
     {
         var b = site.NewBrowser();

@@ -37,6 +37,9 @@ public class MiscPagesTests
         Assert.Contains("Blood GroupB+", page.Html.Replace("</div><div class='cInfoData'>", ""));
         Assert.Contains("12 Park Street Fort  Mumbai 400001", page.Html);
         Assert.Contains("data:image/png;base64,", page.Html);
+        Assert.Contains("Gender</div><div class='cInfoData'>Male", page.Html);
+        string logo = page.Document.GetElementById("ctl00_BodyContentPlaceHolder_imgLogo").GetAttribute("src");
+        Assert.Equal(System.Net.HttpStatusCode.OK, new System.Net.Http.HttpClient().GetAsync(new System.Uri(page.Url, logo)).Result.StatusCode);
     }
 
     [Fact]
