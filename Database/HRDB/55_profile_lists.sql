@@ -75,3 +75,13 @@ UPDATE WebSetUp SET AllowNoOfDigitforMobile = 10, NoRestrictPanAadhar = 'N'
 GO
 UPDATE WebUserSetup SET EmpTaxRegime = 'Y'
 GO
+-- The tax regime choice is the current financial year's column (GlobalFunctions.TaxRegime_Yr, April to March): the sample's 2025-26 column is copied to it.
+DECLARE @fy int = YEAR(DATEADD(month, -3, GETDATE())) % 100
+DECLARE @col nvarchar(20) = 'Taxregime_' + RIGHT('0' + CAST(@fy AS varchar(2)), 2) + RIGHT('0' + CAST((@fy + 1) % 100 AS varchar(2)), 2)
+IF @col <> 'Taxregime_2526'
+BEGIN
+    EXEC('ALTER TABLE EmpUserLogin ADD ' + @col + ' tinyint NULL')
+    EXEC('UPDATE EmpUserLogin SET ' + @col + ' = Taxregime_2526')
+    UPDATE ControlMast SET ControlName = @col WHERE Moduleid = 17 AND ControlName = 'Taxregime_2526'
+END
+GO

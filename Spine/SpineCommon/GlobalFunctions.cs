@@ -40,8 +40,11 @@ namespace SpineCommon
         /// <summary>A date given as text as dd-MMM-yyyy, the form the edit pages take dates in.</summary>
         public static string FormatDate(string date) => Convert.ToDateTime(date).ToString("dd-MMM-yyyy");
 
-        /// <summary>The column of this year's tax regime choice (EmpUserLogin, ControlMast module 17).</summary>
-        public static string TaxRegime_Yr = "Taxregime_2526";
+        /// <summary>The column of the current financial year's (April to March) tax regime choice, e.g. Taxregime_2526 for 2025-26 (EmpUserLogin, ControlMast module 17).</summary>
+        public static string TaxRegime_Yr
+        {
+            get { int year = DateTime.Today.AddMonths(-3).Year % 100; return "Taxregime_" + year.ToString("00") + ((year + 1) % 100).ToString("00"); }
+        }
 
         /// <summary>The reversible encoding PAN and Aadhaar numbers are stored in: each character moved by the key.</summary>
         public static string EnCodePwd(string value, int key) => new string((value ?? "").Select(c => (char)(c + key)).ToArray());

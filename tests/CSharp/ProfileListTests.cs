@@ -118,6 +118,16 @@ public class ProfileListTests
     }
 
     [Fact]
+    public void TaxRegimeChoiceGoesToTheCurrentFinancialYearsColumn()
+    {
+        int year = DateTime.Today.AddMonths(-3).Year % 100; // April to March
+        string column = "Taxregime_" + year.ToString("00") + ((year + 1) % 100).ToString("00");
+        site.Scalar("HRDB", $"UPDATE EmpUserLogin SET {column} = 0 WHERE emp_code = 1001");
+        try { Assert.Equal(column + "=1", Request("SelfService/EmpPersonalDetailsEdit.aspx?mod=MTc", 17, new() { [Form + "chk7"] = "on" })); }
+        finally { site.Scalar("HRDB", $"UPDATE EmpUserLogin SET {column} = 1 WHERE emp_code = 1001"); }
+    }
+
+    [Fact]
     public void TaxEligibilityEditSendsTheChangeAndAllowsNoOtherWhileItIsPending()
     {
         const string path = "SelfService/EmpPersonalDetailsEdit.aspx?cInfo=Y=RU&ed===MA&mod=MTc"; // the Self Service menu's link
