@@ -171,7 +171,7 @@ public class ExpenseTests
         string src = b.Document.QuerySelector("script[src*=MasterPg]").GetAttribute("src"), js = site.NewBrowser().Get(src.TrimStart('/')).Html;
         var file = System.IO.Path.GetTempFileName();
         System.IO.File.WriteAllText(file, "const f = { txtGrossAmt: { value: '1000' }, txtIGST: { value: '180' }, txtSGST: { value: '0.00' }, txtCGST: { value: '' }, txtUGST: { value: '0.00' }, lblTotal: {} };"
-            + "global.window = { addEventListener() {} }; global.document = { querySelector: s => f[s.slice(6, -2)] };\n" + js + "\ncalcGSTVal(); process.stdout.write(f.lblTotal.value);");
+            + "global.window = { addEventListener() {} }; global.document = { addEventListener() {}, querySelector: s => f[s.slice(6, -2)] };\n" + js + "\ncalcGSTVal(); process.stdout.write(f.lblTotal.value);");
         var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node", file) { RedirectStandardOutput = true });
         string total = node.StandardOutput.ReadToEnd();
         Assert.Equal("1180.00", total);

@@ -55,7 +55,7 @@ public class LocationTests
     static string Node(string page, string code)
     {
         string script = "const f = JSON.parse(process.env.PAGE); Object.assign(global, f); global.window = { addEventListener() {} }; global.navigator = {};"
-            + "global.document = { querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null, getElementById: id => f[id] || null,"
+            + "global.document = { addEventListener() {}, querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null, getElementById: id => f[id] || null,"
             + " createElement: () => ({ getContext: () => ({ drawImage() {} }), toDataURL: t => 'data:' + t + ';base64,/9j/2wBD' }) };"
             + "eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
             + "(async () => { " + code + " process.stdout.write(JSON.stringify(Object.fromEntries(Object.entries(f).map(([k, v]) => [k, v.value])))); })();";

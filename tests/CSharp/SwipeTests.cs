@@ -65,7 +65,7 @@ public class SwipeTests
         string Validate(string reason)
         {
             string script = "const f = { txtReason: { value: process.argv[1] } }; global.window = { addEventListener() {} }; global.alert = m => process.stdout.write(m + ' ');"
-                + "global.document = { querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null }; eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
+                + "global.document = { addEventListener() {}, querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null }; eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
                 + "process.stdout.write(String(ValidateForm()));";
             var node = System.Diagnostics.Process.Start(new System.Diagnostics.ProcessStartInfo("node", new[] { "-e", script, reason }) { WorkingDirectory = SiteFixture.Root, RedirectStandardOutput = true });
             return node.StandardOutput.ReadToEnd();
