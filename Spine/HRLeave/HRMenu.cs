@@ -32,7 +32,7 @@ namespace HRLeave
             return html.ToString();
         }
 
-        /// <summary>The menus of the user's web user groups (userType, e.g. "1,2,3"; menu_info by Section): returns the home menu and fills the approval (1st), self-service (2nd) and quick-info (4th) menus.</summary>
+        /// <summary>The menus of the user's web user groups (userType, e.g. "1,2,3"; menu_info by Section): returns the home menu (its modules, then My Attendance) and fills the approval (1st), self-service (2nd) and quick-info (4th) menus.</summary>
         public string MobileMenuList_New(int empCode, string userType, string baseUrl, ref string approvalMenu, ref string selfServiceMenu, ref string otherMenu, ref string quickInfoMenu, int payrollUser, string option, string markInOut, string version)
         {
             string[] groups = (userType ?? "").Split(',');
@@ -41,7 +41,7 @@ namespace HRLeave
             approvalMenu = Links("Approval", baseUrl);
             selfServiceMenu = Links("SelfService", baseUrl);
             quickInfoMenu = Links("QuickInfo", baseUrl);
-            return Links("Home", baseUrl);
+            return Links("Home", baseUrl) + Links("MyAttendance", baseUrl);
         }
 
         /// <summary>The standard settings menu (the master's Settings link).</summary>

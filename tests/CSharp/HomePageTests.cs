@@ -1,4 +1,5 @@
 using System;
+using System.Linq;
 using System.Net.Http;
 using System.Text;
 using Site;
@@ -40,23 +41,86 @@ public class HomePageTests
     public void SectionsAndSessionFollowTheUsersMenus()
     {
         var emp = Open("employee");
-        Assert.True(emp.Has(P + "dvSelfService") && emp.Has(P + "dvQuickInfo"));
-        Assert.False(emp.Has(P + "dvViewPlannerReport") || emp.Has(P + "divMyAttendance") || emp.Has("ctl00_lnkSettings"));
+        Assert.True(emp.Has(P + "dvSelfService") && emp.Has(P + "dvQuickInfo") && emp.Has(P + "divMyAttendance"));
+        Assert.False(emp.Has(P + "dvViewPlannerReport") || emp.Has("ctl00_lnkSettings"));
         Assert.Equal("Corporate Guidelines", emp.Text(P + "lblCGTitle"));
         Assert.Equal("Birthdays", emp.Document.GetElementById(P + "hdnBDTitle").GetAttribute("value"));
-        site.Scalar("HRDB", "INSERT INTO menu_info (MenuId, MenuName, PageUrl, WebUserGroupIds, Section) VALUES (9028, 'My Training', '~/Training/TrainingList.aspx', '3', NULL)");
+        // Session IsMyTrainingList ("YES"/"NO") and IsSettings, as the next pages read them.
+        Assert.True(emp.Get("EmpReqHome.aspx?cl=dHJhaW5pbmc").Has(P + "navTrainingList"));
+        site.Scalar("HRDB", "UPDATE menu_info SET WebUserGroupIds = '3' WHERE MenuId = 265");
         try
         {
-            // Session IsMyTrainingList ("YES"/"NO") and IsSettings, as the next pages read them.
             var hr = Open("hr");
             Assert.True(hr.Has("ctl00_lnkSettings"));
             Assert.True(hr.Get("EmpReqHome.aspx?cl=dHJhaW5pbmc").Has(P + "navTrainingList"));
-            Assert.False(emp.Get("EmpReqHome.aspx?cl=dHJhaW5pbmc").Has(P + "navTrainingList"));
+            Assert.False(Open("employee").Get("EmpReqHome.aspx?cl=dHJhaW5pbmc").Has(P + "navTrainingList"));
         }
         finally
         {
-            site.Scalar("HRDB", "DELETE FROM menu_info WHERE MenuId = 9028");
+            site.Scalar("HRDB", "UPDATE menu_info SET WebUserGroupIds = '1' WHERE MenuId = 265");
         }
+    }
+
+    // The home menu's links (HRMenu: menu name -> address), and whether a page was served (not an error or the error page).
+    static (string Name, string Href)[] Menu(Browser b) => b.Document.QuerySelectorAll("div.link > a").Select(a => (a.TextContent, a.GetAttribute("href"))).ToArray();
+    static void Served(Browser b, string what)
+    {
+        Assert.False(b.Url.AbsolutePath.EndsWith("/ErrorPage.aspx") || b.Html.Contains("<title>Error "), what + ": " + b.Url);
+    }
+
+    [Fact]
+    public void EmployeeReachesEachModuleHubAndItsPagesFromTheHomeMenu()
+    {
+        var b = Open("employee");
+        var menu = Menu(b);
+        Assert.Equal(new[] { "Leave", "Leave Cancellation", "Outdoor Duty", "CO+", "Swipe", "Shift Change", "Training", "Time Sheet", "Travel", "Expense", "Short Time Off", "OT",
+            "Survey", "Query Desk", "Virtual ID Card", "My Attendance" }, menu.TakeWhile(m => !m.Name.EndsWith("Approvals")).Select(m => m.Name));
+        // Pages of other modules' open issues, not yet built: the training and travel request lists, the employee's OT list.
+        var notYetBuilt = new[] { "/Training/TrainingReqList.aspx", "/TravelDesk/TRList.aspx", "/Atten/OT/OTEmpList.aspx" };
+        var seen = new System.Collections.Generic.HashSet<string>();
+        foreach (var (name, href) in menu.Where(m => m.Href.Contains("/EmpReqHome.aspx")))
+        {
+            var hub = b.Get(href);
+            Served(hub, name);
+            Assert.NotEqual("", hub.Text(P + "lblHeader"));
+            foreach (var a in hub.Document.QuerySelectorAll("a[id^=" + P + "nav]").Select(a => a.GetAttribute("href")).Where(h => h != "#" && seen.Add(new Uri(h).AbsolutePath)).ToArray())
+                if (!notYetBuilt.Any(a.Contains)) Served(hub.Get(a), name + " " + a);
+        }
+        Assert.Contains("/Leave/EmpLeaveApp.aspx", seen);
+        Assert.Contains("/myloc.aspx", seen);
+        Assert.Contains("/Training/TrainingList.aspx", seen);
+        foreach (var (name, page, id, text) in new[] { ("Survey", "Surveyfrm", P + "cboSurvey", null), ("Query Desk", "AddQuery", P + "lblHeader", "Raise Query to HR"), ("Virtual ID Card", "VirtualIdCard", null, null) })
+        {
+            var p = b.Get(menu.Single(m => m.Name == name).Href);
+            Served(p, name);
+            Assert.Contains(page, p.Url.AbsolutePath);
+            if (id != null) Assert.True(p.Has(id), name);
+            if (text != null) Assert.Equal(text, p.Text(id));
+        }
+    }
+
+    [Fact]
+    public void ManagerReachesEachApprovalHubAndHrAndTeamMembersTheirOwnMenus()
+    {
+        var mgr = Open("manager");
+        var approvals = Menu(mgr).Where(m => m.Href.Contains("/HodReqHome.aspx")).ToArray();
+        Assert.Equal(12, approvals.Length);
+        foreach (var (name, href) in approvals)
+        {
+            var hub = mgr.Get(href);
+            Served(hub, name);
+            Assert.NotEqual("", hub.Text(P + "lblHeader"));
+            Served(hub.Get(hub.Document.GetElementById(P + "navRecent").GetAttribute("href")), name);
+        }
+        Assert.Contains("Approve Mobile In/out Swipe - HR", Open("hr").Get(Menu(Open("hr")).Single(m => m.Name == "Mobile In/Out (HR)").Href).Text(P + "lblHeader"));
+        Assert.Equal("Reply to query", Open("hr").Get(Menu(Open("hr")).Single(m => m.Name == "Reply to Queries").Href).Text(P + "lblHeader"));
+        Assert.DoesNotContain(Menu(mgr), m => m.Name == "Reply to Queries");
+        // A member of the Stores team has the planner, which shows his team.
+        var member = site.NewBrowser();
+        member.Get("TestSession.aspx?user=EMP1004");
+        member.Get("homepage.aspx");
+        Assert.Contains("ViewPlannerReport.aspx", member.Document.GetElementById(P + "lnkViewPlannerReport").GetAttribute("href"));
+        Assert.Contains("Suresh Rao", member.Get("ViewPlannerReport.aspx").Html);
     }
 
     [Fact]

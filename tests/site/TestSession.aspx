@@ -1,10 +1,10 @@
 <%@ Page Language="C#" EnableSessionState="True" %>
-<%-- Test helper, deployed only by the test run. ?as=employee|manager|hr: the session a sign-in of that sample employee leaves
+<%-- Test helper, deployed only by the test run. ?as=employee|manager|hr (or ?user=EmpTCode): the session a sign-in of that sample employee leaves
      (Login's keys, read through the same library calls, as behind the licence check); then ?set=key:value,key:value. --%>
 <script runat="server">
     protected void Page_Load(object sender, EventArgs e)
     {
-        string user = Request["as"] == "employee" ? "EMP1001" : Request["as"] == "manager" ? "MGR1002" : Request["as"] == "hr" ? "HR1003" : null;
+        string user = Request["as"] == "employee" ? "EMP1001" : Request["as"] == "manager" ? "MGR1002" : Request["as"] == "hr" ? "HR1003" : Request["user"];
         if (user != null) SignIn("ACME", user);
         foreach (var pair in (Request["set"] ?? "").Split(new[] { ',' }, StringSplitOptions.RemoveEmptyEntries))
             Session[pair.Substring(0, pair.IndexOf(':'))] = pair.Substring(pair.IndexOf(':') + 1);
