@@ -32,6 +32,8 @@ public partial class HodReqHome : System.Web.UI.Page
     {
         if (!IsPostBack)
         {
+            // Without a signed-in employee this goes to the error page's Session Expired.
+            General.GetCurrentEmp();
             baseStr = Convert.ToString(Session["AppBaseUrl"]);
             string mBackModule = "", mCallFrom = "", recentLink = "", approvedLink = "", rejectedLink = "", lapsedLink = "", extraLink = "";
 

@@ -91,5 +91,7 @@ public class HodReqHomeTests
         Assert.Equal("#", Href(b, "navRecent"));
         Assert.Equal("", b.Text(P + "lblHeader"));
         Assert.DoesNotContain("addClass", b.Html);
+        // Without a session: Session Expired.
+        Assert.Contains("Session Expired", site.NewBrowser().Get("HodReqHome.aspx").Html);
     }
 }
