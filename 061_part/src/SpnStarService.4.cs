@@ -664,8 +664,8 @@ public partial class SpnStarService : System.Web.Services.WebService
     {
         String mPath = General.GetUserDataPath(Spn_PhotoGallery + dirPath);
         StringBuilder sb = new StringBuilder();
-        string galleryRoot = Path.GetFullPath(Server.MapPath(General.GetUserDataPath(Spn_PhotoGallery)));
-        string requestedDir = Path.GetFullPath(Server.MapPath(mPath));
+        string galleryRoot = Path.GetFullPath(General.GetUserDataPath(Spn_PhotoGallery));
+        string requestedDir = Path.GetFullPath(mPath);
         if (!IsWithinFolder(galleryRoot, requestedDir))
         {
             return "";
@@ -677,9 +677,7 @@ public partial class SpnStarService : System.Web.Services.WebService
         {
             if (file.Extension.ToLower() == ".jpg" || file.Extension.ToLower() == ".jpeg" || file.Extension.ToLower() == ".bmp" || file.Extension.ToLower() == ".gif" || file.Extension.ToLower() == ".tiff")
             {
-                sb.Append(mPath);
-                sb.Append("/");
-                sb.Append(file.Name);
+                sb.Append(General.GetImagePath(Spn_PhotoGallery + dirPath, file.Name, ""));
                 sb.Append(",");
             }
         }

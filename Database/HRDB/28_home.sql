@@ -1,5 +1,5 @@
 -- Approval workflow (SpineWorkFlow.WorkFlowRules, SpineHREss.HomePageComp.ApproverPendingList): one row per application (App_ID of the module's table) and stage;
--- Action_ID 0 in process, 2 approved, 3 rejected, 4 lapsed; AvlbApproverList the approvers who may act (",1002,").
+-- Action_ID 0 in process, 2 approved, 3 rejected, 4 lapsed; AvlbApproverList the approvers who may act (",1002,"); Log_Date when the row was written.
 CREATE TABLE WorkFlow_Log (
     WorkModule_ID int NOT NULL,
     App_ID int NOT NULL,
@@ -10,7 +10,8 @@ CREATE TABLE WorkFlow_Log (
     Apr_Emp_Code int NULL,
     Apr_Emp_Code_Actual int NULL,
     Feedback_Apr nvarchar(255) NULL,
-    Viewed_Flag tinyint NULL
+    Viewed_Flag tinyint NULL,
+    Log_Date datetime NULL DEFAULT (GETDATE())
 )
 GO
 -- Leave applications (HRLeave.EmpLeaveApp); AltEmp_code the substitute, AltStatus 1 in process, 2 approved, 3 rejected, 4 lapsed.

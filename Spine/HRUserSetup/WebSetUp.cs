@@ -125,8 +125,8 @@ namespace HRUserSetup
             return true;
         }
 
-        /// <summary>The home page's topics (HomePageTopic): TopicName, TopicTitle, IsVisible.</summary>
-        public DataSet HomePageNewSetup() => new DBCommon(provider).Table("SELECT TopicName, TopicTitle, IsVisible FROM HomePageTopic").DataSet;
+        /// <summary>The home page's topics (HomePageTopic): TopicName, TopicTitle, IsVisible and their place (SetupType, RowPos, ColPos, DivId, DivWidth, DivHeight, RowSpan, ColSpan), in order.</summary>
+        public DataSet HomePageNewSetup() => new DBCommon(provider).Table("SELECT SetupType, TopicName, TopicTitle, IsVisible, RowPos, ColPos, DivId, DivWidth, DivHeight, RowSpan, ColSpan FROM HomePageTopic ORDER BY SetupType, RowPos, ColPos").DataSet;
 
         /// <summary>True when the licence key has been revoked for this site.</summary>
         public bool ValidateRemovedKey(string moduleKey)

@@ -81,13 +81,17 @@ namespace SpineAttendance
             TypeDesc = t.Rows.Count == 0 ? "" : Convert.ToString(t.Rows[0]["TypeDesc"]);
         }
 
-        /// <summary>The employee's attendance per day from fromDate to toDate out of his punches (SwipeData): Dt, first In (InTime), last Out (OutTime), and the hours between as h.mm (TotHrs).</summary>
+        /// <summary>The employee's attendance per day from fromDate to toDate out of his punches (SwipeData): Dt, first In (InTime), last Out (OutTime), and the hours between as h.mm (TotHrs);
+        /// with the day's shift (AttenDaily, ShiftMast): ShiftInTime, ShiftOutTime, nightshift (Y/N).</summary>
         public System.Data.DataSet DailyAttendenceReport(int empCode, string fromDate, string toDate, string a4, bool a5)
         {
             var punches = new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT Dt, Entry_Time, In_Out FROM SwipeData WHERE emp_code = @p0 AND Dt >= @p1 AND Dt < @p2 ORDER BY Entry_Time",
                 empCode, DateTime.Parse(fromDate).Date, DateTime.Parse(toDate).Date.AddDays(1));
             var days = new System.Data.DataTable();
             days.Columns.Add("Dt", typeof(DateTime)); days.Columns.Add("InTime", typeof(DateTime)); days.Columns.Add("OutTime", typeof(DateTime)); days.Columns.Add("TotHrs", typeof(decimal));
+            days.Columns.Add("ShiftInTime"); days.Columns.Add("ShiftOutTime"); days.Columns.Add("nightshift");
+            var shifts = System.Linq.Enumerable.ToDictionary(System.Linq.Enumerable.Cast<System.Data.DataRow>(new SpineDBCommon.Interface.DBCommon(provider).Table("SELECT a.Dt, m.ShiftInTime, m.ShiftOutTime, m.IsNightShift FROM AttenDaily a "
+                + "INNER JOIN ShiftMast m ON m.ShiftId = a.ShiftId WHERE a.emp_code = @p0 AND a.Dt >= @p1 AND a.Dt < @p2", empCode, DateTime.Parse(fromDate).Date, DateTime.Parse(toDate).Date.AddDays(1)).Rows), r => Convert.ToDateTime(r["Dt"]).Date);
             foreach (var day in System.Linq.Enumerable.GroupBy(System.Linq.Enumerable.Cast<System.Data.DataRow>(punches.Rows), r => Convert.ToDateTime(r["Dt"]).Date))
             {
                 var ins = System.Linq.Enumerable.ToList(System.Linq.Enumerable.Where(day, r => Convert.ToString(r["In_Out"]) == "In"));
@@ -95,7 +99,8 @@ namespace SpineAttendance
                 object inTime = ins.Count == 0 ? (object)DBNull.Value : Convert.ToDateTime(ins[0]["Entry_Time"]);
                 object outTime = outs.Count == 0 ? (object)DBNull.Value : Convert.ToDateTime(outs[outs.Count - 1]["Entry_Time"]);
                 var worked = inTime is DateTime i && outTime is DateTime o && o > i ? o - i : TimeSpan.Zero;
-                days.Rows.Add(day.Key, inTime, outTime, (int)worked.TotalHours + worked.Minutes / 100m);
+                shifts.TryGetValue(day.Key, out var shift);
+                days.Rows.Add(day.Key, inTime, outTime, (int)worked.TotalHours + worked.Minutes / 100m, shift?["ShiftInTime"], shift?["ShiftOutTime"], shift?["IsNightShift"]);
             }
             var ds = new System.Data.DataSet();
             ds.Tables.Add(days);

@@ -39,17 +39,21 @@ namespace SpineHREss
         public string MoodType { get; set; } = "";
         public string MoodRemark { get; set; } = "";
 
-        /// <summary>Pending applications (WorkFlow_Log, Action_ID 0) per module (WorkModule_Name, mCount): awaiting the approver (any approver for HR), or the employee's own.</summary>
+        /// <summary>Pending applications (WorkFlow_Log, Action_ID 0) per module (WorkModule_Name, mCount): awaiting the approver (any approver for HR), or the employee's own;
+        /// of them, those that came in the current and the last month and year (CurrentMonth, LastMonth, CurrentYear, LastYear, by Log_Date).</summary>
         public DataSet ApproverPendingList(int empCode, bool asApprover, bool isHR)
         {
-            return Db.Table("SELECT m.WorkModule_Name, COUNT(*) AS mCount FROM WorkFlow_Log w INNER JOIN WorkFlow_Module m ON m.WorkModule_ID = w.WorkModule_ID WHERE w.Action_ID = 0 AND "
-                + (asApprover ? "(w.AvlbApproverList LIKE @p0 OR @p1 = 1)" : "w.emp_code = @p2") + " GROUP BY m.WorkModule_Name", "%," + empCode + ",%", isHR ? 1 : 0, empCode).DataSet;
+            DateTime month = new DateTime(DateTime.Today.Year, DateTime.Today.Month, 1), year = new DateTime(DateTime.Today.Year, 1, 1);
+            return Db.Table("SELECT m.WorkModule_Name, COUNT(*) AS mCount, SUM(CASE WHEN w.Log_Date >= @p3 THEN 1 ELSE 0 END) AS CurrentMonth, SUM(CASE WHEN w.Log_Date >= @p4 AND w.Log_Date < @p3 THEN 1 ELSE 0 END) AS LastMonth, "
+                + "SUM(CASE WHEN w.Log_Date >= @p5 THEN 1 ELSE 0 END) AS CurrentYear, SUM(CASE WHEN w.Log_Date >= @p6 AND w.Log_Date < @p5 THEN 1 ELSE 0 END) AS LastYear "
+                + "FROM WorkFlow_Log w INNER JOIN WorkFlow_Module m ON m.WorkModule_ID = w.WorkModule_ID WHERE w.Action_ID = 0 AND "
+                + (asApprover ? "(w.AvlbApproverList LIKE @p0 OR @p1 = 1)" : "w.emp_code = @p2") + " GROUP BY m.WorkModule_Name", "%," + empCode + ",%", isHR ? 1 : 0, empCode, month, month.AddMonths(-1), year, year.AddYears(-1)).DataSet;
         }
 
-        /// <summary>The company's policy documents of a type ("C" corporate guidelines) with whether the employee accepted them (IsDocAccepted, Acceptancedate).</summary>
+        /// <summary>The company's policy documents of a type ("C" corporate guidelines, "D" daily news: shown from EventStartDate to EventEndDate) with whether the employee accepted them (IsDocAccepted, Acceptancedate).</summary>
         public DataSet CompanyPolicyDocs(string docType, string filter, int empCode)
         {
-            return Db.Table("SELECT d.DocId, d.DocTitle, d.DocUrl, d.DocDesc, d.IsVisible, d.IsEmpAccRequire, a.AcceptanceDate AS Acceptancedate, CASE WHEN a.DocId IS NULL THEN 0 ELSE 1 END AS IsDocAccepted "
+            return Db.Table("SELECT d.DocId, d.DocTitle, d.DocUrl, d.DocDesc, d.IsVisible, d.IsEmpAccRequire, d.EventStartDate, d.EventEndDate, a.AcceptanceDate AS Acceptancedate, CASE WHEN a.DocId IS NULL THEN 0 ELSE 1 END AS IsDocAccepted "
                 + "FROM PolicyDocs d LEFT JOIN PolicyDocAcceptance a ON a.DocId = d.DocId AND a.emp_code = @p1 WHERE d.DocType = @p0 ORDER BY d.DocId", docType, empCode).DataSet;
         }
 
@@ -177,7 +181,7 @@ namespace SpineHREss
         /// <summary>The employee's processed days (AttenDaily) with both halves' types, colours and descriptions, late mark and each type's portion of the day.</summary>
         public DataSet DailyAttendenceDashboard(int empCode, string fromDate, string toDate, string a4, bool a5) => Db.Table(
             "SELECT a.Dt AS dt, t1.ColorName AS ColourValue1, t2.ColorName AS ColourValue2, t1.UserAttenType AS UserAttenType1, t2.UserAttenType AS UserAttenType2, t1.TypeDesc AS TypeDesc1, t2.TypeDesc AS TypeDesc2, "
-            + "CASE WHEN a.DAType2 = a.DAType1 THEN '---' ELSE a.DAType2 END AS UDAType2, CASE WHEN a.LateHrs > 0 THEN 1 ELSE 0 END AS LateMark, CASE WHEN a.DAType2 = a.DAType1 THEN 1.0 ELSE 0.5 END AS Portion "
+            + "CASE WHEN a.DAType2 = a.DAType1 THEN '---' ELSE a.DAType2 END AS UDAType2, CASE WHEN a.LateHrs > 0 THEN 1 ELSE 0 END AS LateMark, CASE WHEN a.DAType2 = a.DAType1 OR a.DAType2 = '---' THEN 1.0 ELSE 0.5 END AS Portion "
             + "FROM AttenDaily a LEFT JOIN AttenTypeMaster t1 ON t1.SpineType = a.DAType1 LEFT JOIN AttenTypeMaster t2 ON t2.SpineType = a.DAType2 WHERE a.emp_code = @p0 AND a.Dt >= @p1 AND a.Dt <= @p2 ORDER BY a.Dt",
             empCode, DateTime.Parse(fromDate).Date, DateTime.Parse(toDate).Date).DataSet;
 
