@@ -30,6 +30,10 @@
         <asp:Label ID="lblCGTitle" runat="server" Text="Corporate Guidelines" />
         <asp:LinkButton ID="lnkCorporateGuidelines" runat="server" PostBackUrl="~/CorporateGuidelines.aspx">View</asp:LinkButton>
     </div>
+    <div id="divPendingList"></div>
+    <div id="divAlerts"></div>
+    <div id="divHomeWidgets"></div>
+    <script src="homepage.js" type="text/javascript"></script>
     <spine:usercontrols_spinepoll_ascx ID="spnPoll" runat="server" />
     <div id="divEmpMoodMeter" runat="server"></div>
     <asp:HiddenField ID="hdnShowMoodMeter" runat="server" />
