@@ -75,8 +75,8 @@ public class HomePageTests
         var menu = Menu(b);
         Assert.Equal(new[] { "Leave", "Leave Cancellation", "Outdoor Duty", "CO+", "Swipe", "Shift Change", "Training", "Time Sheet", "Travel", "Expense", "Short Time Off", "OT",
             "Survey", "Query Desk", "Virtual ID Card", "My Attendance" }, menu.TakeWhile(m => !m.Name.EndsWith("Approvals")).Select(m => m.Name));
-        // Pages of other modules' open issues, not yet built: the training and travel request lists, the employee's OT list.
-        var notYetBuilt = new[] { "/Training/TrainingReqList.aspx", "/TravelDesk/TRList.aspx", "/Atten/OT/OTEmpList.aspx" };
+        // The training request list: no file of the program holds that page.
+        var notYetBuilt = new[] { "/Training/TrainingReqList.aspx" };
         var seen = new System.Collections.Generic.HashSet<string>();
         foreach (var (name, href) in menu.Where(m => m.Href.Contains("/EmpReqHome.aspx")))
         {

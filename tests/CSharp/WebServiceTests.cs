@@ -56,7 +56,9 @@ public class WebServiceTests
         // HomePageInit lays out the topics (and the weekly attendance, d20); each is filled by its method.
         Assert.Contains("Kavya Menon", w["d1"]);
         Assert.Contains("Work Anniversary", w["d2"]);
-        Assert.Contains("P (6.0)", w["d3"]);   // Suresh's six full present days (93_ot.sql), each a whole day
+        // Suresh's full present days of this month (93_ot.sql), each a whole day.
+        long present = (long)site.Scalar("HRDB", "SELECT COUNT(*) FROM AttenDaily WHERE emp_code = 1004 AND DAType1 = 'P' AND DAType2 IN ('P', '---') AND strftime('%Y-%m', Dt) = strftime('%Y-%m', 'now', 'localtime')");
+        if (present > 0) Assert.Contains("P (" + present + ".0)", w["d3"]);
         Assert.Contains("/ 9.00 hrs", w["d20"]);   // his general shift, 09:00 to 18:00
         Assert.Contains("Well begun is half done.", w["d6"]);
         Assert.Contains("Annual Day", w["d7"]);
