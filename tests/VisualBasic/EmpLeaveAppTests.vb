@@ -1,6 +1,7 @@
 Imports System.Collections.Generic
 Imports System.Globalization
 Imports System.Net.Http
+Imports System.Text.Json
 Imports Site
 Imports Xunit
 
@@ -61,6 +62,44 @@ Public Class EmpLeaveAppTests
 
     Private Function LastTransNo() As String
         Return Value("SELECT MAX(TransNo) FROM LeaveApp")
+    End Function
+
+    ' Runs the form's own script in node (FormScript.js) as a browser does: the served page must load MasterPg.js, which the site serves; each step sets a
+    ' control (id after P, or the plain id; Nothing leaves it) and fires its served handler. What the script changed goes back into the page for the next post.
+    Private Function RunScript(b As Browser, ParamArray steps() As (id As String, value As String, handler As String)) As String()
+        Assert.NotNull(b.Document.QuerySelector("script[src='/navbar_files/MasterPg.js']"))
+        Dim full = Function(id As String) If(b.Has(P & id), P & id, id)
+        Dim elements = b.Document.QuerySelectorAll("[id]").Select(Function(e) New With {
+            .id = e.Id, .tag = e.LocalName, .value = If(e.LocalName = "textarea", e.TextContent, If(e.GetAttribute("value"), "")),
+            .text = If(e.LocalName = "input" OrElse e.LocalName = "select", "", e.TextContent), .disabled = e.HasAttribute("disabled"),
+            .display = If(If(e.GetAttribute("style"), "").Replace(" ", "").Contains("display:none"), "none", ""),
+            .options = e.QuerySelectorAll("option").Select(Function(o) New With {.value = If(o.GetAttribute("value"), o.TextContent), .text = o.TextContent.Trim(), .selected = o.HasAttribute("selected")}),
+            .handlers = New Dictionary(Of String, String) From {{"onchange", e.GetAttribute("onchange")}, {"onclick", e.GetAttribute("onclick")}}})
+        Dim input = JsonSerializer.Serialize(New With {.base = site.BaseUrl, .path = b.Url.AbsolutePath, .cookie = b.Cookies.GetCookieHeader(b.Url), .elements = elements,
+            .steps = steps.Select(Function(s) New With {.id = full(s.id), .value = s.value, .handler = s.handler})})
+        Dim node = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("node", "tests/VisualBasic/FormScript.js") With {
+            .WorkingDirectory = SiteFixture.Root, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        node.StandardInput.Write(input)
+        node.StandardInput.Close()
+        Dim output = JsonDocument.Parse(node.StandardOutput.ReadToEnd()).RootElement
+        Dim err As JsonElement
+        If output.TryGetProperty("error", err) Then Assert.Fail(err.GetString())
+        For Each c In output.GetProperty("changed").EnumerateObject()
+            Dim e = b.Document.GetElementById(c.Name), st = c.Value, v As JsonElement
+            If st.TryGetProperty("disabled", v) Then If v.GetBoolean() Then e.SetAttribute("disabled", "disabled") Else e.RemoveAttribute("disabled")
+            If st.TryGetProperty("display", v) Then e.SetAttribute("style", If(v.GetString() = "none", "display: none;", ""))
+            If st.TryGetProperty("options", v) Then e.InnerHtml = String.Join("", v.EnumerateArray().Select(Function(o) o.GetString().Split("|"c)).Select(
+                Function(o) "<option value=""" & Net.WebUtility.HtmlEncode(o(1)) & """>" & Net.WebUtility.HtmlEncode(o(0)) & "</option>"))
+            If e.LocalName = "select" Then
+                For Each o In e.QuerySelectorAll("option") : o.RemoveAttribute("selected") : Next
+                If st.GetProperty("index").GetInt32() >= 0 Then e.QuerySelectorAll("option")(st.GetProperty("index").GetInt32()).SetAttribute("selected", "selected")
+            ElseIf st.TryGetProperty("value", v) Then
+                If e.LocalName = "textarea" Then e.TextContent = v.GetString() Else e.SetAttribute("value", v.GetString())
+            ElseIf st.TryGetProperty("text", v) Then
+                e.TextContent = v.GetString()
+            End If
+        Next
+        Return output.GetProperty("results").EnumerateArray().Select(Function(r) r.GetString()).ToArray()
     End Function
 
     <Fact>
@@ -171,6 +210,69 @@ Public Class EmpLeaveAppTests
         Assert.Equal("* Insufficient PL balance: " & avail & " day(s) available.", Save(b, d, d, (avail + 1).ToString()).Text(P & "lblErrMsg"))
         Assert.StartsWith("* Attachment is compulsory for Sick Leave", Save(b, d, d, "3", "SL", "SL").Text(P & "lblErrMsg"))
         Assert.Equal("* CO Adjustment date can not blank", Save(b, d, d, "1", "CO", "CO").Text(P & "lblErrMsg"))
+    End Sub
+
+    Private Shared Function Fmt(d As Date) As String
+        Return d.ToString("dd-MMM-yy", CultureInfo.InvariantCulture)
+    End Function
+
+    <Fact>
+    Public Sub CoLeaveIsAdjustedAgainstTheChosenCoPlusDay()
+        ' The sample's CO+ day (44_leaveapprove.sql), free for a CO: the form's script lists it when CO is chosen.
+        Dim coPlus = CDate(Value("SELECT dt FROM Muster WHERE emp_code = 1001 AND AttenType = 'CO+'"))
+        Dim last = LastTransNo()
+        Try
+            Dim d = FreeDay()
+            Dim b = Form("L")
+            RunScript(b, ("txtFromDate", Fmt(d), "onchange"), ("txtToDate", Fmt(d), "onchange"), ("dpUDLeaveType", "CO", "onchange"), ("drpLeaveReason", "2", "onchange"))
+            Assert.Equal("", b.Document.GetElementById("trCoadj").GetAttribute("style"))
+            Assert.Equal(Fmt(coPlus), b.Text("ddlCoAdjDates"))
+            Assert.Equal("Family function", b.Text("divLeaveReasonDisp"))
+            RunScript(b, ("ddlCoAdjDates", "Full", "onchange"))
+            Assert.Equal(Fmt(coPlus), b.Document.GetElementById(P & "hdnCOAdjDate").GetAttribute("value"))
+            Assert.Equal("Full Day|CO Adjustment date : " & Fmt(coPlus), b.Text(P & "lblCoAdjType") & "|" & b.Text(P & "lblCOAdjDateDisp"))
+            Assert.Equal({"true"}, RunScript(b, ("btnSave", Nothing, "onclick")))
+            Assert.EndsWith("/EmpReqHome.aspx", b.Post(New Dictionary(Of String, String) From {{Body & "txtRemark", "Comp off"}}, button:=Body & "btnSave").Url.AbsolutePath)
+            Assert.Equal("CO|1.0|" & coPlus.ToString("yyyy-MM-dd"), Value("SELECT AppType || '|' || App_Days || '|' || date(COAdjDate) FROM LeaveApp WHERE TransNo = " & LastTransNo()))
+            ' Another leave leaves no CO+ day chosen.
+            Dim other = Form("L")
+            RunScript(other, ("dpUDLeaveType", "CO", "onchange"), ("dpUDLeaveType", "CL", "onchange"))
+            Assert.Equal("|display: none;", other.Document.GetElementById(P & "hdnCOAdjDate").GetAttribute("value") & "|" & other.Document.GetElementById("trCoadj").GetAttribute("style"))
+        Finally
+            Restore(last)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DaysCountWeeklyOffsAndHolidaysOnlyForTheLeaveThatCountsThemAndTheLastDayMayBeHalf()
+        ' EL (PL) counts the weekly offs (Sundays) and holidays between its days; LWP does not (77_leavelists.sql).
+        Dim b = Form("L")
+        Dim days = Function(type As String, from As Date, [to] As Date, lastDay As String)
+                       RunScript(b, ("dpUDLeaveType", type, "onchange"), ("txtFromDate", Fmt(from), "onchange"), ("txtToDate", Fmt([to]), "onchange"), ("dpType2", lastDay, "onchange"))
+                       Return b.Document.GetElementById(P & "lblDays").GetAttribute("value")
+                   End Function
+        Dim holiday = b.Document.GetElementById(P & "hdnPH").GetAttribute("value").Split({","c}, StringSplitOptions.RemoveEmptyEntries).
+            Select(Function(h) Date.ParseExact(h, "dd-MMM-yy", CultureInfo.InvariantCulture)).First(Function(h) h.DayOfWeek > DayOfWeek.Monday AndAlso h.DayOfWeek < DayOfWeek.Saturday)
+        Assert.Equal("2", days("LWP", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
+        Assert.Equal("3", days("PL", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
+        ' A Friday to Monday of this year with no holiday and no application: the last day half.
+        Dim busy = Function(x As Date) Value("SELECT (SELECT COUNT(*) FROM Holidays WHERE date(Dt) = '" & x.ToString("yyyy-MM-dd") & "') + (SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 " &
+                  "AND AppStatus IN ('I', 'A') AND date(From_Date) <= '" & x.ToString("yyyy-MM-dd") & "' AND date(To_Date) >= '" & x.ToString("yyyy-MM-dd") & "')") <> "0"
+        Dim friday = Enumerable.Range(1, 366).Concat(Enumerable.Range(1, 366).Select(Function(n) -n)).Select(Function(n) Today.AddDays(n)).First(Function(x) x.DayOfWeek = DayOfWeek.Friday AndAlso
+            x.Year = Today.Year AndAlso x.AddDays(3).Year = Today.Year AndAlso Not Enumerable.Range(0, 4).Any(Function(k) busy(x.AddDays(k))))
+        Assert.Equal("3.5", days("PL", friday, friday.AddDays(3), "Half"))
+        Assert.Equal("2.5", days("LWP", friday, friday.AddDays(3), "Half"))
+        Assert.Equal("1", days("LWP", friday, friday, "Full"))
+        Assert.True(b.Document.GetElementById(P & "dpType2").HasAttribute("disabled"))
+        Assert.Equal("2.5", days("LWP", friday, friday.AddDays(3), "Half"))
+        Dim last = LastTransNo()
+        Try
+            Assert.Equal({"true"}, RunScript(b, ("drpLeaveReason", "2", "onchange"), ("btnSave", Nothing, "onclick")).Skip(1))
+            Assert.EndsWith("/EmpReqHome.aspx", b.Post(New Dictionary(Of String, String) From {{Body & "txtRemark", "Travel"}}, button:=Body & "btnSave").Url.AbsolutePath)
+            Assert.Equal("LWP|2.5|F|H|F", Value("SELECT AppType || '|' || App_Days || '|' || Type1 || '|' || Type2 || '|' || HalfType2 FROM LeaveApp WHERE TransNo = " & LastTransNo()))
+        Finally
+            Restore(last)
+        End Try
     End Sub
 
     <Fact>

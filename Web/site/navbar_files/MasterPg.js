@@ -12,12 +12,25 @@ function chkSelection() {
     alert('Please select a record.');
     return false;
 }
-// LeaveCancelList's dates and day types: the days from the from date to the to date, half a day less for each half-day end.
+// LeaveCancelList's and EmpLeaveApp's dates and day types: the days from the from date to the to date, half a day less for each half-day end; weekly offs
+// (",dw,": weekday 1 Sunday, then week of the month) and holidays (",dd-MMM-yy,") are left out unless the chosen leave counts them (hdnExcWeeklyOffPH
+// "PL^WO/PH;...", or hdnExcWeeklyOffPHSetUp Y for all leaves). The last day's Full/Half list is open when the leave has more than one day.
 function LeaveField(id) { return document.querySelector('[id$="' + id + '"]'); }
-function CalcLeaveDays(from, to, days, type1, type2) {
+function CalcLeaveDays(from, to, days, type1, type2, weeklyOff, ph, weeklyOffDays) {
     var f = Date.parse(LeaveField(from).value), t = Date.parse(LeaveField(to).value);
     if (isNaN(f) || isNaN(t) || t < f) return;
-    var n = Math.round((t - f) / 86400000) + 1;
+    LeaveField(type2).disabled = !(t > f);
+    var leave = LeaveField('dpUDLeaveType') || LeaveField('dpLeaveType'), all = LeaveField('hdnExcWeeklyOffPHSetUp'), rule = all && all.value == 'Y' ? 'WO/PH' : '';
+    if (!rule && leave && LeaveField('hdnExcWeeklyOffPH'))
+        LeaveField('hdnExcWeeklyOffPH').value.split(';').forEach(function (p) { p = p.split('^'); if (p[0] == leave.value) rule = p[1] || ''; });
+    var off = function (id) { var box = id && LeaveField(id); return box ? box.value : ''; };
+    var months = ['Jan', 'Feb', 'Mar', 'Apr', 'May', 'Jun', 'Jul', 'Aug', 'Sep', 'Oct', 'Nov', 'Dec'], n = 0;
+    for (var d = new Date(f); d <= t; d.setDate(d.getDate() + 1)) {
+        var dw = ',' + (d.getDay() + 1) + (Math.floor((d.getDate() - 1) / 7) + 1) + ',';
+        var dd = ',' + ('0' + d.getDate()).slice(-2) + '-' + months[d.getMonth()] + '-' + String(d.getFullYear()).slice(-2) + ',';
+        if ((rule.indexOf('WO') < 0 && (off(weeklyOff).indexOf(dw) >= 0 || off(weeklyOffDays).indexOf(dw) >= 0)) || (rule.indexOf('PH') < 0 && off(ph).indexOf(dd) >= 0)) continue;
+        n++;
+    }
     if (LeaveField(type1).value == 'Half') n -= 0.5;
     if (t > f && LeaveField(type2).value == 'Half') n -= 0.5;
     LeaveField(days).value = n;
@@ -25,7 +38,7 @@ function CalcLeaveDays(from, to, days, type1, type2) {
 function ValidateDate(id) {
     var box = LeaveField(id);
     if (box.value != '' && isNaN(Date.parse(box.value))) { alert('Invalid date.'); box.value = ''; return; }
-    CalcLeaveDays('txtFromDate', 'txtToDate', 'lblDays', 'dpType1', 'dpType2');
+    CalcLeaveDays('txtFromDate', 'txtToDate', 'lblDays', 'dpType1', 'dpType2', 'hdnWeeklyOff', 'hdnPH', 'hdnWeeklyOffDays');
 }
 // EmpLeaveApp: the server's startup scripts name controls by parntId; the chosen leave fills the hidden program type (dpLeaveType) and the
 // company's name of it (hdnUserType), a chosen substitute asks for his approval; the days go to the leave's box and its closing balance.
@@ -35,6 +48,7 @@ function SetLeaveTypeData() {
     if (!ud || ud.selectedIndex < 0) return;
     LeaveField('dpLeaveType').value = ud.value;
     LeaveField('hdnUserType').value = ud.options[ud.selectedIndex].text;
+    ShowLeaveTypeInfo();
 }
 function SetLeaveType(days) {
     var n = Number(LeaveField(days).value) || 0;
@@ -122,3 +136,47 @@ window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
     if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
 });
+// EmpLeaveApp (issue 10): for the chosen leave (on load and when it changes), its description and approved applications (where the form shows them), and for
+// a CO the CO+ days it may be adjusted against (ddlCoAdjDates: the first free one of the last COAdjDays days chosen, or the edited application's);
+// the chosen CO+ day goes to hdnCOAdjDate with its portion. The chosen category shows under its list.
+function LeavePageMethod(method, arg, done) {
+    $.ajax({ type: 'POST', url: location.pathname + '/' + method, contentType: 'application/json; charset=utf-8', data: JSON.stringify(arg), success: function (r) { done(r.d); } });
+}
+function ShowLeaveTypeInfo() {
+    var ud = LeaveField('dpUDLeaveType'), co = document.getElementById('ddlCoAdjDates');
+    if (!ud || !co || ud.selectedIndex < 0 || ShowLeaveTypeInfo.shown == ud.value) return;
+    var type = ShowLeaveTypeInfo.shown = ud.value, name = ud.options[ud.selectedIndex].text, desc = LeaveField('lblLeaveDesc'), count = LeaveField('lblSummaryLeaveTypeCount');
+    var period = { ForPeriodFromDate: LeaveField('hdnForPeriodFromDate').value, ForPeriodToDate: LeaveField('hdnForPeriodToDate').value, mEmpCode: LeaveField('empCode').value };
+    if (desc) LeavePageMethod('GetLeaveDesc', { pUDLeaveType: name, pLeaveAppType: LeaveField('hdnLeaveAppType').value }, function (d) { desc.innerText = LeaveField('hdnLeaveDescDisp').value = d; });
+    if (count) ['LWP', type].forEach(function (t) {
+        LeavePageMethod('SetApprovedCountSummary', { ForPeriodFromDate: period.ForPeriodFromDate, ForPeriodToDate: period.ForPeriodToDate, LeaveType: t, mEmpCode: period.mEmpCode }, function (d) {
+            LeaveField(t == type ? 'lblSummaryLeaveType' : 'lblSummaryLWP').innerText = t == type ? name : t;
+            LeaveField(t == type ? 'lblSummaryLeaveTypeCount' : 'lblSummaryLWPCount').innerText = d.split(',')[0] || '0';
+        });
+    });
+    var isCO = type == 'CO' && Number(LeaveField('hdnCOAdjDaysSetting').value) != 0;
+    document.getElementById('trCoadj').style.display = isCO ? '' : 'none';
+    while (co.options.length) co.remove(0);
+    if (!isCO) { SetCoAdjTypeFromMuster(); return; }
+    var arg = { mApplyDate: LeaveField('txtFromDate').value, mTransNo: LeaveField('HdnTransNo').value, mEmpCode: period.mEmpCode, mPeriodFromDate: period.ForPeriodFromDate, mPeriodToDate: period.ForPeriodToDate };
+    LeavePageMethod('COAdjDateCount', arg, function (d) { LeaveField('lblCoCount').innerText = 'CO+ days to adjust: ' + d; });
+    LeavePageMethod('FillCoAdjDates', arg, function (days) {
+        days.forEach(function (d) { co.add(new Option(d.Text, d.Value)); });
+        var choose = function (day) { for (var i = 0; i < co.options.length; i++) if (co.options[i].text == day) co.selectedIndex = i; SetCoAdjTypeFromMuster(); };
+        if (LeaveField('hdnSelectedCoAdjDate').value) choose(LeaveField('hdnSelectedCoAdjDate').value);
+        else LeavePageMethod('SetCOAdjDate', { mApplyDate: arg.mApplyDate, pInnerFilter: '', mEmpCode: arg.mEmpCode }, choose);
+    });
+}
+function SetCoAdjTypeFromMuster() {
+    var co = document.getElementById('ddlCoAdjDates'), day = co && co.selectedIndex >= 0 ? co.options[co.selectedIndex].text : '', type = LeaveField('lblCoAdjType');
+    if (!co) return;
+    LeaveField('hdnCOAdjDate').value = LeaveField('hdnSelectedCoAdjDate').value = day;
+    LeaveField('lblCOAdjDateDisp').innerText = day ? 'CO Adjustment date : ' + day : '';
+    type.innerText = '';
+    if (day) LeavePageMethod('SetCoAdjTypeFromMuster', { SelectedDate: day, mEmpCode: LeaveField('empCode').value }, function (d) { type.innerText = d; });
+}
+function showMyText() {
+    var list = LeaveField('drpLeaveReason');
+    document.getElementById('divLeaveReasonDisp').innerText = list.selectedIndex > 0 ? list.options[list.selectedIndex].text : '';
+}
+window.addEventListener('load', function () { ShowLeaveTypeInfo(); });
