@@ -36,10 +36,19 @@ CREATE TABLE WebDataFilter (Section nvarchar(50) NOT NULL, KeyName nvarchar(50) 
 GO
 -- Ravi Kumar's (1001) applications, for his approver Anita Sharma (1002).
 -- Leave (module 1): 2 in process, 1 approved, 1 rejected, 1 lapsed; Anita is substitute on two (AltStatus 1 in process, 3 rejected).
-INSERT INTO LeaveApp (TransNo, Emp_code, AltEmp_code, AltStatus) VALUES (1, 1001, NULL, NULL), (2, 1001, 1002, 1), (3, 1001, 1002, 3), (4, 1001, NULL, NULL), (5, 1001, NULL, NULL)
+-- Rows 1 and 2 get their details in 44_leaveapprove.sql; the others' days (90 to 130 days ago) are no other sample application's.
+INSERT INTO LeaveApp (TransNo, Emp_code, AltEmp_code, AltStatus) VALUES (1, 1001, NULL, NULL), (2, 1001, 1002, 1)
+GO
+INSERT INTO LeaveApp (TransNo, Emp_code, AltEmp_code, AltStatus, LeaveType, App_Date, From_Date, To_Date, App_Days, Type1, Type2, AppType, UserAppType, PL, CL, SL, AppStatus, IsEditable, ApprovedDate, Remarks, AdminFeedback, ReasonId)
+VALUES (3, 1001, 1002, 3, '---', DATEADD(day, -112, CONVERT(date, GETDATE())), DATEADD(day, -110, CONVERT(date, GETDATE())), DATEADD(day, -110, CONVERT(date, GETDATE())), 1, 'F', 'F', 'PL', 'EL', 1, NULL, NULL, 'A', 'N', DATEADD(day, -111, CONVERT(date, GETDATE())), 'Personal work', 'Approved', 2),
+    (4, 1001, NULL, NULL, '---', DATEADD(day, -122, CONVERT(date, GETDATE())), DATEADD(day, -120, CONVERT(date, GETDATE())), DATEADD(day, -120, CONVERT(date, GETDATE())), 1, 'F', 'F', 'CL', 'CL', NULL, 1, NULL, 'R', 'N', NULL, 'Bank work', 'Audit week', 4),
+    (5, 1001, NULL, NULL, '---', DATEADD(day, -132, CONVERT(date, GETDATE())), DATEADD(day, -130, CONVERT(date, GETDATE())), DATEADD(day, -130, CONVERT(date, GETDATE())), 1, 'F', 'F', 'SL', 'SL', NULL, NULL, 1, 'L', 'N', NULL, 'Fever', NULL, 3)
 GO
 -- OD (module 3): 1 in process, 1 approved; CO+ (module 4): 1 in process.
-INSERT INTO LeaveApp (TransNo, Emp_code, AltEmp_code, AltStatus) VALUES (6, 1001, NULL, NULL), (7, 1001, NULL, NULL), (8, 1001, NULL, NULL)
+INSERT INTO LeaveApp (TransNo, Emp_code, LeaveType, App_Date, From_Date, To_Date, App_Days, Type1, Type2, AppType, UserAppType, COPlus, AppStatus, IsEditable, ApprovedDate, Remarks, AdminFeedback)
+VALUES (6, 1001, 'O', DATEADD(day, -92, CONVERT(date, GETDATE())), DATEADD(day, -90, CONVERT(date, GETDATE())), DATEADD(day, -90, CONVERT(date, GETDATE())), 1, 'F', 'F', 'OD', 'OD', NULL, 'I', 'N', NULL, 'Client visit', NULL),
+    (7, 1001, 'O', DATEADD(day, -97, CONVERT(date, GETDATE())), DATEADD(day, -95, CONVERT(date, GETDATE())), DATEADD(day, -95, CONVERT(date, GETDATE())), 1, 'F', 'F', 'OD', 'OD', NULL, 'A', 'N', DATEADD(day, -96, CONVERT(date, GETDATE())), 'Vendor meeting', 'Approved'),
+    (8, 1001, 'O', DATEADD(day, -102, CONVERT(date, GETDATE())), DATEADD(day, -100, CONVERT(date, GETDATE())), DATEADD(day, -100, CONVERT(date, GETDATE())), 1, 'F', 'F', 'CO+', 'CO+', 1, 'I', 'N', NULL, 'Weekend stock count', NULL)
 GO
 INSERT INTO SwipeReq VALUES (1, 1001, DATEADD(day, -1, CONVERT(date, GETDATE()))), (2, 1001, DATEADD(day, -9, CONVERT(date, GETDATE())))
 GO

@@ -40,12 +40,12 @@ namespace HRLeave
             foreach (var p in GetType().GetProperties()) if (p.CanWrite) p.SetValue(this, p.GetValue(fresh));
         }
 
-        /// <summary>Leave applications naming the employee as substitute; AltStatus 1 in process, 2 approved, 3 rejected, 4 lapsed (0: all).</summary>
+        /// <summary>Leave applications naming the employee as substitute (LeaveType: the leave's name); AltStatus 1 in process, 2 approved, 3 rejected, 4 lapsed (0: all).</summary>
         public void TeamMemberLeaveApplication(ref SqlDataSource ds, int altStatus, int empCode, string filter)
         {
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";
-            ds.SelectCommand = "SELECT a.*, e.emp_t_code, e.emp_name, a.App_Date AS AppDate, a.From_Date AS FromDate, a.To_Date AS ToDate, a.App_Days AS Days FROM LeaveApp a INNER JOIN empinfo e ON e.emp_code = a.Emp_code WHERE a.AltEmp_code = @p0 AND (@p1 = 0 OR a.AltStatus = @p1) ORDER BY a.TransNo DESC";
+            ds.SelectCommand = "SELECT a.TransNo, a.Emp_code, a.AltStatus, a.AppStatus, a.Remarks, a.UserAppType AS LeaveType, e.emp_t_code, e.emp_name, a.App_Date AS AppDate, a.From_Date AS FromDate, a.To_Date AS ToDate, a.App_Days AS Days FROM LeaveApp a INNER JOIN empinfo e ON e.emp_code = a.Emp_code WHERE a.AltEmp_code = @p0 AND (@p1 = 0 OR a.AltStatus = @p1) ORDER BY a.TransNo DESC";
             ds.SelectParameters.Clear();
             ds.SelectParameters.Add("p0", TypeCode.Int32, empCode.ToString());
             ds.SelectParameters.Add("p1", TypeCode.Int32, altStatus.ToString());
@@ -390,7 +390,7 @@ namespace HRLeave
         static readonly string[] BalanceTypes = { "PL", "CL", "SL", "OL", "CO", "L1", "L2", "L3", "L4", "L5" };
 
         /// <summary>Each leave's ledger of the employee from fromYYYYMM to toYYYYMM (one leave, or all for ""): the period's opening balance, the muster's days
-        /// (CO: CO- taken, CO+ earned) with HR's adjustments and encashments, and the applications still in process.</summary>
+        /// (CO: CO- taken, CO+ earned) with HR's adjustments and encashments, and the applications still in process (cancellation requests left out).</summary>
         public void LeaveBalanceDetailsAllLeaves(int fromYYYYMM, int toYYYYMM, int empCode, string leaveType, bool archive)
         {
             DateTime from = Month(fromYYYYMM), to = Month(toYYYYMM).AddMonths(1);
@@ -402,7 +402,7 @@ namespace HRLeave
                 add("Muster", Db.Table("SELECT dt AS ReqDate, 'muster' AS reportType, AttenType, Days AS totDays, Remark FROM Muster WHERE emp_code = @p0 AND dt >= @p1 AND dt < @p2 AND AttenType IN (@p3, @p4) "
                     + "UNION ALL SELECT dt, CASE AdjType WHEN 'E' THEN 'encashment' ELSE 'adjustment' END, LeaveType, Days, Remark FROM LeaveAdjustment WHERE emp_code = @p0 AND dt >= @p1 AND dt < @p2 AND LeaveType = @p5 ORDER BY 1",
                     empCode, from, to, lt == "CO" ? "CO-" : lt, lt == "CO" ? "CO+" : lt, lt));
-                add("Inprocess", Db.Table("SELECT From_Date AS FromDate, To_Date AS ToDate, AppType, App_Days AS AppDay, Remarks FROM LeaveApp WHERE Emp_code = @p0 AND AppStatus = 'I' AND From_Date >= @p1 AND From_Date < @p2 "
+                add("Inprocess", Db.Table("SELECT From_Date AS FromDate, To_Date AS ToDate, AppType, App_Days AS AppDay, Remarks FROM LeaveApp WHERE Emp_code = @p0 AND AppStatus = 'I' AND ISNULL(RefTransNo, 0) = 0 AND From_Date >= @p1 AND From_Date < @p2 "
                     + "AND AppType IN (@p3, @p4) ORDER BY From_Date", empCode, from, to, lt, lt == "CO" ? "CO+" : lt));
                 GetType().GetProperty("data" + lt).SetValue(this, ds, null);
             }
@@ -462,7 +462,7 @@ namespace HRLeave
             EmpCode = empCode;
             LeaveFromDate = Month(from);
             FillBalance();
-            foreach (System.Data.DataRow r in Db.Table("SELECT AppType, SUM(App_Days) FROM LeaveApp WHERE Emp_code = @p0 AND AppStatus = 'I' AND TransNo <> @p1 AND From_Date >= @p2 AND From_Date < @p3 GROUP BY AppType",
+            foreach (System.Data.DataRow r in Db.Table("SELECT AppType, SUM(App_Days) FROM LeaveApp WHERE Emp_code = @p0 AND AppStatus = 'I' AND ISNULL(RefTransNo, 0) = 0 AND TransNo <> @p1 AND From_Date >= @p2 AND From_Date < @p3 GROUP BY AppType",
                 empCode, transNo, Month(from), Month(to).AddMonths(1)).Rows)
                 GetType().GetProperty("App" + (Convert.ToString(r[0]) == "OL" ? "OTH" : r[0]))?.SetValue(this, Convert.ToDouble(r[1]), null);
         }

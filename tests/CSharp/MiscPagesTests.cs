@@ -46,6 +46,7 @@ public class MiscPagesTests
         b.Get("TestSession.aspx?as=manager&set=EmpCode:1006");
         var list = b.Get("Leave/TeamMemberAppr.aspx?rp=SW4gUHJvY2Vzcw"); // EncodeData("In Process")
         Assert.Equal("9351", list.Text("ctl00_BodyContentPlaceHolder_ListView1_ctl01_lblTransNo_0"));
+        Assert.Contains("Leave Type : CL", list.Html); // the leave's name, not the application's kind
         var detail = b.Post(eventTarget: P + "ListView1$ctl01$lnkViewDetail");
         Assert.Contains("Family function", detail.Text("ctl00_BodyContentPlaceHolder_lblRemark"));
         b.Post(new Dictionary<string, string> { [P + "chkAgree_DisAgree"] = "on" }, eventTarget: P + "chkAgree_DisAgree");

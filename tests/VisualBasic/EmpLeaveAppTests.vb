@@ -255,6 +255,9 @@ Public Class EmpLeaveAppTests
             Select(Function(h) Date.ParseExact(h, "dd-MMM-yy", CultureInfo.InvariantCulture)).First(Function(h) h.DayOfWeek > DayOfWeek.Monday AndAlso h.DayOfWeek < DayOfWeek.Saturday)
         Assert.Equal("2", days("LWP", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
         Assert.Equal("3", days("PL", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
+        ' The chosen leave's description and its approved applications of the period.
+        Assert.Equal("Earned Leave|EL|" & Value("SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 AND AppType = 'PL' AND AppStatus = 'A' AND RefTransNo IS NULL AND strftime('%Y', From_Date) = '" & Today.Year & "'"),
+                     b.Text(P & "lblLeaveDesc") & "|" & b.Text(P & "lblSummaryLeaveType") & "|" & b.Text(P & "lblSummaryLeaveTypeCount"))
         ' A Friday to Monday of this year with no holiday and no application: the last day half.
         Dim busy = Function(x As Date) Value("SELECT (SELECT COUNT(*) FROM Holidays WHERE date(Dt) = '" & x.ToString("yyyy-MM-dd") & "') + (SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 " &
                   "AND AppStatus IN ('I', 'A') AND date(From_Date) <= '" & x.ToString("yyyy-MM-dd") & "' AND date(To_Date) >= '" & x.ToString("yyyy-MM-dd") & "')") <> "0"

@@ -105,7 +105,9 @@ Public Class LeaveListTests
         Assert.Contains("older than 6 months", b.Document.GetElementById(P & "lvnote").GetAttribute("srcdoc"))
         Assert.Equal({"7711", "7708", "7706", "7705", "7704"}, Ids(b))
         Assert.Equal("App. Days:  1  (CL)", Row(b, "7705", "lblApp_Days"))
-        Assert.Equal({"7703", "7702", "7701"}, Ids(b.Post(eventTarget:=N & "ListView1$DataPager1$ctl01$ctl01")))
+        b = b.Post(eventTarget:=N & "ListView1$DataPager1$ctl01$ctl01")
+        Assert.Equal({"7703", "7702", "7701", "3"}, Ids(b))
+        Assert.Equal("App. Days:  1  (EL)", Row(b, "3", "lblApp_Days")) ' the approver lists' sample (29_hodreqhome.sql)
         b = Follow("leavecancel", "navApproved")
         Assert.Equal({"7710"}, Ids(b))
         Assert.Equal(Day(-48) & " To " & Day(-48), Row(b, "7710", "lblFrom_Date"))
@@ -128,6 +130,24 @@ Public Class LeaveListTests
             Dim check = b.Document.QuerySelector("input[name$='$chkItem']").GetAttribute("name")
             Assert.Empty(Ids(b.Post(New Dictionary(Of String, String) From {{check, "on"}}, button:=N & "btnDelete")))
             Assert.Equal(0L, CLng(site.Scalar("HRDB", "SELECT COUNT(*) FROM LeaveApp WHERE RefTransNo = 7705")))
+        Finally
+            DeleteCancellationsOf(7705)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PendingCancellationTakesNothingFromTheBalance()
+        ' The CL available on the application form, and the CL ledger of Quick Info's Leave Balance (088).
+        Dim b = site.NewBrowser()
+        b.Get("TestSession.aspx?as=employee")
+        Dim available = Function() b.Get("Leave/EmpLeaveApp.aspx?LeaveAppType=" & Enc("L") & "&trno=" & Enc("0") & "&ed=" & Enc("1")).Text(P & "lblAvlbCL")
+        Dim before = available()
+        Try
+            Save(SelectLeave(Follow("leavecancel", "navApply"), "7705"), Day(-70), Day(-70))
+            Assert.Equal("I", CStr(site.Scalar("HRDB", "SELECT AppStatus FROM LeaveApp WHERE RefTransNo = 7705")))
+            Assert.Equal(before, available())
+            Dim ledger = b.Get("SelfService/LeaveBalanceDetail.aspx?reqFor=ZW1w").Post(New Dictionary(Of String, String) From {{N & "drpLeaveType", "CL"}}, button:=N & "btnView")
+            Assert.DoesNotContain("Back at work", ledger.Text(P & "GridView1"))
         Finally
             DeleteCancellationsOf(7705)
         End Try
