@@ -169,9 +169,7 @@ namespace SpineAttendance
                 + " WHERE ISNULL(p.GroupAccNo" + n + ", '') <> '' AND ',' + @p1 + ',' LIKE '%,' + CAST(p.MasterId AS nvarchar(20)) + ',%' AND (@p2 = '' OR p.GroupAccNo1 = @p2) AND (@p3 = '' OR p.GroupAccNo2 = @p3)"
                 + " AND (@p4 = '' OR p.GroupAccNo3 = @p4) AND (@p5 = '' OR p.GroupAccNo4 = @p5) AND (@p6 = 0 OR ISNULL(p.DeptId, 0) IN (0, @p6))", n, projectIds ?? "", g1 ?? "", g2 ?? "", g3 ?? "", g4 ?? "", deptId);
             t.TableName = group;
-            var ds = new DataSet();
-            ds.Tables.Add(t);
-            return ds;
+            return t.DataSet;
         }
 
         /// <summary>The given projects ("1,2,3") with their group accounts.</summary>

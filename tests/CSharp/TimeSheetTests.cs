@@ -131,6 +131,17 @@ public class TimeSheetTests
     }
 
     [Fact]
+    public void DailyEntryFiltersProjectsByGroupAccounts()
+    {
+        var b = Pick(Open("Atten/AddTimeSheetDailyDetails.aspx"), "812").Post(button: N + "btnShowFilter");
+        Assert.Equal("Client", b.Text(P + "lblGroupAccNo1"));
+        Assert.Equal(new[] { "", "ACME - Acme Corp", "GLOBEX - Globex Ltd" }, Options(b, "drpGroupAccNo1"));
+        b = b.Post(new Dictionary<string, string> { [N + "drpGroupAccNo1"] = "ACME" }, eventTarget: N + "drpGroupAccNo1");
+        Assert.Equal(new[] { "", "Build - Build phase", "Design - Design phase" }, Options(b, "drpGroupAccNo2"));
+        Assert.Equal(new[] { "Select", "Mobile App", "Website Redesign" }, Options(b, "drpProjectList"));
+    }
+
+    [Fact]
     public void DetailsListShowsTheWeeksEntriesByProjectAndDate()
     {
         var b = Pick(Open("Atten/TimeSheetDailyDetailsList.aspx"), "811");
