@@ -390,9 +390,9 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
                 }
 
                
-                objEmpQuery.IsClosed = 0;
-                objEmpQuery.CloseRemark = null;
-                objEmpQuery.CloseDt = null;
+                objEmpQuery.IsClosed = (hdnCallFrm.Value == "admin" && drpClose.SelectedValue == "1") ? 1 : 0;
+                objEmpQuery.CloseRemark = objEmpQuery.IsClosed == 1 ? txtCloseRemark.Text.Trim() : null;
+                objEmpQuery.CloseDt = objEmpQuery.IsClosed == 1 ? System.DateTime.Now : (DateTime?)null;
 
 
                 objEmpQuery.QueryHRSubCategoryId = Convert.ToInt32(dpQueHRSubCategory.SelectedValue);
@@ -1390,7 +1390,6 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
                         objEmpQuery.QueryHRSubCategoryId = Convert.ToInt32(hdnQueryHRSubCategoryId.Value);
                         if (objEmpQuery.SaveQuery(objEmpQuery.HRQueryId, false ))
                         {
-                            txtCloseQueryRemark.Text = "";
                             objEmpQuery.UpdateFlagClosed(Convert.ToInt32( objEmpQuery.HeadQueryId));
 
                         }
@@ -1417,6 +1416,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
                 return;
             }
 
+            txtCloseQueryRemark.Text = "";
             FillGrid();
 
         }

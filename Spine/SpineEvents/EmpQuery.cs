@@ -99,7 +99,7 @@ namespace SpineEvents
                     HRQueryId = Convert.ToInt32(Db.Scalar("INSERT INTO HRQueryMast (Emp_Code, HeadQueryId, QueHRCategoryId, QueryHRSubCategoryId, QueryDate, QuerySub, QueryText, QuePriority, "
                         + "QueAttachFile, IsEditMode, IsClosed, CloseRemark, CloseDt, IsRead) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, 0); SELECT SCOPE_IDENTITY()", v));
                     if (HeadQueryId == 0) Db.Exec("UPDATE HRQueryMast SET HeadQueryId = HRQueryId WHERE HRQueryId = @p0", HeadQueryId = HRQueryId);
-                    else if (IsClosed == 1) Db.Exec("UPDATE HRQueryMast SET CloseRemark = @p1, CloseDt = @p2 WHERE HRQueryId = @p0", HeadQueryId, CloseRemark, CloseDt);
+                    else if (IsClosed == 1) Db.Exec("UPDATE HRQueryMast SET IsClosed = 1, CloseRemark = @p1, CloseDt = @p2 WHERE HRQueryId = @p0", HeadQueryId, CloseRemark, CloseDt);
                 }
                 return true;
             }

@@ -52,9 +52,10 @@ namespace AjaxControlToolkit
             foreach (object item in dataSource)
             {
                 var pane = new AccordionPane { ID = "Pane" + i };
+                // In the tree before binding: Eval finds its data item through the page.
+                Controls.Add(pane);
                 pane.HeaderContainer = Part(pane, HeaderTemplate, item, i, AccordionItemType.Header, HeaderCssClass, dataBinding);
                 pane.ContentContainer = Part(pane, ContentTemplate, item, i, AccordionItemType.Content, ContentCssClass, dataBinding);
-                Controls.Add(pane);
                 Panes.Add(pane);
                 i++;
             }
@@ -63,7 +64,7 @@ namespace AjaxControlToolkit
 
         AccordionContentPanel Part(AccordionPane pane, ITemplate template, object item, int i, AccordionItemType type, string css, bool dataBinding)
         {
-            var panel = new AccordionContentPanel(item, i) { ID = type == AccordionItemType.Header ? "H" : "C", CssClass = css };
+            var panel = new AccordionContentPanel(item, i) { ID = (type == AccordionItemType.Header ? "H" : "C") + i, CssClass = css };
             template?.InstantiateIn(panel);
             pane.Controls.Add(panel);
             if (dataBinding)

@@ -78,4 +78,45 @@ public class SurveyQueryTests
             Save(Form("2"), "Leave query", "How many days are left?").Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
         Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM HRQueryMast WHERE QuerySub IN ('Empty', 'Leave query')"));
     }
+    // HR's list (cl = EncodeData("admin")); a query's row is found by its id.
+    static string Row(Browser b, long id) => b.Document.QuerySelectorAll("input[name$=hdnHRQueryId]").First(e => e.GetAttribute("value") == id.ToString()).GetAttribute("name").Replace("hdnHRQueryId", "");
+
+    long Raise(string subject)
+    {
+        Save(Form("1"), subject, "Details of " + subject);
+        return (long)site.Scalar("HRDB", "SELECT HRQueryId FROM HRQueryMast WHERE QuerySub = @s", ("@s", subject));
+    }
+
+    [Fact]
+    public void HrRepliesOnTheThreadAndClosesIt()
+    {
+        long id = Raise("Form 16 copy");
+        try
+        {
+            var b = Open("hr", "QryDesk/AddQuery.aspx?cl=YWRtaW4");
+            b.Post(eventTarget: Row(b, id) + "lnkData");
+            Assert.Contains("Details of Form 16 copy", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_Accordion1").TextContent);
+            b.Post(new Dictionary<string, string> { [P + "txtrQuery"] = "Sent by mail.", [P + "drpClose"] = "1", [P + "txtCloseRemark"] = "Done" }, P + "btnSave");
+            Assert.Equal("1 Done|1 Done", site.Scalar("HRDB", "SELECT group_concat(IsClosed || ' ' || CloseRemark, '|') FROM HRQueryMast WHERE HeadQueryId = @id", ("@id", id)));
+            b = Open("employee", "QryDesk/AddQuery.aspx?cl=ZW1w");
+            b.Post(new Dictionary<string, string> { [P + "drpIsClosed"] = "1" }, eventTarget: P + "drpIsClosed");
+            b.Post(eventTarget: Row(b, id) + "lnkData");
+            Assert.Contains("Sent by mail.", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_Accordion1").TextContent);
+            Assert.False(b.Has("ctl00_BodyContentPlaceHolder_btnSave"));
+        }
+        finally { site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE HeadQueryId = @id", ("@id", id)); }
+    }
+
+    [Fact]
+    public void BulkCloseKeepsTheRemarkOnEveryTickedQuery()
+    {
+        long a = Raise("Bonus slip"), c = Raise("Tax slip");
+        try
+        {
+            var b = Open("hr", "QryDesk/AddQuery.aspx?cl=YWRtaW4");
+            b.Post(new Dictionary<string, string> { [Row(b, a) + "chkClose"] = "on", [Row(b, c) + "chkClose"] = "on", [P + "txtCloseQueryRemark"] = "Year end" }, P + "btnCloseAllQuery");
+            Assert.Equal("1 Year end|1 Year end", site.Scalar("HRDB", "SELECT group_concat(IsClosed || ' ' || CloseRemark, '|') FROM HRQueryMast WHERE HRQueryId IN (@a, @c)", ("@a", a), ("@c", c)));
+        }
+        finally { site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE HeadQueryId IN (@a, @c)", ("@a", a), ("@c", c)); }
+    }
 }
