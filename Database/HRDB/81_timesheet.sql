@@ -46,9 +46,9 @@ GO
 INSERT INTO GroupAccMaster VALUES (1, 'ACME', 'Acme Corp'), (1, 'GLOBEX', 'Globex Ltd'), (2, 'Build', 'Build phase'), (2, 'Design', 'Design phase'), (2, 'Support', 'Support desk')
 GO
 -- Neha Joshi (1081) books time on the projects; Arjun Mehta (1082) approves her time sheets (module 12).
-INSERT INTO empinfo (emp_code, emp_t_code, emp_name, gr_code, br_code, dept, designame, dojoin, apr_emp_code, webflag, MobiFlag, WebUserGroupIds)
-VALUES (1081, 'EMP1081', 'Neha Joshi', 'G1', 'MUM', 'Projects', 'Consultant', '2021-04-01', 1082, 1, 1, '1'),
-    (1082, 'MGR1082', 'Arjun Mehta', 'G2', 'MUM', 'Projects', 'Project Manager', '2015-06-15', NULL, 1, 1, '1')
+INSERT INTO empinfo (emp_code, emp_t_code, emp_name, gr_code, br_code, dept, designame, dojoin, apr_emp_code, webflag, MobiFlag, WebUserGroupIds, EmailAdd)
+VALUES (1081, 'EMP1081', 'Neha Joshi', 'G1', 'MUM', 'Projects', 'Consultant', '2021-04-01', 1082, 1, 1, '1', NULL),
+    (1082, 'MGR1082', 'Arjun Mehta', 'G2', 'MUM', 'Projects', 'Project Manager', '2015-06-15', NULL, 1, 1, '1', 'arjun.mehta@acme.example')
 GO
 INSERT INTO TSEmpProject VALUES (1081, 8101), (1081, 8102), (1081, 8103), (1081, 8104)
 GO

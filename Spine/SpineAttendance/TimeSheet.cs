@@ -139,6 +139,10 @@ namespace SpineAttendance
                 db.Exec("INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, AvlbApproverList, Apr_Emp_Code) SELECT r.WorkModule_ID, @p1, @p2, r.w_Stage, @p3, ',' + CAST(we.Apr_Emp_Code AS nvarchar(20)) + ',', we.Apr_Emp_Code "
                     + "FROM WorkFlow_Rule r INNER JOIN WorkflowEmpinfo we ON we.apr_level_id = r.Apr_level_Id AND we.emp_code = @p2 WHERE r.WorkModule_ID = @p0 AND r.w_Stage = 1",
                     (int)SpineWorkFlow.WorkFlowRules.Modules.TimeSheet, SheetMastId, emp_code, AppStatus == "A" ? 2 : 0);
+            if (SubmitToHOD1 == 1)
+                SpineWorkFlow.WorkFlowRules.MailApprovers(provider, SpineWorkFlow.WorkFlowRules.Modules.TimeSheet, SheetMastId, "Time sheet of " + EmpName_WF,
+                    EmpName_WF + " (" + EmpTcode_WF + ") has submitted the time sheet from " + GlobalFunctions.FormatDate(FromDt, 6) + " to " + GlobalFunctions.FormatDate(ToDt, 6)
+                    + " for approval.\r\nContact: " + EmpEmail_WF + " " + EmpMobile_WF);
             return true;
         }
 

@@ -92,6 +92,8 @@ namespace SpineTraining
                 + "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12)", ReqNo, Emp_code, ReqDt.Date, ReqTime.ToString(@"hh\:mm\:ss"),
                 TopicId == 0 ? (object)null : TopicId, TR_ID, Ref_Emp_code, Remark, AppStatus, IsEditable, PMSPeriodId, PMSEmp_code, IsCallfromMobile);
             db.Exec(nextStage + "1", module, ReqNo, Emp_code);
+            WorkFlowRules.MailApprovers(provider, WorkFlowRules.Modules.Training, ReqNo, "Training request of " + EmpName_WF, EmpName_WF + " (" + EmpTcode_WF + ") has requested the training "
+                + Convert.ToString(db.Scalar("SELECT TR_NAME FROM TrainingMast WHERE TR_ID = @p0", TR_ID ?? 0)) + ", request " + ReqNo + ".\r\nRemark: " + Remark + "\r\nContact: " + EmpEmail_WF + " " + EmpMobile_WF);
             return true;
         }
     }

@@ -94,5 +94,15 @@ namespace SpineWorkFlow
 
         /// <summary>Whether the module has an approval rule.</summary>
         public bool ValidateWorkflowRule(int module) => Convert.ToInt32(new DBCommon(provider).Scalar("SELECT COUNT(*) FROM WorkFlow_Rule WHERE WorkModule_ID = @p0", module)) > 0;
+
+        /// <summary>Mails the approvers awaited on the application's pending stage, from the company's admin address (as leave applications do).</summary>
+        public static void MailApprovers(string provider, Modules module, int appId, string subject, string body)
+        {
+            var setup = new HRUserSetup.PayslipUserSetUp(provider);
+            setup.WebUserSetup();
+            foreach (DataRow r in new DBCommon(provider).Table("SELECT e.EmailAdd FROM WorkFlow_Log w INNER JOIN empinfo e ON w.AvlbApproverList LIKE '%,' + CAST(e.emp_code AS nvarchar(20)) + ',%' "
+                + "WHERE w.App_ID = @p0 AND w.WorkModule_ID = @p1 AND w.Action_ID = 0 AND e.EmailAdd <> ''", appId, (int)module).Rows)
+                GlobalFunctions.SendEMail(setup.AdminEmailAdd, Convert.ToString(r[0]), subject, body, false);
+        }
     }
 }

@@ -93,7 +93,7 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
         trTrainingtitle.Visible = trTrainingCode.Visible = trTrainingTopic.Visible = trTrainingHeadingTitle.Visible = trTrainingHeadinBorder.Visible = mode != "";
         tr1.Visible = trTrainingInterest.Visible = mode == "I";
         tr2.Visible = trAttendedFeedback.Visible = trTrainingAttended.Visible = trTrainingAccepteedFeed.Visible = trTrainingAttachDocument.Visible = mode == "A";
-        trbtnDelete.Visible = mode == "A" && hdnTT_Doc.Value != "";
+        trbtnDelete.Visible = imgDelFile1.Visible = mode == "A" && hdnTT_Doc.Value != "";
         trCommitments.Visible = trTrainingCommitmentDate.Visible = trTrainingDeadlineDate.Visible = trTrainingCommitmentNote.Visible = mode == "C";
         trTrainingbtn.Visible = mode == "I" || mode == "A" || mode == "C";
         lblHeaderTitle.Text = mode == "I" ? "Accept Invitation" : mode == "A" ? "Attended / Feedback" : mode == "C" ? "Commitments" : "";
@@ -188,7 +188,9 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
 
     protected void imgDelFile1_Click(object sender, ImageClickEventArgs e)
     {
-        Update("TT_Doc = NULL, TT_Certificate = NULL");
+        string msg = "";
+        if (Update("TT_Doc = NULL, TT_Certificate = NULL") > 0 && hdnTT_Doc.Value.StartsWith("~/TrainingDocs/"))
+            General.CheckFileExists_Delete(Server.MapPath(hdnTT_Doc.Value), ref msg);
         hdnTT_Doc.Value = lnkExpVouchDoc1.Text = "";
         ShowMode("A");
         ListView1.DataBind();

@@ -75,6 +75,9 @@ public class TimeSheetTests
             Assert.EndsWith("/EmpReqHome.aspx?cl=" + Enc("timesheet"), b.Url.ToString());
             Assert.Equal(1L, site.Scalar("HRDB", "SELECT SubmitToHOD1 FROM TimeSheetMast WHERE SheetMastId = 8101"));
             Assert.Equal(",1082,", site.Scalar("HRDB", "SELECT AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 12 AND App_ID = 8101 AND Action_ID = 0"));
+            var mail = site.LastMail();
+            Assert.Contains("To: arjun.mehta@acme.example", mail);
+            Assert.Contains("has submitted the time sheet from " + Day(-14) + " to " + Day(-8), mail);
         }
         finally
         {

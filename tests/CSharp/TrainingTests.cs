@@ -58,6 +58,23 @@ public class TrainingTests
     }
 
     [Fact]
+    public void TheRequestIsMailedToTheApprover()
+    {
+        try
+        {
+            Save(Apply("employee"), "2");
+            var mail = site.LastMail();
+            Assert.Contains("To: anita.sharma@acme.example", mail);
+            Assert.Contains("Ravi Kumar (EMP1001) has requested the training Coaching Basics", mail);
+        }
+        finally
+        {
+            site.Scalar("HRDB", "DELETE FROM WorkFlow_Log WHERE WorkModule_ID = 2 AND App_ID IN (SELECT ReqNo FROM TrainingRequest WHERE Emp_code = 1001 AND Remark = 'Want to lead better')");
+            site.Scalar("HRDB", "DELETE FROM TrainingRequest WHERE Emp_code = 1001 AND Remark = 'Want to lead better'");
+        }
+    }
+
+    [Fact]
     public void ApplyingNeedsApprovers()
     {
         Assert.Equal("* Approvers are not defined for you, Contact your administrator.", Save(Apply("hr"), "1").Text(P + "lblErr"));
@@ -135,6 +152,19 @@ public class TrainingTests
         var b = MyTrainings().Post(eventTarget: L + "ctl02$lnkAttended");
         b.Post(new Dictionary<string, string> { [N + "cboAttened1"] = "Y", [N + "txtFeedback"] = "Hands-on drill" }, button: N + "btnSave");
         Assert.Equal("Y Hands-on drill", site.Scalar("HRDB", "SELECT TT_ATTENDED || ' ' || TT_Feedback FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006"));
+    }
+
+    [Fact]
+    public void RemovingTheCertificateDeletesItsFile()
+    {
+        var file = System.IO.Path.Combine(SiteFixture.Out, "site", "TrainingDocs", "1006_3_cert.pdf");
+        System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(file));
+        System.IO.File.WriteAllText(file, "certificate");
+        site.Scalar("HRDB", "UPDATE TrainingTrans SET TT_Doc = '~/TrainingDocs/1006_3_cert.pdf', TT_Certificate = 'cert.pdf' WHERE TR_ID = 3 AND Emp_code = 1006");
+        var b = MyTrainings().Post(eventTarget: L + "ctl02$lnkAttended");
+        b.Post(new Dictionary<string, string> { [N + "imgDelFile1.x"] = "1", [N + "imgDelFile1.y"] = "1" });
+        Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006 AND TT_Doc IS NOT NULL"));
+        Assert.False(System.IO.File.Exists(file));
     }
 
     // Saved with their dates; Clear closes the form without saving.
