@@ -20,5 +20,11 @@ namespace SpineWorkFlow
         {
             return Convert.ToInt32(db.Scalar("SELECT COUNT(*) FROM EmpSurveyAnswer WHERE Emp_code = @p0 AND Qsheet_id = @p1", empCode, qsheetId)) > 0;
         }
+
+        /// <summary>Whether the employee answered the training questionnaire for the training transId.</summary>
+        public bool checkSurveyDone(int empCode, int qsheetId, int transId)
+        {
+            return Convert.ToInt32(db.Scalar("SELECT COUNT(*) FROM EmpSurveyAnswer WHERE Emp_code = @p0 AND Qsheet_id = @p1 AND TransId = @p2", empCode, qsheetId, transId)) > 0;
+        }
     }
 }

@@ -18,6 +18,8 @@ namespace SpineWorkFlow
         public int QuestionId { get; set; }
         public int AnswerId { get; set; }
         public string OtherValue { get; set; } = "";
+        /// <summary>The training (TR_ID) a training questionnaire is answered for; 0 for a survey.</summary>
+        public int TransId { get; set; }
 
         /// <summary>The latest active sheet of the type ("" if none).</summary>
         public object GetActiveQuestionSheet(int qsheetType)
@@ -46,7 +48,7 @@ namespace SpineWorkFlow
 
         public void SaveEmpAnswers()
         {
-            db.Exec("INSERT INTO EmpSurveyAnswer (Emp_code, Qsheet_id, Que_id, Ans_id, OtherValue, AnsDate) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", Empcode, QsheetId, QuestionId, AnswerId, OtherValue ?? "", DateTime.Now);
+            db.Exec("INSERT INTO EmpSurveyAnswer (Emp_code, Qsheet_id, Que_id, Ans_id, OtherValue, AnsDate, TransId) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6)", Empcode, QsheetId, QuestionId, AnswerId, OtherValue ?? "", DateTime.Now, TransId);
         }
     }
 }

@@ -33,6 +33,7 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
     {
         base.OnInit(e);
         SqlDataSource1.ConnectionString = Cs;
+        QList1.Saved += (s, a) => lblMsg.Text = "Your answers are saved.";
         SqlDataSource1.SelectCommand = "SELECT t.TR_ID, m.TR_NAME, m.TrainingCode, p.TopicName, t.TT_WILLING, t.TT_INVDATE, t.TT_ATTENDED, t.TT_CommitDt, t.islocked, t.TT_Certificate, t.TT_Doc " +
             "FROM TrainingTrans t INNER JOIN TrainingMast m ON m.TR_ID = t.TR_ID INNER JOIN TrainingTopic p ON p.TopicId = m.TopicId " +
             "WHERE t.Emp_code = @EmpCode AND (@Attended = '' OR ISNULL(t.TT_ATTENDED, 'N') = @Attended) AND (@TopicId = 0 OR m.TopicId = @TopicId) " +
@@ -92,7 +93,10 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
         hdnProcessUpdate.Value = mode;
         trTrainingtitle.Visible = trTrainingCode.Visible = trTrainingTopic.Visible = trTrainingHeadingTitle.Visible = trTrainingHeadinBorder.Visible = mode != "";
         tr1.Visible = trTrainingInterest.Visible = mode == "I";
-        tr2.Visible = trAttendedFeedback.Visible = trTrainingAttended.Visible = trTrainingAccepteedFeed.Visible = trTrainingAttachDocument.Visible = mode == "A";
+        // The questionnaires of the training: the pre-training one with the invitation, the feedback one with the attendance.
+        tr2.Visible = mode == "I" && hdnPreQsheetId.Value != "0";
+        LinkButton1.Visible = mode == "A" && hdnQsheetId.Value != "0";
+        trAttendedFeedback.Visible = trTrainingAttended.Visible = trTrainingAccepteedFeed.Visible = trTrainingAttachDocument.Visible = mode == "A";
         trbtnDelete.Visible = imgDelFile1.Visible = mode == "A" && hdnTT_Doc.Value != "";
         trCommitments.Visible = trTrainingCommitmentDate.Visible = trTrainingDeadlineDate.Visible = trTrainingCommitmentNote.Visible = mode == "C";
         trTrainingbtn.Visible = mode == "I" || mode == "A" || mode == "C";
@@ -104,7 +108,8 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
     {
         hdnTrid.Value = ((HiddenField)item.FindControl("hdnTR_ID")).Value;
         using (var con = new SqlConnection(Cs))
-        using (var cmd = new SqlCommand("SELECT m.TR_NAME, m.TrainingCode, p.TopicName, t.TT_WILLING, t.TT_ATTENDED, t.TT_Feedback, t.TT_Doc, t.TT_CommitDt, t.TT_DeadlineDt, t.TT_CommitNote, m.ToDate " +
+        using (var cmd = new SqlCommand("SELECT m.TR_NAME, m.TrainingCode, p.TopicName, t.TT_WILLING, t.TT_ATTENDED, t.TT_Feedback, t.TT_Doc, t.TT_CommitDt, t.TT_DeadlineDt, t.TT_CommitNote, m.ToDate, " +
+            "ISNULL(m.PreQsheetId, 0), ISNULL(m.QsheetId, 0) " +
             "FROM TrainingTrans t INNER JOIN TrainingMast m ON m.TR_ID = t.TR_ID INNER JOIN TrainingTopic p ON p.TopicId = m.TopicId WHERE t.TR_ID = @tr AND t.Emp_code = @emp", con))
         {
             cmd.Parameters.AddWithValue("@tr", Convert.ToInt32(hdnTrid.Value));
@@ -124,6 +129,9 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
                 txtdedlineDt.Text = r.IsDBNull(8) ? "" : r.GetDateTime(8).ToString("dd/MM/yyyy");
                 txtCommitNote.Text = Convert.ToString(r[9]);
                 hdnEndDate.Value = r.IsDBNull(10) ? "" : r.GetDateTime(10).ToString("dd/MM/yyyy");
+                hdnPreQsheetId.Value = Convert.ToString(r[11]);
+                hdnQsheetId.Value = Convert.ToString(r[12]);
+                hdnTransID.Value = hdnTrid.Value;
             }
         }
         ShowMode(mode);
@@ -196,9 +204,18 @@ public partial class Training_TrainingList : Page, System.Web.SessionState.IRequ
         ListView1.DataBind();
     }
 
-    // The questionnaires open in the modal (Panel3, QList1); the detail rows stay as they are.
-    protected void LinkButton1_Click(object sender, EventArgs e) => ShowMode(hdnProcessUpdate.Value);
-    protected void LinkButton2_Click(object sender, EventArgs e) => ShowMode(hdnProcessUpdate.Value);
+    // The questionnaires open in the modal (Panel3, QList1): the feedback sheet (LinkButton1), the pre-training sheet (LinkButton2); the detail rows stay as they are.
+    protected void LinkButton1_Click(object sender, EventArgs e)
+    {
+        QList1.ShowSheet(Convert.ToInt32(hdnQsheetId.Value), Convert.ToInt32(hdnTransID.Value));
+        LinkButton1_ModalPopupExtender.Show();
+    }
+
+    protected void LinkButton2_Click(object sender, EventArgs e)
+    {
+        QList1.ShowSheet(Convert.ToInt32(hdnPreQsheetId.Value), Convert.ToInt32(hdnTransID.Value));
+        LinkButton2_ModalPopupExtender.Show();
+    }
 
     protected void cboAttened1_SelectedIndexChanged(object sender, EventArgs e) => txtFeedback.Enabled = cboAttened1.SelectedValue == "Y";
 

@@ -1,4 +1,4 @@
-// Stand-in for AjaxControlToolkit (not served by NuGet here): client side of ModalPopupExtender and PasswordStrength.
+// Stand-in for AjaxControlToolkit (not served by NuGet here): client side of ModalPopupExtender (a click on the target, or show(target), opens the popup) and PasswordStrength.
 window.AjaxControlToolkit = window.AjaxControlToolkit || (function () {
     var modals = {}, strengths = {};
     function hide(popup, bg) { popup.style.display = 'none'; if (bg.parentNode) bg.parentNode.removeChild(bg); }
@@ -59,6 +59,7 @@ window.AjaxControlToolkit = window.AjaxControlToolkit || (function () {
 
     return {
         modal: function (target, popup, bg) { modals[target] = { popup: popup, bg: bg }; },
+        show: function (target) { show(modals[target]); },
         strength: function (target, c) { strengths[target] = c; }
     };
 })();

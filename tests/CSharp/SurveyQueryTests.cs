@@ -114,6 +114,11 @@ public class SurveyQueryTests
         try
         {
             var b = Open("hr", "QryDesk/AddQuery.aspx?cl=YWRtaW4");
+            Assert.Equal("return validateselection();", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_btnCloseAllQuery").GetAttribute("onclick"));
+            const string box = "'input[type=checkbox][id*=chkClose]:checked'";
+            Assert.Equal("alert:Please select a query.", site.Node("{txtCloseQueryRemark:{value:'Year end'}}", "validateselection()"));
+            Assert.Equal("alert:Close Remark can not be blank", site.Node("{[" + box + "]:{},txtCloseQueryRemark:{value:' '}}", "validateselection()"));
+            Assert.Equal("true", site.Node("{[" + box + "]:{},txtCloseQueryRemark:{value:'Year end'}}", "process.stdout.write(''+validateselection())"));
             b.Post(new Dictionary<string, string> { [Row(b, a) + "chkClose"] = "on", [Row(b, c) + "chkClose"] = "on", [P + "txtCloseQueryRemark"] = "Year end" }, P + "btnCloseAllQuery");
             Assert.Equal("1 Year end|1 Year end", site.Scalar("HRDB", "SELECT group_concat(IsClosed || ' ' || CloseRemark, '|') FROM HRQueryMast WHERE HRQueryId IN (@a, @c)", ("@a", a), ("@c", c)));
         }

@@ -141,6 +141,8 @@ public class TrainingTests
     {
         var b = MyTrainings().Post(eventTarget: L + "ctl01$lnkAccetInvitation");
         Assert.Equal("Coaching Basics", b.Text(P + "lblTrainingTitle"));
+        Assert.Equal("CbowillingChange();", b.Document.GetElementById(P + "cboWilling").GetAttribute("onchange"));
+        Assert.True(b.Has(P + "LinkButton2")); // the pre-training questionnaire
         b.Post(new Dictionary<string, string> { [N + "cboWilling"] = "Y" }, button: N + "btnSave");
         Assert.Equal("Saved successfully.", b.Text(P + "lblMsg"));
         Assert.Equal("Y", site.Scalar("HRDB", "SELECT TT_WILLING FROM TrainingTrans WHERE TR_ID = 2 AND Emp_code = 1006"));
@@ -165,6 +167,51 @@ public class TrainingTests
         b.Post(new Dictionary<string, string> { [N + "imgDelFile1.x"] = "1", [N + "imgDelFile1.y"] = "1" });
         Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM TrainingTrans WHERE TR_ID = 3 AND Emp_code = 1006 AND TT_Doc IS NOT NULL"));
         Assert.False(System.IO.File.Exists(file));
+    }
+
+    // "Click here" (its script opens the modal) loads the training's feedback sheet into the modal, shown again after the postback; the answers are kept for the training.
+    [Fact]
+    public void EmployeeAnswersTheTrainingsFeedbackSheet()
+    {
+        try
+        {
+            var b = MyTrainings().Post(eventTarget: L + "ctl02$lnkAttended");
+            Assert.Equal("Linkbutton1();", b.Document.GetElementById(P + "LinkButton1").GetAttribute("onclick"));
+            b.Post(eventTarget: N + "LinkButton1");
+            Assert.Equal("Fire Safety feedback", b.Text(P + "QList1_lblQTitle"));
+            Assert.Contains("AjaxControlToolkit.show(\"" + P + "LinkButton4\")", b.Html);
+            b.Post(new Dictionary<string, string> { [N + "QList1$rdoQ66021"] = "660211", [N + "QList1$rdoQ66022"] = "660221" }, button: N + "QList1$btnSaveAnswers");
+            Assert.Equal("Your answers are saved.", b.Text(P + "lblMsg"));
+            Assert.Equal("66021:660211;66022:660221", site.Scalar("HRDB", "SELECT group_concat(Que_id || ':' || Ans_id, ';') FROM EmpSurveyAnswer WHERE Emp_code = 1006 AND Qsheet_id = 6602 AND TransId = 3"));
+            Assert.False(MyTrainings().Post(eventTarget: L + "ctl02$lnkAttended").Post(eventTarget: N + "LinkButton1").Has(P + "QList1_btnSaveAnswers"));
+        }
+        finally { site.Scalar("HRDB", "DELETE FROM EmpSurveyAnswer WHERE Emp_code = 1006"); }
+    }
+
+    // The filter icon's script opens the form and notes it in hdnIsFilterVisible, which keeps it open across the filters' postbacks.
+    [Fact]
+    public void TheFilterFormOpensAndFilters()
+    {
+        var b = MyTrainings();
+        Assert.Equal("toggleFilterForm();", b.Document.QuerySelector(".custFilter").GetAttribute("onclick"));
+        Assert.Equal("none", b.Document.GetElementById(P + "filterForm").GetAttribute("style").TrimEnd(';', ' ').Split(' ').Last());
+        string shown = site.Node("{filterForm:{style:{display:'none'}},hdnIsFilterVisible:{value:''}}", "toggleFilterForm();process.stdout.write(els.filterForm.style.display+' '+els.hdnIsFilterVisible.value)");
+        Assert.Equal("block Y", shown);
+        b.Post(new Dictionary<string, string> { [N + "hdnIsFilterVisible"] = "Y", [N + "cboTrainingTopic"] = "2" }, eventTarget: N + "cboTrainingTopic");
+        Assert.Equal(new[] { "Fire Safety", "First Aid" }, Names(b));
+        Assert.Equal("Y", b.Document.GetElementById(P + "hdnIsFilterVisible").GetAttribute("value"));
+    }
+
+    // Commitments need both dates, the deadline not before the commitment; the pre-training link follows the willingness.
+    [Fact]
+    public void ClientRulesOfTheTrainingForms()
+    {
+        var b = MyTrainings();
+        Assert.StartsWith("alert:", site.Node("{txtCommitDt:{value:'01/03/2026'},txtdedlineDt:{value:''}}", "ValidateCommit()"));
+        Assert.StartsWith("alert:", site.Node("{txtCommitDt:{value:'01/03/2026'},txtdedlineDt:{value:'28/02/2026'}}", "ValidateCommit()"));
+        Assert.Equal("true", site.Node("{txtCommitDt:{value:'01/03/2026'},txtdedlineDt:{value:'30/04/2026'}}", "process.stdout.write(''+ValidateCommit())"));
+        Assert.Equal("inline none", site.Node("{cboWilling:{value:'Y'},BodyContentPlaceHolder_LinkButton2:{style:{}}}",
+            "CbowillingChange();const a=els.BodyContentPlaceHolder_LinkButton2.style.display;els.cboWilling.value='N';CbowillingChange();process.stdout.write(a+' '+els.BodyContentPlaceHolder_LinkButton2.style.display)"));
     }
 
     // Saved with their dates; Clear closes the form without saving.

@@ -58,6 +58,22 @@ namespace Site
             return file == null ? null : File.ReadAllText(file.FullName);
         }
 
+        /// <summary>Runs the served navbar_files/MasterPg.js in node over stand-in elements (found by id suffix or by the whole selector), then the call; returns what it writes (alert:text for an alert).</summary>
+        public string Node(string elements, string call)
+        {
+            var js = Path.GetTempFileName();
+            using (var http = new HttpClient()) File.WriteAllText(js, http.GetStringAsync(BaseUrl + "navbar_files/MasterPg.js").Result);
+            var start = new ProcessStartInfo("node") { RedirectStandardOutput = true };
+            start.ArgumentList.Add("-e");
+            start.ArgumentList.Add("const els=" + elements + ";global.window={addEventListener(){}};global.$=()=>{};global.alert=m=>process.stdout.write('alert:'+m);"
+                + "global.document={querySelector:s=>els[s]||els[s.slice(6,-2)]||null,querySelectorAll:()=>[]};eval(require('fs').readFileSync(" + System.Text.Json.JsonSerializer.Serialize(js) + ",'utf8'));" + call);
+            using var node = Process.Start(start);
+            string output = node.StandardOutput.ReadToEnd();
+            node.WaitForExit();
+            File.Delete(js);
+            return output;
+        }
+
         public void Dispose()
         {
             // run.sh stops its services on TERM.

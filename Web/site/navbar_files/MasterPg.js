@@ -122,3 +122,48 @@ window.addEventListener('load', function () {
     var lat = LeaveField('hdnLat'), lng = LeaveField('hdnLog');
     if (lat && lng && navigator.geolocation) navigator.geolocation.getCurrentPosition(function (p) { lat.value = p.coords.latitude; lng.value = p.coords.longitude; });
 });
+// TrainingList (066): the filter form opens and closes and stays open across its postbacks; the pre-training questionnaire link follows
+// the willingness; "Click here" opens the questionnaire at once; the row link notes its row; commitments need both dates in order.
+function toggleFilterForm() {
+    var f = LeaveField('filterForm'), v = LeaveField('hdnIsFilterVisible');
+    var open = f.style.display == 'none';
+    f.style.display = open ? 'block' : 'none';
+    if (v) v.value = open ? 'Y' : 'N';
+}
+function CbowillingChange() {
+    var w = LeaveField('cboWilling'), l = LeaveField('BodyContentPlaceHolder_LinkButton2');
+    if (w && l) l.style.display = w.value == 'Y' ? 'inline' : 'none';
+}
+function Linkbutton1() { var t = LeaveField('BodyContentPlaceHolder_LinkButton4'); if (t) t.click(); }
+function AssignCtlID(index, link) { var h = LeaveField('hdnTempIndexGird1'); if (h) h.value = index; return true; }
+function DateDMY(s) { var p = (s || '').split('/'); return p.length == 3 ? new Date(+p[2], p[1] - 1, +p[0]) : null; }
+function ValidateCommit() {
+    if (!LeaveField('txtCommitDt')) return true;
+    var c = DateDMY(LeaveField('txtCommitDt').value), d = DateDMY(LeaveField('txtdedlineDt').value);
+    if (!c || !d || isNaN(c) || isNaN(d)) { alert('Please enter the commitment and deadline dates (dd/mm/yyyy).'); return false; }
+    if (d < c) { alert('The deadline can not be before the commitment date.'); return false; }
+    return true;
+}
+$(function () {
+    var v = LeaveField('hdnIsFilterVisible'), f = LeaveField('filterForm');
+    if (v && f && v.value == 'Y') f.style.display = 'block';
+    CbowillingChange();
+});
+// AddQuery (034): bulk close needs a ticked query and a remark; the new query's text is edited as rich text (HTML, as the thread shows it).
+function validateselection() {
+    if (!document.querySelector('input[type=checkbox][id*=chkClose]:checked')) { alert('Please select a query.'); return false; }
+    if (!LeaveField('txtCloseQueryRemark').value.trim()) { alert('Close Remark can not be blank'); return false; }
+    return true;
+}
+function ApplyRichText() {
+    $(function () {
+        $('textarea[id$=txtrQuery]').each(function () {
+            var box = this;
+            if (box.richText) return;
+            box.richText = true;
+            var ed = $('<div contenteditable="true" style="min-height:8em;overflow:auto"></div>').addClass(box.className).html(box.value).insertAfter(box);
+            $(box).hide();
+            ed.on('input blur', function () { box.value = ed.html(); });
+        });
+    });
+}
