@@ -20,3 +20,10 @@ ALTER TABLE WebUserSetup ADD ShowEmpDtls char(1) NULL, ShowSwipeDtls char(1) NUL
 GO
 UPDATE WebUserSetup SET ShowEmpDtls = 'Y', ShowSwipeDtls = 'Y', ShowPendingTimeSheet = 'N', ShowPendingExpense = 'N'
 GO
+-- Meera's days before today: a training she attended yesterday (closed to requests), absent the day before (the muster); the branch holiday of ten days ago is the team's (70_holidays.sql).
+INSERT INTO TrainingMast VALUES (4601, 'Forklift Safety', 'FK-01', 2, DATEADD(day, -1, CONVERT(date, GETDATE())), DATEADD(day, -1, CONVERT(date, GETDATE())), 0)
+GO
+INSERT INTO TrainingTrans (TR_ID, Emp_code, TT_INVDATE, TT_WILLING, TT_ATTENDED) VALUES (4601, 1005, DATEADD(day, -5, CONVERT(date, GETDATE())), 'Y', 'Y')
+GO
+INSERT INTO Muster VALUES (1005, DATEADD(day, -2, CONVERT(date, GETDATE())), 'A', 1, '')
+GO

@@ -64,4 +64,20 @@ public class PlannerTests
         b.Post(eventTarget: P + "chkActlLeaves");
         Assert.DoesNotContain("<i", Cells(b).Single(c => c.Name == "Vikram Das").Icon);
     }
+    // Going back a day at a time: Meera's training yesterday, her absence the day before, the branch holiday ten days ago.
+    [Fact]
+    public void TrainingAbsenceAndHolidayDaysAreShown()
+    {
+        var b = Open("manager", "1005");
+        (string Title, string Icon) Meera() { var c = Cells(b).Single(x => x.Name == "Meera Iyer"); return (c.Title, c.Icon); }
+        b.Post(eventTarget: P + "btnPrevMonth");
+        Assert.Contains("fa-user-graduate", Meera().Icon);
+        Assert.EndsWith("Remark: Forklift Safety", Meera().Title);
+        b.Post(eventTarget: P + "btnPrevMonth");
+        Assert.Contains("fa-ban", Meera().Icon);
+        for (int i = 2; i < 10; i++) b.Post(eventTarget: P + "btnPrevMonth");
+        Assert.Equal(DateTime.Today.AddDays(-10).ToString("dd-MMM-yy"), b.Text("ctl00_BodyContentPlaceHolder_lblMonth"));
+        Assert.All(Cells(b), c => Assert.Contains("fa-money-bill-wave", c.Icon));
+        Assert.EndsWith("Remark: Mumbai Local Festival", Meera().Title);
+    }
 }
