@@ -75,6 +75,9 @@ public class TimeSheetTests
             Assert.EndsWith("/EmpReqHome.aspx?cl=" + Enc("timesheet"), b.Url.ToString());
             Assert.Equal(1L, site.Scalar("HRDB", "SELECT SubmitToHOD1 FROM TimeSheetMast WHERE SheetMastId = 8101"));
             Assert.Equal(",1082,", site.Scalar("HRDB", "SELECT AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 12 AND App_ID = 8101 AND Action_ID = 0"));
+            var mail = site.LastMail();
+            Assert.Contains("To: arjun.mehta@acme.example", mail);
+            Assert.Contains("has submitted the time sheet from " + Day(-14) + " to " + Day(-8), mail);
         }
         finally
         {
@@ -128,6 +131,17 @@ public class TimeSheetTests
         {
             site.Scalar("HRDB", "DELETE FROM TimeSheetMastList WHERE SheetMastId = 8102");
         }
+    }
+
+    [Fact]
+    public void DailyEntryFiltersProjectsByGroupAccounts()
+    {
+        var b = Pick(Open("Atten/AddTimeSheetDailyDetails.aspx"), "812").Post(button: N + "btnShowFilter");
+        Assert.Equal("Client", b.Text(P + "lblGroupAccNo1"));
+        Assert.Equal(new[] { "", "ACME - Acme Corp", "GLOBEX - Globex Ltd" }, Options(b, "drpGroupAccNo1"));
+        b = b.Post(new Dictionary<string, string> { [N + "drpGroupAccNo1"] = "ACME" }, eventTarget: N + "drpGroupAccNo1");
+        Assert.Equal(new[] { "", "Build - Build phase", "Design - Design phase" }, Options(b, "drpGroupAccNo2"));
+        Assert.Equal(new[] { "Select", "Mobile App", "Website Redesign" }, Options(b, "drpProjectList"));
     }
 
     [Fact]
