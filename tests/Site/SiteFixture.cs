@@ -66,7 +66,7 @@ namespace Site
             var start = new ProcessStartInfo("node") { RedirectStandardOutput = true };
             start.ArgumentList.Add("-e");
             start.ArgumentList.Add("const els=" + elements + ";global.window={addEventListener(){}};global.$=()=>{};global.alert=m=>process.stdout.write('alert:'+m);"
-                + "global.document={querySelector:s=>els[s]||els[s.slice(6,-2)]||null,querySelectorAll:()=>[]};eval(require('fs').readFileSync(" + System.Text.Json.JsonSerializer.Serialize(js) + ",'utf8'));" + call);
+                + "global.document={addEventListener(){},querySelector:s=>els[s]||els[s.slice(6,-2)]||null,querySelectorAll:()=>[]};eval(require('fs').readFileSync(" + System.Text.Json.JsonSerializer.Serialize(js) + ",'utf8'));" + call);
             using var node = Process.Start(start);
             string output = node.StandardOutput.ReadToEnd();
             node.WaitForExit();

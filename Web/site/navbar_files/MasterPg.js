@@ -317,7 +317,7 @@ function ValidateCommit() {
     if (d < c) { alert('The deadline can not be before the commitment date.'); return false; }
     return true;
 }
-$(function () {
+window.addEventListener('load', function () {
     var v = LeaveField('hdnIsFilterVisible'), f = LeaveField('filterForm');
     if (v && f && v.value == 'Y') f.style.display = 'block';
     CbowillingChange();
