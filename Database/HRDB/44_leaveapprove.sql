@@ -32,14 +32,15 @@ CREATE TABLE Leave_Info (
 GO
 INSERT INTO Leave_Info VALUES ('G1', 1, 1, 1, 1, 0, 1, 0, 0, 0, 0, 0), ('G2', 1, 1, 1, 1, 1, 1, 0, 0, 0, 0, 0)
 GO
--- Leave periods of a calendar (yyyyMM from and to): the last and the current year.
+-- Leave periods of a calendar (yyyyMM from and to): the current one, from the month six months back to the month five months on, and the one before it.
 CREATE TABLE LeavePeriod (
     CalNo int NOT NULL,
     year1 int NOT NULL,
     year2 int NOT NULL
 )
 GO
-INSERT INTO LeavePeriod VALUES (1, (YEAR(GETDATE()) - 1) * 100 + 1, (YEAR(GETDATE()) - 1) * 100 + 12), (1, YEAR(GETDATE()) * 100 + 1, YEAR(GETDATE()) * 100 + 12)
+INSERT INTO LeavePeriod VALUES (1, YEAR(DATEADD(month, -18, GETDATE())) * 100 + MONTH(DATEADD(month, -18, GETDATE())), YEAR(DATEADD(month, -7, GETDATE())) * 100 + MONTH(DATEADD(month, -7, GETDATE()))),
+    (1, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), YEAR(DATEADD(month, 5, GETDATE())) * 100 + MONTH(DATEADD(month, 5, GETDATE())))
 GO
 -- Opening balance of a leave type for a period (year1); CO holds CO+ earned less CO- taken.
 CREATE TABLE LeaveOpening (
@@ -68,22 +69,25 @@ CREATE TABLE LeaveAdjustment (
     Remark nvarchar(100) NULL
 )
 GO
--- Ravi Kumar's (1001) balances this year: PL 12 opening, 2 days taken, 1 encashed; CL 6 opening, half a day taken; SL 5; CO 1 opening, one day earned.
-INSERT INTO LeaveOpening VALUES (1001, YEAR(GETDATE()) * 100 + 1, 'PL', 12), (1001, YEAR(GETDATE()) * 100 + 1, 'CL', 6), (1001, YEAR(GETDATE()) * 100 + 1, 'SL', 5),
-    (1001, YEAR(GETDATE()) * 100 + 1, 'CO', 1)
+-- Ravi Kumar's (1001) balances this period: PL 12 opening, 2 days taken, 1 encashed; CL 6 opening, half a day taken; SL 5; CO 1 opening, one day earned.
+-- The muster's days hang on the Sunday three weeks back (T-27..T-21; DATEPART weekday 1 is Sunday), clear of his other days: the CO+ on that Sunday,
+-- PL on the Monday and Tuesday, half a CL on the Thursday; the encashment a week after.
+INSERT INTO LeaveOpening VALUES (1001, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'PL', 12),
+    (1001, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'CL', 6), (1001, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'SL', 5),
+    (1001, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'CO', 1)
 GO
-INSERT INTO Muster VALUES (1001, DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-08'), 'PL', 1, 'Personal work'), (1001, DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-09'), 'PL', 1, 'Personal work'),
-    (1001, DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-13'), 'CL', 0.5, ''), (1001, DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-11'), 'CO+', 1, 'Saturday stock count')
+INSERT INTO Muster VALUES (1001, DATEADD(day, -19 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 'PL', 1, 'Personal work'), (1001, DATEADD(day, -18 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 'PL', 1, 'Personal work'),
+    (1001, DATEADD(day, -16 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 'CL', 0.5, ''), (1001, DATEADD(day, -20 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 'CO+', 1, 'Sunday stock count')
 GO
-INSERT INTO LeaveAdjustment VALUES (1001, DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-31'), 'PL', 'E', 1, 'Year-start encashment')
+INSERT INTO LeaveAdjustment VALUES (1001, DATEADD(day, -13 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 'PL', 'E', 1, 'Encashed on request')
 GO
--- Ravi's two leave applications awaiting Anita (29_hodreqhome.sql) get their details: a PL day and a CL day late this year.
-UPDATE LeaveApp SET LeaveType = '---', App_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-25'), From_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-28'),
-    To_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-28'), App_Days = 1, Type1 = 'F', Type2 = 'F', AppType = 'PL', UserAppType = 'EL', PL = 1, AppStatus = 'I', IsEditable = 'N',
+-- Ravi's two leave applications awaiting Anita (29_hodreqhome.sql) get their details: a PL Monday and a CL Tuesday four weeks on (T+23..T+30), clear of his leave and holidays.
+UPDATE LeaveApp SET LeaveType = '---', App_Date = DATEADD(day, -2, CONVERT(date, GETDATE())), From_Date = DATEADD(day, 30 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())),
+    To_Date = DATEADD(day, 30 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), App_Days = 1, Type1 = 'F', Type2 = 'F', AppType = 'PL', UserAppType = 'EL', PL = 1, AppStatus = 'I', IsEditable = 'N',
     Remarks = 'Personal work', ReasonId = 2 WHERE TransNo = 1
 GO
-UPDATE LeaveApp SET LeaveType = '---', App_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-25'), From_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-29'),
-    To_Date = DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-29'), App_Days = 1, Type1 = 'F', Type2 = 'F', AppType = 'CL', UserAppType = 'CL', CL = 1, AppStatus = 'I', IsEditable = 'N',
+UPDATE LeaveApp SET LeaveType = '---', App_Date = DATEADD(day, -2, CONVERT(date, GETDATE())), From_Date = DATEADD(day, 31 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())),
+    To_Date = DATEADD(day, 31 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), App_Days = 1, Type1 = 'F', Type2 = 'F', AppType = 'CL', UserAppType = 'CL', CL = 1, AppStatus = 'I', IsEditable = 'N',
     Remarks = 'Bank work', ReasonId = 4 WHERE TransNo = 2
 GO
 -- A second sample team (approval tests): Suresh Rao (1004) applies; Meera Iyer (1005) approves at stage 1, Vikram Das (1006) at stage 2.
@@ -97,12 +101,13 @@ GO
 -- Leave goes through two stages (WorkFlow_Rule): Vikram is also Ravi's second approver.
 INSERT INTO WorkflowEmpinfo (emp_code, apr_level_id, Apr_Emp_Code) VALUES (1004, 1, 1005), (1004, 2, 1006), (1001, 2, 1006)
 GO
-INSERT INTO LeaveOpening VALUES (1004, YEAR(GETDATE()) * 100 + 1, 'PL', 10), (1004, YEAR(GETDATE()) * 100 + 1, 'CL', 5)
+INSERT INTO LeaveOpening VALUES (1004, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'PL', 10),
+    (1004, YEAR(DATEADD(month, -6, GETDATE())) * 100 + MONTH(DATEADD(month, -6, GETDATE())), 'CL', 5)
 GO
--- Suresh's applications in process at stage 1: 9002 PL, 9003 CL, a day each.
+-- Suresh's applications in process at stage 1: 9002 PL, 9003 CL, a day each, on the Monday and Tuesday four weeks on (clear of his OD, tour and locked day).
 INSERT INTO LeaveApp (TransNo, Emp_code, LeaveType, App_Date, From_Date, To_Date, App_Days, Type1, Type2, AppType, UserAppType, PL, CL, AppStatus, IsEditable, Remarks, ReasonId)
-VALUES (9002, 1004, '---', DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-20'), DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-15'), DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-15'), 1, 'F', 'F', 'PL', 'EL', 1, NULL, 'I', 'N', 'Sister''s wedding', 2),
-    (9003, 1004, '---', DATEADD(year, YEAR(GETDATE()) - 2000, '2000-01-20'), DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-18'), DATEADD(year, YEAR(GETDATE()) - 2000, '2000-12-18'), 1, 'F', 'F', 'CL', 'CL', NULL, 1, 'I', 'N', 'Bank work', 4)
+VALUES (9002, 1004, '---', DATEADD(day, -1, CONVERT(date, GETDATE())), DATEADD(day, 30 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), DATEADD(day, 30 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 1, 'F', 'F', 'PL', 'EL', 1, NULL, 'I', 'N', 'Sister''s wedding', 2),
+    (9003, 1004, '---', DATEADD(day, -1, CONVERT(date, GETDATE())), DATEADD(day, 31 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), DATEADD(day, 31 - DATEPART(weekday, GETDATE()), CONVERT(date, GETDATE())), 1, 'F', 'F', 'CL', 'CL', NULL, 1, 'I', 'N', 'Bank work', 4)
 GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList)
 VALUES (1, 9002, 1004, 1, 0, 1005, NULL, ',1005,'), (1, 9003, 1004, 1, 0, 1005, NULL, ',1005,')

@@ -13,13 +13,15 @@ public class LeaveBalanceTests
 
     const string P = "ctl00$BodyContentPlaceHolder$";
 
-    // The sample employee's register of this year's period, of one leave type or all (""): each row's visible cells.
+    // The sample employee's register of the current period, of one leave type or all (""): each row's visible cells.
     string[][] Register(string leaveType)
     {
         var b = site.NewBrowser();
         b.Get("TestSession.aspx?as=employee");
         var page = b.Get("SelfService/LeaveBalanceDetail.aspx?reqFor=ZW1w");
-        Assert.Equal($"January , {DateTime.Today.Year} - December , {DateTime.Today.Year}", page.Document.QuerySelector("select[name$='drpPeriod'] option").TextContent);
+        // The latest period first: the current one, from six months back to five months on.
+        DateTime from = DateTime.Today.AddMonths(-6), to = DateTime.Today.AddMonths(5);
+        Assert.Equal($"{from:MMMM , yyyy} - {to:MMMM , yyyy}", page.Document.QuerySelector("select[name$='drpPeriod'] option").TextContent);
         page = page.Post(new Dictionary<string, string> { [P + "drpLeaveType"] = leaveType }, button: P + "btnView");
         return page.Document.QuerySelectorAll("#ctl00_BodyContentPlaceHolder_GridView1 tr").Skip(1)
             .Select(r => r.QuerySelectorAll("td").Select(c => c.TextContent.Trim()).ToArray()).ToArray();
@@ -39,7 +41,7 @@ public class LeaveBalanceTests
         Assert.Equal("Earned Leave", rows.First(r => r.Length > 6 && r[1] == "EL")[2]);
         // The PL ledger: two days taken, the encashment, then the application awaiting Anita.
         var ledger = rows.Where(r => r.Length > 6 && r[1] == "EL").Skip(1).Select(r => r[6] + " " + r[8]).ToArray();
-        Assert.Equal(new[] { "11.00 Personal work", "10.00 Personal work", "9.00 [Encashment] Year-start encashment", "8.00 Personal work" }, ledger);
+        Assert.Equal(new[] { "11.00 Personal work", "10.00 Personal work", "9.00 [Encashment] Encashed on request", "8.00 Personal work" }, ledger);
     }
 
     [Fact]

@@ -45,10 +45,18 @@ Public Class EmpLeaveAppTests
         Return b.Post(fields, button:=Body & "btnSave")
     End Function
 
-    ' A working day of this year (from tomorrow on, else back from yesterday) when Ravi has no holiday and no application, and that many days on.
+    ' The leave period that holds today (yyyyMM from and to, 44_leaveapprove.sql).
+    Private Function Period() As String()
+        Dim month = Today.ToString("yyyyMM")
+        Return Value("SELECT year1 || '|' || year2 FROM LeavePeriod WHERE CalNo = 1 AND year1 <= " & month & " AND year2 >= " & month).Split("|"c)
+    End Function
+
+    ' A working day of the current leave period (from tomorrow on, else back from yesterday) when Ravi has no holiday and no application, and that many days on.
     Private Function FreeDay(Optional after As Date = Nothing, Optional sunday As Boolean = False) As Date
+        Dim p = Period()
+        Dim first = Date.ParseExact(p(0), "yyyyMM", CultureInfo.InvariantCulture), last = Date.ParseExact(p(1), "yyyyMM", CultureInfo.InvariantCulture).AddMonths(1).AddDays(-1)
         Dim days = Enumerable.Range(1, 366).Select(Function(n) Today.AddDays(n)).Concat(Enumerable.Range(1, 366).Select(Function(n) Today.AddDays(-n)))
-        Return days.First(Function(d) d.Year = Today.Year AndAlso d > after AndAlso (d.DayOfWeek = DayOfWeek.Sunday) = sunday AndAlso
+        Return days.First(Function(d) d >= first AndAlso d <= last AndAlso d > after AndAlso (d.DayOfWeek = DayOfWeek.Sunday) = sunday AndAlso
             Value("SELECT (SELECT COUNT(*) FROM Holidays WHERE date(Dt) = '" & d.ToString("yyyy-MM-dd") & "') + (SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 " &
                   "AND AppStatus IN ('I', 'A') AND date(From_Date) <= '" & d.ToString("yyyy-MM-dd") & "' AND date(To_Date) >= '" & d.ToString("yyyy-MM-dd") & "')") = "0")
     End Function
@@ -179,8 +187,11 @@ Public Class EmpLeaveAppTests
         Using http As New HttpClient(New HttpClientHandler With {.CookieContainer = b.Cookies}) With {.BaseAddress = New Uri(b.Url, "/Leave/EmpLeaveApp.aspx/")}
             Dim call_ = Function(method As String, json As String) http.PostAsync(method, New StringContent(json, Text.Encoding.UTF8, "application/json")).Result.Content.ReadAsStringAsync().Result
             Assert.Equal("{""d"":""Earned Leave""}", call_("GetLeaveDesc", "{""pUDLeaveType"":""EL"",""pLeaveAppType"":""L""}"))
-            Dim period = "{""mApplyDate"":""31-Dec-" & Today.ToString("yy") & """,""mTransNo"":"""",""mEmpCode"":""1001"",""mPeriodFromDate"":""" & Today.Year & "01"",""mPeriodToDate"":""" & Today.Year & "12""}"
-            Assert.Contains("""Text"":""11-Jan-" & Today.ToString("yy") & """,""Value"":""Full""", call_("FillCoAdjDates", period))
+            ' The CO+ days of the current period up to today: Ravi's CO+ day in the muster.
+            Dim p = Period()
+            Dim args = "{""mApplyDate"":""" & Today.ToString("dd-MMM-yy", CultureInfo.InvariantCulture) & """,""mTransNo"":"""",""mEmpCode"":""1001"",""mPeriodFromDate"":""" & p(0) & """,""mPeriodToDate"":""" & p(1) & """}"
+            Dim coPlus = Date.ParseExact(Value("SELECT date(dt) FROM Muster WHERE emp_code = 1001 AND AttenType = 'CO+'"), "yyyy-MM-dd", CultureInfo.InvariantCulture)
+            Assert.Contains("""Text"":""" & coPlus.ToString("dd-MMM-yy", CultureInfo.InvariantCulture) & """,""Value"":""Full""", call_("FillCoAdjDates", args))
             Assert.Contains("NewDataSet", call_("GetPastLeaveList", "{}"))
         End Using
     End Sub
