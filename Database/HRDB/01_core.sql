@@ -250,11 +250,11 @@ INSERT INTO empinfo (emp_code, emp_t_code, emp_name, NickName, EmailAdd, AltEmai
 VALUES (1003, 'HR1003', 'Priya Nair', 'Priya', 'priya.nair@acme.example', NULL, '9800010003', 'G2', 'MUM', 'Human Resources', 1, 1, 1, 1, 'HR Manager', '2012-03-15', NULL, NULL, 1, 1, '1,2,3', 0, 1, 0, NULL)
 GO
 -- Password of all three: Pass@123 (EncodeData form).
-INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1001, 'UGFzc0AxMjM', 0, '2025-01-01', NULL, 1)
+INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1001, 'UGFzc0AxMjM', 0, DATEADD(day, -60, CONVERT(date, GETDATE())), NULL, 1)
 GO
-INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1002, 'UGFzc0AxMjM', 0, '2025-01-01', NULL, 1)
+INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1002, 'UGFzc0AxMjM', 0, DATEADD(day, -60, CONVERT(date, GETDATE())), NULL, 1)
 GO
-INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1003, 'UGFzc0AxMjM', 0, '2025-01-01', NULL, 1)
+INSERT INTO EmpUserLogin (emp_code, UserPwd, FirstLogin, LastPwdDate, SessionId, Taxregime_2526) VALUES (1003, 'UGFzc0AxMjM', 0, DATEADD(day, -60, CONVERT(date, GETDATE())), NULL, 1)
 GO
 INSERT INTO PasswordPolicy (SetPassLength, PassLengthFrom, PassLengthTo, PassExpiryDays, PastPasswordCount, SendNumericPwdToUser, ResetPwdOnOTPBased) VALUES (1, 8, 20, 3650, 3, 'N', 'N')
 GO

@@ -42,13 +42,15 @@ public class BirthdayTests
         Assert.Contains("Neha Joshi", Open("hr", "BirthdayList.aspx").Html);
     }
 
-    // Only anniversaries of the configured years (1,5,10) today: Kavya's 5th, not Arjun's 2nd.
+    // Only anniversaries of the configured years (1,5,10) today: Kavya's 5th, not Arjun's 2nd. On 29 February no one completes 1, 5 or 10 years
+    // (Kavya joined on the 28th five years back).
     [Fact]
     public void WorkAnniversariesOfConfiguredYearsToday()
     {
         var b = Open("employee", "WorkAnniversaryList.aspx");
         Assert.Equal("Work Anniversaries", b.Text(P + "lblTopHeader"));
-        Assert.Contains("Kavya Menon", b.Html);
+        if (DateTime.Today is { Month: 2, Day: 29 }) Assert.DoesNotContain("Kavya Menon", b.Html);
+        else Assert.Contains("Kavya Menon", b.Html);
         Assert.DoesNotContain("Arjun Patel", b.Html);
     }
 }
