@@ -22,9 +22,10 @@ CREATE TABLE TrainingTrans (
 GO
 INSERT INTO TrainingTopic VALUES (1, 'Leadership'), (2, 'Safety')
 GO
-INSERT INTO TrainingMast VALUES (1, 'Leading Teams', 'LT-01', 1, DATEADD(day, 10, CONVERT(date, GETDATE())), DATEADD(day, 11, CONVERT(date, GETDATE())), 1),
+-- Leading Teams (T+14, T+15) lies clear of Ravi's vacation 7708 (T+10..T+12) and Suresh's tour (T+7..T+10), Fire Safety (T-31) of Ravi's 7701 (T-30, T-29).
+INSERT INTO TrainingMast VALUES (1, 'Leading Teams', 'LT-01', 1, DATEADD(day, 14, CONVERT(date, GETDATE())), DATEADD(day, 15, CONVERT(date, GETDATE())), 1),
     (2, 'Coaching Basics', 'CB-01', 1, DATEADD(day, -20, CONVERT(date, GETDATE())), DATEADD(day, -19, CONVERT(date, GETDATE())), 1),
-    (3, 'Fire Safety', 'FS-01', 2, DATEADD(day, -30, CONVERT(date, GETDATE())), DATEADD(day, -30, CONVERT(date, GETDATE())), 1),
+    (3, 'Fire Safety', 'FS-01', 2, DATEADD(day, -31, CONVERT(date, GETDATE())), DATEADD(day, -31, CONVERT(date, GETDATE())), 1),
     (4, 'First Aid', 'FA-01', 2, NULL, NULL, 0)
 GO
 -- Training requests go to the first-level approver.
