@@ -71,6 +71,15 @@ public class ProfileListTests
         Assert.Equal("loc_add2=Opp. Oval Maidan;mob_tel=9812345678;marital_status=D;aadharno_new=MNOPQRSTKLMN", fields);
     }
 
+    [Fact]
+    public void ContactInfoEditCaptionsEachField()
+    {
+        string text = Text(Open("employee", "SelfService/ContactInfoEdit.aspx"));
+        Assert.Contains("Local PIN", text);
+        Assert.Contains("Permanent PIN", text);
+        Assert.DoesNotContain("p_pin", text);
+    }
+
     [Theory]
     [InlineData("txt8", "ravi.at.home", "* Invalid E-mail address.")]
     [InlineData("txt7", "98123456789", "Invalid user input for Mobile Tel No.. It must be less then or equal to 10 digits.")]
