@@ -37,9 +37,8 @@ public class LeaveBalanceTests
         Assert.Equal(new[] { "EL", "12.00", "4.00", "0", "8.00" }, Top(rows, "EL"));
         Assert.Equal(new[] { "CL", "6.00", "1.50", "0", "4.50" }, Top(rows, "CL"));
         Assert.Equal(new[] { "SL", "5.00", "0", "0", "5.00" }, Top(rows, "SL"));
-        // The CO+ day awaiting Anita (29_hodreqhome.sql, 100 days ago) is credited while in process, when it falls in this year's period.
-        int pending = DateTime.Today.AddDays(-100).Year == DateTime.Today.Year ? 1 : 0;
-        Assert.Equal(new[] { "CO / COE", "1.00", "0", $"{1 + pending:0.00}", $"{2 + pending:0.00}" }, Top(rows, "CO / COE"));
+        // The CO+ day awaiting Anita (29_hodreqhome.sql, 100 days ago, within the period) is credited while in process.
+        Assert.Equal(new[] { "CO / COE", "1.00", "0", "2.00", "3.00" }, Top(rows, "CO / COE"));
         Assert.Equal("Earned Leave", rows.First(r => r.Length > 6 && r[1] == "EL")[2]);
         // The PL ledger: two days taken, the encashment, then the application awaiting Anita.
         var ledger = rows.Where(r => r.Length > 6 && r[1] == "EL").Skip(1).Select(r => r[6] + " " + r[8]).ToArray();

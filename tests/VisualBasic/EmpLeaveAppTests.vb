@@ -264,13 +264,14 @@ Public Class EmpLeaveAppTests
         Assert.Equal("2", days("LWP", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
         Assert.Equal("3", days("PL", holiday.AddDays(-1), holiday.AddDays(1), "Full"))
         ' The chosen leave's description and its approved applications of the period.
-        Assert.Equal("Earned Leave|EL|" & Value("SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 AND AppType = 'PL' AND AppStatus = 'A' AND RefTransNo IS NULL AND strftime('%Y', From_Date) = '" & Today.Year & "'"),
+        Dim months = Period()
+        Assert.Equal("Earned Leave|EL|" & Value("SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 AND AppType = 'PL' AND AppStatus = 'A' AND RefTransNo IS NULL AND strftime('%Y%m', From_Date) BETWEEN '" & months(0) & "' AND '" & months(1) & "'"),
                      b.Text(P & "lblLeaveDesc") & "|" & b.Text(P & "lblSummaryLeaveType") & "|" & b.Text(P & "lblSummaryLeaveTypeCount"))
-        ' A Friday to Monday of this year with no holiday and no application: the last day half.
+        ' A Friday to Monday of the period with no holiday and no application: the last day half.
         Dim busy = Function(x As Date) Value("SELECT (SELECT COUNT(*) FROM Holidays WHERE date(Dt) = '" & x.ToString("yyyy-MM-dd") & "') + (SELECT COUNT(*) FROM LeaveApp WHERE Emp_code = 1001 " &
                   "AND AppStatus IN ('I', 'A') AND date(From_Date) <= '" & x.ToString("yyyy-MM-dd") & "' AND date(To_Date) >= '" & x.ToString("yyyy-MM-dd") & "')") <> "0"
         Dim friday = Enumerable.Range(1, 366).Concat(Enumerable.Range(1, 366).Select(Function(n) -n)).Select(Function(n) Today.AddDays(n)).First(Function(x) x.DayOfWeek = DayOfWeek.Friday AndAlso
-            x.Year = Today.Year AndAlso x.AddDays(3).Year = Today.Year AndAlso Not Enumerable.Range(0, 4).Any(Function(k) busy(x.AddDays(k))))
+            x.ToString("yyyyMM") >= months(0) AndAlso x.AddDays(3).ToString("yyyyMM") <= months(1) AndAlso Not Enumerable.Range(0, 4).Any(Function(k) busy(x.AddDays(k))))
         Assert.Equal("3.5", days("PL", friday, friday.AddDays(3), "Half"))
         Assert.Equal("2.5", days("LWP", friday, friday.AddDays(3), "Half"))
         Assert.Equal("1", days("LWP", friday, friday, "Full"))
