@@ -9,9 +9,9 @@ GO
 UPDATE WebSetUp SET HideDesignationBday = 'N', HideBranchBday = 'N'
 GO
 -- Kavya (birthday today, joined 5 years ago today), Arjun (birthday in 3 days, joined 2 years ago today: not in the 1,5,10 years), Neha in another branch (birthday today).
--- Arjun was born a multiple of four years back, so that a birthday on 29 February stays one.
+-- Kavya and Arjun were born a multiple of four years back, so that a birthday on 29 February stays one.
 INSERT INTO empinfo (emp_code, emp_t_code, emp_name, gr_code, br_code, dept, designame, dojoin, do_birth, webflag, MobiFlag, WebUserGroupIds)
-VALUES (1086, 'EMP1086', 'Kavya Menon', 'G1', 'MUM', 'Finance', 'Accountant', DATEADD(year, -5, GETDATE()), DATEADD(year, -29, GETDATE()), 1, 1, '1'),
+VALUES (1086, 'EMP1086', 'Kavya Menon', 'G1', 'MUM', 'Finance', 'Accountant', DATEADD(year, -5, GETDATE()), DATEADD(year, -28, GETDATE()), 1, 1, '1'),
     (1087, 'EMP1087', 'Arjun Patel', 'G1', 'MUM', 'Sales', 'Sales Executive', DATEADD(year, -2, GETDATE()), DATEADD(year, -32, DATEADD(day, 3, GETDATE())), 1, 1, '1'),
     (1088, 'EMP1088', 'Neha Joshi', 'G1', 'DEL', 'Sales', 'Sales Executive', '2020-01-01', DATEADD(year, -27, GETDATE()), 1, 1, '1')
 GO
