@@ -107,12 +107,14 @@ public class LocationTests
 
         b = Clock("in", "19.075", "72.875", "hr", "HR", "1001");
         Assert.Equal("/myloc.aspx?rp=" + Enc("out") + "&IsView=" + Enc("0") + "&Req=" + Enc("HR"), b.Url.PathAndQuery);
-        Assert.Equal(("Ravi Kumar", "By HR"), (Item(b, "lblEmpName"), Item(b, "lblAppliedBy")));
+        // Ravi's sample mark of 9 this morning (12_empreqhome.sql) stays the latest until 9.
+        int n = DateTime.Now.Hour < 9 ? 1 : 0;
+        Assert.Equal(("Ravi Kumar", "By HR"), (Item(b, "lblEmpName", n), Item(b, "lblAppliedBy", n)));
         Assert.Equal("2 1003", site.Scalar("HRDB", "SELECT AppliedBy || ' ' || AppliedByEmpCode FROM LocationStatusList WHERE emp_code = 1001 ORDER BY rowid DESC LIMIT 1"));
     }
 
-    // The first (latest) item of the clock list.
-    static string Item(Browser b, string id) => b.Document.QuerySelector("[id$=" + id + "_0]")?.TextContent.Trim();
+    // An item of the clock list, the first (latest) by default.
+    static string Item(Browser b, string id, int n = 0) => b.Document.QuerySelector("[id$=" + id + "_" + n + "]")?.TextContent.Trim();
 
     [Fact]
     public void PhotoIsTakenWhenTheSettingAsksForOne()
