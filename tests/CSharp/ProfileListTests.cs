@@ -139,6 +139,11 @@ public class ProfileListTests
     [Fact]
     public void TaxEligibilityEditSendsTheChangeAndAllowsNoOtherWhileItIsPending()
     {
+        // The parents' 80D options exclude each other: the page's own script (validateOneChk) unticks the others.
+        var form = Open("employee", "SelfService/EmpPersonalDetailsEdit.aspx?mod=MTc");
+        Assert.Equal("validateOneChk(this)", form.Document.GetElementById("ctl00_BodyContentPlaceHolder_FormView1_chk0").GetAttribute("onclick"));
+        Assert.Equal("false true false", site.Node("{a:{checked:true},b:{checked:true},c:{checked:true}}",
+            "document.querySelectorAll=s=>s=='.onlyOneChk input'?[els.a,els.b,els.c]:[];validateOneChk(els.b);process.stdout.write([els.a,els.b,els.c].map(c=>c.checked).join(' '))"));
         const string path = "SelfService/EmpPersonalDetailsEdit.aspx?cInfo=Y=RU&ed===MA&mod=MTc"; // the Self Service menu's link
         Assert.Equal("add80d=1", Request(path, 17, new() { [Form + "chk1"] = "on" }, b =>
         {

@@ -340,3 +340,7 @@ function ApplyRichText() {
         });
     });
 }
+// EmpPersonalDetailsEdit (062): the parents' 80D options (class onlyOneChk) exclude each other.
+function validateOneChk(chk) {
+    if (chk.checked) Array.prototype.forEach.call(document.querySelectorAll('.onlyOneChk input'), function (c) { if (c !== chk) c.checked = false; });
+}
