@@ -54,13 +54,14 @@ namespace SpineHREss
         public DataSet CompanyPolicyDocs(string docType, string filter, int empCode)
         {
             return Db.Table("SELECT d.DocId, d.DocTitle, d.DocUrl, d.DocDesc, d.IsVisible, d.IsEmpAccRequire, d.EventStartDate, d.EventEndDate, a.AcceptanceDate AS Acceptancedate, CASE WHEN a.DocId IS NULL THEN 0 ELSE 1 END AS IsDocAccepted "
-                + "FROM PolicyDocs d LEFT JOIN PolicyDocAcceptance a ON a.DocId = d.DocId AND a.emp_code = @p1 WHERE d.DocType = @p0 ORDER BY d.DocId", docType, empCode).DataSet;
+                + "FROM PolicyDocs d LEFT JOIN (SELECT DocId, MIN(AcceptanceDate) AS AcceptanceDate FROM PolicyDocAcceptance WHERE emp_code = @p1 GROUP BY DocId) a ON a.DocId = d.DocId WHERE d.DocType = @p0 ORDER BY d.DocId", docType, empCode).DataSet;
         }
 
-        /// <summary>Records that the signed-in employee accepted the document.</summary>
+        /// <summary>Records that the signed-in employee accepted the document: false for a document that does not exist, needs no acceptance or he has accepted.</summary>
         public bool savePolicyDocAcceptance(int docId)
         {
-            return Db.Exec("INSERT INTO PolicyDocAcceptance (DocId, emp_code, AcceptanceDate) VALUES (@p0, @p1, @p2)", docId, General.GetCurrentEmp(), DateTime.Now) == 1;
+            return Db.Exec("INSERT INTO PolicyDocAcceptance (DocId, emp_code, AcceptanceDate) SELECT DocId, @p1, @p2 FROM PolicyDocs WHERE DocId = @p0 AND IsEmpAccRequire = 1 "
+                + "AND NOT EXISTS (SELECT 1 FROM PolicyDocAcceptance WHERE DocId = @p0 AND emp_code = @p1)", docId, General.GetCurrentEmp(), DateTime.Now) == 1;
         }
 
         /// <summary>Records the employee's mood (EmpMoodMeter).</summary>

@@ -4,6 +4,7 @@ using System.Linq;
 using System.Net;
 using System.Net.Http;
 using System.Text;
+using System.Text.Json;
 using System.Text.RegularExpressions;
 using Site;
 using Xunit;
@@ -210,6 +211,11 @@ public class DocumentTests
         Assert.Equal("Invalid Request", b.Text("lblMsg"));
     }
 
+    // "I Agree" on a document (the page method its checkbox calls): the page method's answer.
+    static string Accept(Browser b, int docId) => JsonDocument.Parse(new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies })
+        .PostAsync(new Uri(b.Url, "CorporateGuidelines.aspx/SaveDocAcceptances"), new StringContent("{\"docid\":" + docId + "}", Encoding.UTF8, "application/json")).Result
+        .Content.ReadAsStringAsync().Result).RootElement.GetProperty("d").GetString();
+
     [Fact]
     public void CorporateGuidelinesListVisibleDocumentsAndRecordAcceptance()
     {
@@ -218,12 +224,28 @@ public class DocumentTests
         Assert.Equal(new[] { "Code of Conduct", "Travel Policy" }, b.Document.QuerySelectorAll(".queBox h3").Select(h => h.TextContent));
         Assert.Contains("book?empcode=" + Convert.ToBase64String(Encoding.UTF8.GetBytes("EMP1001")), b.Html);
         Assert.Equal(Sample("Docs/CodeOfConduct.pdf"), Fetch(b, WebUtility.HtmlDecode(b.Document.QuerySelector("#DocColor").GetAttribute("href"))).Content.ReadAsByteArrayAsync().Result);
-        var reply = new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies }).PostAsync(new Uri(b.Url, "CorporateGuidelines.aspx/SaveDocAcceptances"), new StringContent("{\"docid\":1}", Encoding.UTF8, "application/json")).Result;
         try
         {
-            Assert.Equal("{\"d\":\"1\"}", reply.Content.ReadAsStringAsync().Result);
+            Assert.Equal("1", Accept(b, 1));
             Assert.Contains("Accepted Date : " + DateTime.Now.ToString("dd-MMM-yyyy"), Text(b.Get("CorporateGuidelines.aspx")));
             Assert.False(b.Has("chkAcceptDoc0"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "DELETE FROM PolicyDocAcceptance");
+        }
+    }
+
+    [Fact]
+    public void SecondAcceptanceAndAcceptanceOfNoneOrOfADocumentNeedingNoneAreRefused()
+    {
+        // A second "I Agree" before the page reloads; Travel Policy needs no acceptance; no document 99.
+        var b = Open("employee", "CorporateGuidelines.aspx");
+        try
+        {
+            Assert.Equal(new[] { "1", "0", "0", "0" }, new[] { 1, 1, 2, 99 }.Select(doc => Accept(b, doc)));
+            Assert.Equal(new[] { "Code of Conduct", "Travel Policy" }, b.Get("CorporateGuidelines.aspx").Document.QuerySelectorAll(".queBox h3").Select(h => h.TextContent));
+            Assert.Equal(1L, site.Scalar("HRDB", "SELECT COUNT(*) FROM PolicyDocAcceptance"));
         }
         finally
         {
