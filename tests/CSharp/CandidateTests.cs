@@ -1,4 +1,9 @@
+using System;
 using System.Collections.Generic;
+using System.Diagnostics;
+using System.Linq;
+using System.Text.Json;
+using AngleSharp.Html.Dom;
 using Site;
 using Xunit;
 
@@ -16,6 +21,35 @@ public class CandidateTests
         b.Get("TestSession.aspx?set=" + session);
         b.Get("Candidate/CandidateMaster.aspx");
         return tab == 1 ? b : b.Post(new Dictionary<string, string> { [P + "hdnTab"] = (tab - 1).ToString() }, button: P + "btnNext");
+    }
+
+    record Field(string value, bool disabled, string href);
+
+    // Save's onclick run in node as a browser runs it, over the step's fields (some set as given, by id after P) and the script the master loads from the site:
+    // what it alerts, then what it returns.
+    string Save(Browser b, params (string id, string value)[] set)
+    {
+        var fields = b.Document.QuerySelectorAll("input[id], select[id], a[id]").ToDictionary(e => e.Id,
+            e => new Field(e is IHtmlSelectElement s ? s.Value : e.GetAttribute("value") ?? "", e.HasAttribute("disabled"), e.GetAttribute("href") ?? ""));
+        foreach (var (id, value) in set) fields["ctl00_ContentPlaceHolder1_" + id] = fields["ctl00_ContentPlaceHolder1_" + id] with { value = value };
+        var start = new ProcessStartInfo("node") { RedirectStandardOutput = true };
+        foreach (var arg in new[] { "-e", "const els=JSON.parse(process.argv[2]);global.document={getElementById:i=>els[i]||null};global.alert=m=>process.stdout.write(m+'|');"
+            + "fetch(process.argv[1]).then(r=>{if(!r.ok)throw r.status;return r.text()}).then(js=>{(0,eval)(js);process.stdout.write(String(new Function(process.argv[3])()))})",
+            new Uri(b.Url, b.Document.QuerySelector("head script[src]").GetAttribute("src")).ToString(), JsonSerializer.Serialize(fields), b.Document.GetElementById("ctl00_ContentPlaceHolder1_btnSave").GetAttribute("onclick") })
+            start.ArgumentList.Add(arg);
+        using var node = Process.Start(start);
+        return node.StandardOutput.ReadToEnd();
+    }
+
+    [Fact]
+    public void SaveIsStoppedByAnEmptyRequiredField()
+    {
+        var b = Candidate("MobNo:", 1);
+        Assert.Equal("Please enter Name.|false", Save(b));
+        Assert.Equal("true", Save(b, ("txt_CanName", "Kiran"), ("txt_CanDob", "01-Jan-1990")));
+        // The contact step's mobile number once the form's flag marks it.
+        b.Post(button: P + "btnNext");
+        Assert.Equal("Please enter Mobile Number 1.|false", Save(b, ("hdnIsMobileMandatory", "Y")));
     }
 
     [Fact]
