@@ -58,6 +58,20 @@ Public Class ForgotPasswordTests
     End Sub
 
     <Fact>
+    Public Sub ResetChecksTheUserNameWithTheScriptThePageLoads()
+        ' Reset's onclick run in node as a browser runs it, over the script the page's head loads from the site: an empty user name stops the post.
+        Dim page = ForgotPass()
+        Dim start = New Diagnostics.ProcessStartInfo("node") With {.RedirectStandardOutput = True}
+        For Each arg In {"-e", "const els={txtUser:{value:''},lblError:{innerText:''}};global.document={getElementById:i=>els[i],write(){}};" &
+                "fetch(process.argv[1]).then(r=>{if(!r.ok)throw r.status;return r.text()}).then(js=>{(0,eval)(js);const click=new Function(process.argv[2]);" &
+                "const empty=click()+'|'+els.lblError.innerText;els.txtUser.value='EMP1001';process.stdout.write(empty+'|'+click())})",
+                New Uri(page.Url, page.Document.Head.QuerySelector("script[src]").GetAttribute("src")).ToString(), page.Document.GetElementById("btnSave").GetAttribute("onclick")}
+            start.ArgumentList.Add(arg)
+        Next
+        Assert.Equal("false|* User Name can not be blank|true", Diagnostics.Process.Start(start).StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
     Public Sub ResetsAfterVerifiedOtp()
         site.Scalar("HRDB", "UPDATE PasswordPolicy SET ResetPwdOnOTPBased = 'Y'")
         Try
