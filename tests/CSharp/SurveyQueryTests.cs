@@ -1,6 +1,9 @@
 using System;
 using System.Collections.Generic;
+using System.IO;
 using System.Linq;
+using System.Net.Http;
+using System.Text;
 using Site;
 using Xunit;
 
@@ -68,6 +71,37 @@ public class SurveyQueryTests
         var page = Save(Form("1"), "Payslip missing bonus", "The bonus of last month is not on my payslip.");
         Assert.Contains("Payslip missing bonus", page.Html);
         Assert.Equal(4L, site.Scalar("HRDB", "SELECT QuePriority FROM HRQueryMast WHERE QuerySub = 'Payslip missing bonus' AND Emp_Code = 1001 AND HeadQueryId = HRQueryId AND QueryHRSubCategoryId = 1"));
+    }
+
+    [Fact]
+    public void QueryAttachmentGoesUpWhenChosenAndCanBeRemovedBeforeSaving()
+    {
+        var b = Form("1");
+        Assert.Equal("SaveDocument();", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_FileUpload1").GetAttribute("onchange"));
+        // The served script, as a file is chosen: it asks for the upload and submits the form, which sends the file with its fields.
+        string upload = site.Node("{hdnDo_Upload:{value:''}}", "document.forms=[{submit(){process.stdout.write(els.hdnDo_Upload.value)}}];SaveDocument()");
+        Assert.Equal("1", upload);
+        var pdf = Encoding.ASCII.GetBytes("%PDF-1.4 bonus");
+        Browser Choose() => b.Post(new Dictionary<string, string> { [P + "hdnDo_Upload"] = upload }, file: (P + "FileUpload1", "bonus.pdf", pdf));
+        string saved = Path.Combine(SiteFixture.Out, "site/UserData/QueryHR/QueryHR_EMP1001_bonus.pdf");
+        try
+        {
+            var link = Choose().Document.GetElementById("ctl00_BodyContentPlaceHolder_lnkQueryHRDoc");
+            Assert.Equal("bonus.pdf", link.TextContent);
+            var http = new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies });
+            Assert.Equal(pdf, http.GetByteArrayAsync(new System.Uri(b.Url, System.Net.WebUtility.HtmlDecode(link.GetAttribute("href")))).Result);
+            b.Post(new Dictionary<string, string> { [P + "imgDelFile.x"] = "1", [P + "imgDelFile.y"] = "1" });
+            Assert.False(File.Exists(saved));
+            Assert.False(b.Has("ctl00_BodyContentPlaceHolder_lnkQueryHRDoc"));
+            Choose();
+            Save(b, "Bonus slip attached", "The bonus slip is attached.");
+            Assert.Equal("QueryHR_EMP1001_bonus.pdf", site.Scalar("HRDB", "SELECT QueAttachFile FROM HRQueryMast WHERE QuerySub = 'Bonus slip attached'"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE QuerySub = 'Bonus slip attached'");
+            File.Delete(saved);
+        }
     }
 
     [Fact]

@@ -24,8 +24,9 @@ namespace Site
 
         public Browser Get(string path) => Load(http.GetAsync(path).Result);
 
-        /// <summary>Posts the page's first form back: its current field values, overridden by <paramref name="fields"/>; a button is named by its field name (UniqueID), a link postback by eventTarget.</summary>
-        public Browser Post(IDictionary<string, string> fields = null, string button = null, string eventTarget = null, string eventArgument = "")
+        /// <summary>Posts the page's first form back: its current field values, overridden by <paramref name="fields"/>; a button is named by its field name (UniqueID), a link postback by eventTarget;
+        /// with a file, as multipart/form-data.</summary>
+        public Browser Post(IDictionary<string, string> fields = null, string button = null, string eventTarget = null, string eventArgument = "", (string Field, string Name, byte[] Bytes)? file = null)
         {
             var form = Document.Forms.First();
             var values = new List<KeyValuePair<string, string>>();
@@ -57,7 +58,15 @@ namespace Site
             if (button != null) Set(button, "x");
             foreach (var f in fields ?? new Dictionary<string, string>()) Set(f.Key, f.Value);
             var action = new Uri(Url, form.GetAttribute("action") ?? Url.PathAndQuery);
-            return Load(http.PostAsync(action, new FormUrlEncodedContent(values)).Result);
+            HttpContent content = new FormUrlEncodedContent(values);
+            if (file is var (field, fileName, bytes))
+            {
+                var multipart = new MultipartFormDataContent();
+                foreach (var v in values) multipart.Add(new StringContent(v.Value), v.Key);
+                multipart.Add(new ByteArrayContent(bytes), field, fileName);
+                content = multipart;
+            }
+            return Load(http.PostAsync(action, content).Result);
         }
 
         /// <summary>The text of the element with this id ("" when absent).</summary>

@@ -340,6 +340,11 @@ function ApplyRichText() {
         });
     });
 }
+// AddQuery: a chosen file goes up at once; hdnDo_Upload = 1 has the page save it on the postback, then show its link and remove icon.
+function SaveDocument() {
+    LeaveField('hdnDo_Upload').value = '1';
+    document.forms[0].submit();
+}
 // EmpPersonalDetailsEdit (062): the parents' 80D options (class onlyOneChk) exclude each other.
 function validateOneChk(chk) {
     if (chk.checked) Array.prototype.forEach.call(document.querySelectorAll('.onlyOneChk input'), function (c) { if (c !== chk) c.checked = false; });
