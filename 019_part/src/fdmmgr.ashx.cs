@@ -47,8 +47,12 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
                 {
                     bFlag = true;
                 }
-                // My Documents' uploads and Form 16 Part B carry "_<code>_", the letters "_<code>", Form 16 Part A and the official Part B the PAN.
+                // My Documents' uploads (without the web payroll) and Form 16 Part B carry "_<code>_", the letters "_<code>", Form 16 Part A and the official Part B the PAN.
                 else if ((pageType == "mydoc" || pageType == "form16-partb") && fName.Contains("_" + strEmpTCode + "_"))
+                {
+                    bFlag = true;
+                }
+                else if (pageType == "mydoc" && IsOwnMileStoneDoc(fPath, iEmpId))
                 {
                     bFlag = true;
                 }
@@ -105,6 +109,16 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
         emp.CallFill_EmpInfo(empCode);
         string pan = Convert.ToString(emp.PanNo ?? "");
         return pan != "" && fileName.StartsWith(pan + "_");
+    }
+
+    // With the web payroll My Documents keeps an upload by the name it came with under its checklist item (/MileStone/<item>/<name>):
+    // the employee's own checklist rows (EmpMileStone) name the files that are his.
+    private static bool IsOwnMileStoneDoc(string filePath, int empCode)
+    {
+        var ds = new System.Web.UI.WebControls.SqlDataSource();
+        new SpineHREss.EmpPersonalDetail(Convert.ToString(HttpContext.Current.Session["Provider"])).CallFill_EmpMileStone(ref ds, empCode);
+        return ds.Select(System.Web.UI.DataSourceSelectArguments.Empty).Cast<System.Data.DataRowView>()
+            .Any(r => Convert.ToString(r["ME_DOCNAME"]) != "" && HttpUtility.HtmlDecode(filePath) == "/MileStone/" + r["MM_NAME"] + "/" + r["ME_DOCNAME"]);
     }
 
     private static bool IsInsideUserData(string fullPath)

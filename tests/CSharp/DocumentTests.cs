@@ -64,10 +64,13 @@ public class DocumentTests
         return node.StandardOutput.ReadToEnd();
     }
 
-    [Fact]
-    public void MyDocumentsUploadsFromTheIconAndItsLinkOpensTheFileUntilRemoved()
+    // With the web payroll the upload keeps its own name with the time under its checklist item, and the owner's link is served by his checklist row.
+    [Theory]
+    [InlineData(false, "EmpDoc", "ACME_EMP1001_degree.pdf")]
+    [InlineData(true, "MileStone/Degree Certificate", @"degree_\d{14}\.pdf")]
+    public void MyDocumentsUploadsFromTheIconAndItsLinkOpensTheFileUntilRemoved(bool webPayroll, string folder, string name)
     {
-        var b = Open("employee", "SelfService/MyDocuments.aspx");
+        var b = Open("employee&set=IsWebPayrollDB:" + webPayroll, "SelfService/MyDocuments.aspx");
         // The served page holds the scripts: the icon's click (MasterPg.js), the popup on Button1 and the upload that calls the page's functions (toolkit).
         Assert.Contains("navbar_files/MasterPg.js", b.Html);
         Assert.Contains("AjaxControlToolkit.modal(\"Button1\",\"ctl00_BodyContentPlaceHolder_pnlUpload\"", b.Html);
@@ -79,17 +82,21 @@ public class DocumentTests
         var form = new MultipartFormDataContent();
         foreach (var i in b.Document.QuerySelectorAll("input[type=hidden]")) form.Add(new StringContent(i.Id == "hdnMMID1" ? clicked[0] : i.GetAttribute("value") ?? ""), i.GetAttribute("name"));
         form.Add(new ByteArrayContent(Encoding.ASCII.GetBytes("%PDF-1.4 degree")), P + "fileuploadctrl", "degree.pdf");
-        string saved = Path.Combine(SiteFixture.Out, "site/UserData/EmpDoc/ACME_EMP1001_degree.pdf");
+        string saved = null;
         try
         {
             Assert.Equal(HttpStatusCode.OK, new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies }).PostAsync(b.Url, form).Result.StatusCode);
-            Assert.Equal("ACME_EMP1001_degree.pdf", site.Scalar("HRDB", "SELECT ME_DOCNAME FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3"));
+            string doc = (string)site.Scalar("HRDB", "SELECT ME_DOCNAME FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3");
+            Assert.Matches("^" + name + "$", doc);
+            saved = Path.Combine(SiteFixture.Out, "site/UserData", folder, doc);
             Assert.Equal("%PDF-1.4 degree", File.ReadAllText(saved));
             b.Get("SelfService/MyDocuments.aspx");
-            Assert.Contains("Remark : degree.pdf Authorized : No", Text(b));
-            var link = WebUtility.HtmlDecode(b.Document.QuerySelectorAll("a[id*='HyperLink1']").Last().GetAttribute("href"));
+            Assert.Contains("Remark : " + (webPayroll ? doc : "degree.pdf") + " Authorized : No", Text(b));
+            var link = WebUtility.HtmlDecode(b.Document.QuerySelectorAll("a[id*='gvDetails'][id*='HyperLink1']").Last().GetAttribute("href"));
             Assert.Equal("%PDF-1.4 degree", Fetch(b, link).Content.ReadAsStringAsync().Result);
-            Assert.Equal(HttpStatusCode.Forbidden, Fetch(Open("manager", "SelfService/MyDocuments.aspx"), link).StatusCode);
+            // Another employee is refused it, also under his own code.
+            Assert.Contains("cdInfo=" + Enc("EMP1001"), link);
+            Assert.Equal(HttpStatusCode.Forbidden, Fetch(Open("manager", "SelfService/MyDocuments.aspx"), link.Replace("cdInfo=" + Enc("EMP1001"), "cdInfo=" + Enc("MGR1002"))).StatusCode);
             b.Post(eventTarget: b.Document.QuerySelectorAll("a[id*='lnkRemoveDoc']").Last().GetAttribute("href").Split('\'')[1]);
             Assert.False(File.Exists(saved));
             Assert.Equal("", site.Scalar("HRDB", "SELECT ME_DOCNAME FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3"));
@@ -97,7 +104,7 @@ public class DocumentTests
         finally
         {
             site.Scalar("HRDB", "DELETE FROM EmpMileStone WHERE emp_code = 1001 AND MM_ID = 3");
-            File.Delete(saved);
+            if (saved != null) File.Delete(saved);
         }
     }
 
