@@ -46,7 +46,7 @@ CREATE TABLE EmpLetters (
 GO
 INSERT INTO MileStoneMast (MM_ID, MM_NAME, MM_DOCFLAG, ForOnboardMand) VALUES (1, 'PAN Card', 'Y', 1), (2, 'Passport', 'Y', 0), (3, 'Degree Certificate', 'Y', 1)
 GO
--- Ravi's PAN card is authorised; his passport (UserData/EmpDoc/ACME_EMP1001_passport.pdf) awaits HR.
+-- Ravi's PAN card (UserData/EmpDoc/ACME_EMP1001_pan.pdf) is authorised; his passport (UserData/EmpDoc/ACME_EMP1001_passport.pdf) awaits HR.
 INSERT INTO EmpMileStone (emp_code, MM_ID, ME_DOCNAME, ME_COMPLETED, ApproverRemark) VALUES (1001, 1, 'pan.pdf', 'Y', 'Verified'), (1001, 2, 'passport.pdf', 'N', '')
 GO
 INSERT INTO EmpLetters (emp_code, FileName, Category, GeneratedDT, Remark, LetterSourceType) VALUES (1001, 'Confirmation_EMP1001.pdf', 'Confirmation', '2024-04-01 10:30', 'Confirmed in service', 1)

@@ -51,6 +51,7 @@ public class DocumentTests
         Assert.Equal(new[] { "PAN Card", "Passport", "Degree Certificate" }, b.Document.QuerySelectorAll("a[id*='HyperLink1']").Select(a => a.TextContent));
         Assert.Contains("Remark : pan.pdf Authorized : Yes Manager Remark : Verified", Text(b));
         Assert.Contains("Remark : passport.pdf Authorized : No", Text(b));
+        Assert.Equal(Sample("EmpDoc/ACME_EMP1001_pan.pdf"), Fetch(b, WebUtility.HtmlDecode(b.Document.QuerySelector("a[id*='HyperLink1']").GetAttribute("href"))).Content.ReadAsByteArrayAsync().Result);
     }
 
     // The page's own script (MasterPg.js), run by node, as a click on the upload icon: what it puts in hdnMMID1, and whether it opened the popup (Button1).
