@@ -243,7 +243,7 @@ public partial class Leave_TeamMemberAppr: System.Web.UI.Page
                 objLeave.SaveFill(false, ref strMsg, false, false);
                 if (strMsg == "")
                 {
-                    Response.Redirect("~/Leave/TeamMemberAppr.aspx?rp=4gUHJvY2Vzcw==SW", false);
+                    Response.Redirect("~/Leave/TeamMemberAppr.aspx?rp=SW4gUHJvY2Vzcw", false);
                 }
                 else
                 {

@@ -122,3 +122,8 @@ CREATE TABLE EmpPayVariable (
     VarValue decimal(8, 2) NOT NULL
 )
 GO
+-- Ravi's monthly PL increment, for the virtual PL balance the leave form shows when HR turns it on (ShowVirtualBalforPL, off in the sample).
+INSERT INTO EmpPayVariable (emp_code, VarName, VarValue) VALUES (1001, 'PLIncr', 1.5)
+GO
+UPDATE WebUserSetup SET MonthlyIncrVarforVirtualBal = 'PLIncr'
+GO

@@ -23,9 +23,10 @@ namespace SpineHREss
         public string wklyoff { get; set; } = "";
         public string Grade { get; set; } = "";
         public string Branch { get; set; } = "";
-        /// <summary>Joining and resignation dates (MinValue when none).</summary>
+        /// <summary>Joining and confirmation dates (MinValue when none).</summary>
         public DateTime DoJoin { get; set; }
         public DateTime ConfirmDate { get; set; }
+        /// <summary>The resignation date, the last working day (MaxValue when none: no day ends his service).</summary>
         public DateTime ResignDate { get; set; }
         public string PanNo { get; set; } = "";
         /// <summary>1 when the employee's shift is assigned automatically (he names it on a regularization).</summary>
@@ -82,7 +83,7 @@ namespace SpineHREss
             ConfirmDate = r["confirmdate"] is DBNull ? DateTime.MinValue : Convert.ToDateTime(r["confirmdate"]);
             Branch = Convert.ToString(r["br_code"]);
             DoJoin = r["dojoin"] is DateTime j ? j : DateTime.MinValue;
-            ResignDate = r["resigndate"] is DateTime l ? l : DateTime.MinValue;
+            ResignDate = r["resigndate"] is DateTime l ? l : DateTime.MaxValue;
             PanNo = Convert.ToString(r["pan_no"]);
             EmpAssignAutoShift = Convert.ToString(r["EmpAssignAutoShift"]);
             DivisionId = r["divisionid"]; UnitId = r["Unitid"]; CategoryId = r["Categoryid"]; GroupId = r["Groupid"];

@@ -57,5 +57,8 @@ public class MiscPagesTests
         Assert.Equal("", saved.Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
         Assert.Equal("2", site.Scalar("HRDB", "SELECT AltStatus FROM LeaveApp WHERE TransNo = 9351")?.ToString());
         Assert.Equal("Will cover", site.Scalar("HRDB", "SELECT AltRemark FROM LeaveApp WHERE TransNo = 9351"));
+        // He lands on his In Process list again, where the answered request no longer waits.
+        Assert.Equal("In Process", saved.Text("ctl00_BodyContentPlaceHolder_lblHeader"));
+        Assert.DoesNotContain("9351", saved.Document.QuerySelectorAll("[id*=lblTransNo]").Select(e => e.TextContent.Trim()));
     }
 }

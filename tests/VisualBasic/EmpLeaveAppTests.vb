@@ -74,7 +74,7 @@ Public Class EmpLeaveAppTests
 
     ' Runs the form's own script in node (FormScript.js) as a browser does: the served page must load MasterPg.js, which the site serves; each step sets a
     ' control (id after P, or the plain id; Nothing leaves it) and fires its served handler. What the script changed goes back into the page for the next post.
-    Private Function RunScript(b As Browser, ParamArray steps() As (id As String, value As String, handler As String)) As String()
+    Friend Function RunScript(b As Browser, ParamArray steps() As (id As String, value As String, handler As String)) As String()
         Assert.NotNull(b.Document.QuerySelector("script[src='/navbar_files/MasterPg.js']"))
         Dim full = Function(id As String) If(b.Has(P & id), P & id, id)
         Dim elements = b.Document.QuerySelectorAll("[id]").Select(Function(e) New With {
@@ -135,19 +135,27 @@ Public Class EmpLeaveAppTests
 
     <Fact>
     Public Sub AppliesForOutdoorDutyAndCoPlusOnAWeeklyOffOnly()
+        ' The forms' own script counts the days (the OD and CO+ forms have no balance boxes) and passes Apply; CO+ counts the weekly off it is applied for.
+        Dim apply = Function(b As Browser, day As Date, category As String, firstDay As String)
+                        Assert.Equal("true", RunScript(b, ("txtFromDate", Fmt(day), "onchange"), ("txtToDate", Fmt(day), "onchange"), ("dpType1", firstDay, "onchange"),
+                                                       ("drpLeaveReason", category, "onchange"), ("btnSave", Nothing, "onclick")).Last())
+                        Return b.Post(New Dictionary(Of String, String) From {{Body & "txtRemark", "Site visit"}}, button:=Body & "btnSave")
+                    End Function
         Dim last = LastTransNo()
         Try
             Dim d = FreeDay()
-            Assert.EndsWith("/EmpReqHome.aspx", Save(Form("O"), d, d, "1", "", more:=New Dictionary(Of String, String) From {{"drpLeaveReason", "3601"}}).Url.AbsolutePath)
-            Assert.Equal("O|3", Value("SELECT a.LeaveType || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = " & LastTransNo()))
+            Assert.EndsWith("/EmpReqHome.aspx", apply(Form("O"), d, "3601", "Full").Url.AbsolutePath)
+            Assert.Equal("O|1.0|3", Value("SELECT a.LeaveType || '|' || a.App_Days || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = " & LastTransNo()))
 
             Dim coPlus = Form("O", odType:="CO+")
             Assert.Equal("CO+", coPlus.Text(P & "lblHeader"))
-            Dim category = New Dictionary(Of String, String) From {{"drpLeaveReason", "3602"}}
-            Assert.Equal("* CO+ can be applied only for a weekly off or holiday.", Save(coPlus, d, d, "1", "CO+", "COE", category).Text(P & "lblErrMsg"))
+            Assert.Equal("* CO+ can be applied only for a weekly off or holiday.", apply(coPlus, d, "3602", "Full").Text(P & "lblErrMsg"))
             Dim sunday = FreeDay(sunday:=True)
-            Assert.EndsWith("/EmpReqHome.aspx", Save(Form("O", odType:="CO+"), sunday, sunday, "1", "CO+", "COE", category).Url.AbsolutePath)
-            Assert.Equal("CO+|1.0|4", Value("SELECT a.AppType || '|' || a.COPlus || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = " & LastTransNo()))
+            Assert.EndsWith("/EmpReqHome.aspx", apply(Form("O", odType:="CO+"), sunday, "3602", "Full").Url.AbsolutePath)
+            Dim saved = "SELECT a.AppType || '|' || a.COPlus || '|' || w.WorkModule_ID FROM LeaveApp a INNER JOIN WorkFlow_Log w ON w.App_ID = a.TransNo AND w.WorkModule_ID IN (1, 3, 4) WHERE a.TransNo = "
+            Assert.Equal("CO+|1.0|4", Value(saved & LastTransNo()))
+            Assert.EndsWith("/EmpReqHome.aspx", apply(Form("O", odType:="CO+"), FreeDay(sunday:=True), "3602", "Half").Url.AbsolutePath)
+            Assert.Equal("CO+|0.5|4", Value(saved & LastTransNo()))
         Finally
             Restore(last)
         End Try
@@ -300,5 +308,38 @@ Public Class EmpLeaveAppTests
             Assert.Contains("""Text"":""" & coPlus.ToString("dd-MMM-yy", CultureInfo.InvariantCulture) & """,""Value"":""Full""", call_("FillCoAdjDates", args))
             Assert.Contains("NewDataSet", call_("GetPastLeaveList", "{}"))
         End Using
+    End Sub
+
+    ' Ravi's resign date, written in the stand-in's stored form: its date triggers call its own function (tsql_convert), here taking the value as it is.
+    Private Sub ResignDate(stored As String)
+        Using db As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(SiteFixture.Out, "data", "HRDB.db"))
+            db.Open()
+            db.CreateFunction("tsql_convert", Function(type As String, v As Object) v)
+            Dim cmd = db.CreateCommand()
+            cmd.CommandText = "UPDATE empinfo SET resigndate = $d WHERE emp_code = 1001"
+            cmd.Parameters.AddWithValue("$d", If(CObj(stored), DBNull.Value))
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub VirtualPlBalanceAddsTheMonthlyIncrementsUpToTheLastWorkingDay()
+        ' Shown on, the PL closing balance grows by Ravi's increment (1.5, 44_leaveapprove.sql) for each month from the last processed one to the from date.
+        Value("UPDATE WebUserSetup SET ShowVirtualBalforPL = 'Y'")
+        Try
+            Dim virtualBal = Function(from As Date)
+                                 Dim b = Form("L")
+                                 RunScript(b, ("txtFromDate", Fmt(from), "onchange"), ("txtToDate", Fmt(from), "onchange"), ("dpType1", "Full", "onchange"))
+                                 Return CDbl(b.Text(P & "lblVirtualPLBal")) - CDbl(b.Text(P & "lblClosePL"))
+                             End Function
+            Dim processed = Date.Parse(Form("L").Document.GetElementById(P & "hdnLastProcessDate").GetAttribute("value"), CultureInfo.InvariantCulture)
+            Assert.Equal(3.0, virtualBal(processed.AddDays(1).AddMonths(1).AddDays(14)))
+            ' One who has resigned gets the increments up to his last working day only.
+            ResignDate(processed.AddDays(1).AddMonths(1).AddDays(-1).ToString("yyyy-MM-dd 00:00:00.000"))
+            Assert.Equal(1.5, virtualBal(processed.AddDays(1).AddMonths(1).AddDays(14)))
+        Finally
+            ResignDate(Nothing)
+            Value("UPDATE WebUserSetup SET ShowVirtualBalforPL = NULL")
+        End Try
     End Sub
 End Class

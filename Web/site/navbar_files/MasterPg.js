@@ -14,7 +14,8 @@ function chkSelection() {
 }
 // LeaveCancelList's and EmpLeaveApp's dates and day types: the days from the from date to the to date, half a day less for each half-day end; weekly offs
 // (",dw,": weekday 1 Sunday, then week of the month) and holidays (",dd-MMM-yy,") are left out unless the chosen leave counts them (hdnExcWeeklyOffPH
-// "PL^WO/PH;...", or hdnExcWeeklyOffPHSetUp Y for all leaves). The last day's Full/Half list is open when the leave has more than one day.
+// "PL^WO/PH;...", or hdnExcWeeklyOffPHSetUp Y for all leaves; a CO+ is applied for the days hdnCOPlusAppType names, "WO,PH", and counts them).
+// The last day's Full/Half list is open when the leave has more than one day.
 function LeaveField(id) { return document.querySelector('[id$="' + id + '"]'); }
 function CalcLeaveDays(from, to, days, type1, type2, weeklyOff, ph, weeklyOffDays) {
     var f = Date.parse(LeaveField(from).value), t = Date.parse(LeaveField(to).value);
@@ -23,6 +24,7 @@ function CalcLeaveDays(from, to, days, type1, type2, weeklyOff, ph, weeklyOffDay
     var leave = LeaveField('dpUDLeaveType') || LeaveField('dpLeaveType'), all = LeaveField('hdnExcWeeklyOffPHSetUp'), rule = all && all.value == 'Y' ? 'WO/PH' : '';
     if (!rule && leave && LeaveField('hdnExcWeeklyOffPH'))
         LeaveField('hdnExcWeeklyOffPH').value.split(';').forEach(function (p) { p = p.split('^'); if (p[0] == leave.value) rule = p[1] || ''; });
+    if (leave && leave.value == 'CO+' && LeaveField('hdnCOPlusAppType')) rule = LeaveField('hdnCOPlusAppType').value;
     var off = function (id) { var box = id && LeaveField(id); return box ? box.value : ''; };
     var months = ['Jan', 'Feb', 'Mar', 'Apr', 'May', 'Jun', 'Jul', 'Aug', 'Sep', 'Oct', 'Nov', 'Dec'], n = 0;
     for (var d = new Date(f); d <= t; d.setDate(d.getDate() + 1)) {
@@ -41,19 +43,20 @@ function ValidateDate(id) {
     CalcLeaveDays('txtFromDate', 'txtToDate', 'lblDays', 'dpType1', 'dpType2', 'hdnWeeklyOff', 'hdnPH', 'hdnWeeklyOffDays');
 }
 // EmpLeaveApp: the server's startup scripts name controls by parntId; the chosen leave fills the hidden program type (dpLeaveType) and the
-// company's name of it (hdnUserType), a chosen substitute asks for his approval; the days go to the leave's box and its closing balance.
+// company's name of it (hdnUserType, where rendered), a chosen substitute asks for his approval; the days go to the leave's box and its closing balance
+// (not rendered on the OD and CO+ forms).
 var parntId = 'ctl00_BodyContentPlaceHolder_';
 function SetLeaveTypeData() {
     var ud = LeaveField('dpUDLeaveType');
     if (!ud || ud.selectedIndex < 0) return;
     LeaveField('dpLeaveType').value = ud.value;
-    LeaveField('hdnUserType').value = ud.options[ud.selectedIndex].text;
+    if (LeaveField('hdnUserType')) LeaveField('hdnUserType').value = ud.options[ud.selectedIndex].text;
     ShowLeaveTypeInfo();
 }
 function SetLeaveType(days) {
-    var n = Number(LeaveField(days).value) || 0;
-    LeaveField('txtMyLeave').value = n;
-    LeaveField('lblCloseMyLeave').innerText = (Number(LeaveField('lblAvlbMyLeave').innerText) || 0) - n;
+    var n = Number(LeaveField(days).value) || 0, box = LeaveField('txtMyLeave'), close = LeaveField('lblCloseMyLeave');
+    if (box) box.value = n;
+    if (close) close.innerText = (Number(LeaveField('lblAvlbMyLeave').innerText) || 0) - n;
 }
 // Other pages' Save buttons call ValidateForm too: there it has nothing to fill.
 function ValidateForm() {
