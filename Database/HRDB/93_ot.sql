@@ -57,16 +57,18 @@ GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList, Feedback_Apr)
 VALUES (9, 9301, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (9, 9302, 1004, 1, 2, 1005, 1005, ',1005,', 'Fine')
 GO
--- Suresh's own list (Atten/OT/OTEmpList.aspx): 9303 in process and editable, 9304 rejected.
+-- Suresh's own list (Atten/OT/OTEmpList.aspx): 9303 and 9305 in process and editable, 9304 rejected.
 INSERT INTO OTReq (ReqId, Emp_code, dt, ReqDt, ShiftCode, ShiftInTime, ShiftOutTime, InTime, OutTime, hod_empCode, AppStatus, IsEditable, Remark, Apr_Rmrk, OTCategoryId,
     InOTHrsActual, OutOTHrsActual, OTHrsActual, InOTHrsByEMP, OutOTHrsByEMP, OTHrsByEMP, InOTHrsByHOD, OutOTHrsByHOD, OTHrsByHOD, AprInOTHrs, AprOutOTHrs, AprOTHrs, COPlusHrsEmp, COPlusHrsHOD)
 VALUES (9303, 1004, DATEADD(day, -11, CONVERT(date, GETDATE())), DATEADD(day, -12, CONVERT(date, GETDATE())), 'GEN', '1900-01-01 09:00', '1900-01-01 18:00', NULL, NULL, 0, 'I', 'Y', 'Audit prep', NULL, 9301,
         0, 1.30, 1.30, 0, 1.30, 1.30, 0, 0, 0, 0, 0, 0, 0, 0),
     (9304, 1004, DATEADD(day, -13, CONVERT(date, GETDATE())), DATEADD(day, -14, CONVERT(date, GETDATE())), 'GEN', '1900-01-01 09:00', '1900-01-01 18:00', NULL, NULL, 1005, 'R', 'N', 'Late loading', 'Not needed', 9302,
-        0, 2.00, 2.00, 0, 2.00, 2.00, 0, 0, 0, 0, 0, 0, 0, 0)
+        0, 2.00, 2.00, 0, 2.00, 2.00, 0, 0, 0, 0, 0, 0, 0, 0),
+    (9305, 1004, DATEADD(day, -15, CONVERT(date, GETDATE())), DATEADD(day, -16, CONVERT(date, GETDATE())), 'GEN', '1900-01-01 09:00', '1900-01-01 18:00', NULL, NULL, 0, 'I', 'Y', 'Year-end count', NULL, 9301,
+        0, 1.00, 1.00, 0, 1.00, 1.00, 0, 0, 0, 0, 0, 0, 0, 0)
 GO
 INSERT INTO WorkFlow_Log (WorkModule_ID, App_ID, emp_code, w_Stage, Action_ID, Apr_Emp_Code, Apr_Emp_Code_Actual, AvlbApproverList, Feedback_Apr)
-VALUES (9, 9303, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (9, 9304, 1004, 1, 3, 1005, 1005, ',1005,', 'Not needed')
+VALUES (9, 9303, 1004, 1, 0, 1005, NULL, ',1005,', NULL), (9, 9304, 1004, 1, 3, 1005, 1005, ',1005,', 'Not needed'), (9, 9305, 1004, 1, 0, 1005, NULL, ',1005,', NULL)
 GO
 -- 10 days ago Suresh left 2.00 late (OT 2.00): he claims only part of it.
 INSERT INTO AttenDaily VALUES (1004, DATEADD(day, -10, CONVERT(date, GETDATE())), 1, DATEADD(minute, 540, CAST(DATEADD(day, -10, CONVERT(date, GETDATE())) AS datetime)),

@@ -55,7 +55,7 @@ namespace SpineWorkFlow
                 + "AND NOT EXISTS (SELECT 1 FROM WorkflowEmpinfo we WHERE we.emp_code = @p2 AND we.apr_level_id = r.Apr_level_Id)", module, maxStage, empCode)) == 0;
         }
 
-        /// <summary>Binds the approver's list of a module's applications (table with Emp_code and its key) to the data source; the report type picks the status, History gives all; anyApprover drops the approver condition (HR); columns replace the table's and the employee's.</summary>
+        /// <summary>Binds the approver's list of a module's applications (table with Emp_code and its key) to the data source; the report type picks the status, History gives all; anyApprover drops the approver condition (HR) and lists an application once, by its latest stage; columns replace the table's and the employee's.</summary>
         internal static void ApproverList(SqlDataSource ds, string provider, Modules module, string table, string key, string reportType, string empCode, string where = "", bool anyApprover = false, string columns = null)
         {
             string r = (reportType ?? "").ToLower();
@@ -63,7 +63,8 @@ namespace SpineWorkFlow
             ds.ConnectionString = GlobalFunctions.ServerDecodeData(provider);
             ds.ProviderName = "System.Data.SqlClient";
             ds.SelectCommand = "SELECT " + (columns ?? table + ".*, e.emp_t_code, e.emp_name") + ", w.Action_ID, w.Feedback_Apr FROM " + table + " INNER JOIN empinfo e ON e.emp_code = " + table + ".Emp_code "
-                + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = @p0 AND w.App_ID = " + table + "." + key + " AND w.emp_code = " + table + ".Emp_code WHERE " + (anyApprover ? "w.Action_ID IN (0, 2, 3, 4)" : Mine)
+                + "INNER JOIN WorkFlow_Log w ON w.WorkModule_ID = @p0 AND w.App_ID = " + table + "." + key + " AND w.emp_code = " + table + ".Emp_code WHERE " + (anyApprover ? "w.Action_ID IN (0, 2, 3, 4) "
+                + "AND NOT EXISTS (SELECT 1 FROM WorkFlow_Log n WHERE n.WorkModule_ID = w.WorkModule_ID AND n.App_ID = w.App_ID AND n.emp_code = w.emp_code AND n.w_Stage > w.w_Stage)" : Mine)
                 + " AND (@p3 < 0 OR w.Action_ID = @p3)" + where + " ORDER BY " + table + "." + key + " DESC";
             ds.SelectParameters.Clear();
             ds.SelectParameters.Add("p0", TypeCode.Int32, ((int)module).ToString());

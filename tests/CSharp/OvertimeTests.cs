@@ -100,6 +100,34 @@ public class OvertimeTests
         Assert.DoesNotContain("Audit prep", b.Html);
     }
 
+    // With a second OT stage (Suresh's level-2 approver is Vikram Das, 1006), Meera's approval of request 9305 (93_ot.sql) leaves it in process and not editable:
+    // Suresh cannot tick it for deletion, and his lists show it once, by its pending stage.
+    [Fact]
+    public void APartlyApprovedRequestIsListedOnceInProcessAndCannotBeDeleted()
+    {
+        site.Scalar("HRDB", "INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (9, 2, 2)");
+        try
+        {
+            var b = Open("manager&set=EmpCode:1005", "../../HodReqHome.aspx?cl=" + Enc("OT"));
+            b.Get(b.Document.GetElementById(P + "navRecent").GetAttribute("href"));
+            string item = b.Document.QuerySelector("input[name$='$hdnReqId'][value='9305']").GetAttribute("name").Replace("hdnReqId", "");
+            b.Post(new Dictionary<string, string> { [item + "chkItem"] = "on", [item + "txtManagerRemark"] = "Checked" }, button: F + "btnSave");
+            Assert.Equal("I N 1:2 2:0", site.Scalar("HRDB", "SELECT AppStatus || ' ' || IsEditable || ' ' || (SELECT group_concat(w_Stage || ':' || Action_ID, ' ') FROM WorkFlow_Log "
+                + "WHERE WorkModule_ID = 9 AND App_ID = 9305 ORDER BY w_Stage) FROM OTReq WHERE ReqId = 9305"));
+
+            b = Open("employee&set=EmpCode:1004", "../../EmpReqHome.aspx?cl=" + Enc("ot"));
+            string recent = b.Document.GetElementById(P + "navRecent").GetAttribute("href"), approved = b.Document.GetElementById(P + "navApproved").GetAttribute("href");
+            var rows = b.Get(recent).Document.QuerySelectorAll("input[name$='$hdnReqId'][value='9305']");
+            Assert.Single(rows);
+            Assert.True(b.Document.QuerySelector("input[name='" + rows[0].GetAttribute("name").Replace("$hdnReqId", "$chkItem") + "']").HasAttribute("disabled"));
+            Assert.Empty(b.Get(approved).Document.QuerySelectorAll("input[name$='$hdnReqId'][value='9305']"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "DELETE FROM WorkFlow_Rule WHERE WorkModule_ID = 9 AND w_Stage = 2");
+        }
+    }
+
     // Runs the site's MasterPg.js in node over the page's In, Out and total boxes and hidden total, calls Save's validateData and returns the hidden total.
     static string SaveScript(string masterJs, string inOT, string outOT, string total)
     {
