@@ -35,8 +35,9 @@ GO
 -- Expense (module 6), whose pending list reads the approver of the stage's level (HodReqHome.aspx).
 INSERT INTO WorkFlow_Rule (WorkModule_ID, w_Stage, Apr_level_Id) VALUES (6, 1, 1)
 GO
--- Anita Sharma (1002) approves Ravi Kumar (1001); Ravi clocked in this morning.
+-- Anita Sharma (1002) approves Ravi Kumar (1001); Ravi clocked in this morning, at 9 or, loaded earlier, at the load.
 INSERT INTO WorkflowEmpinfo (emp_code, apr_level_id, Apr_Emp_Code) VALUES (1001, 1, 1002)
 GO
-INSERT INTO LocationStatusList (emp_code, EntryDt, InOutFlag) VALUES (1001, DATEADD(hour, 9, CONVERT(date, GETDATE())), 1)
+INSERT INTO LocationStatusList (emp_code, EntryDt, InOutFlag)
+    VALUES (1001, CASE WHEN GETDATE() < DATEADD(hour, 9, CONVERT(date, GETDATE())) THEN GETDATE() ELSE DATEADD(hour, 9, CONVERT(date, GETDATE())) END, 1)
 GO

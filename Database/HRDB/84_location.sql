@@ -14,6 +14,11 @@ GO
 UPDATE Attendence SET EntryDate = DATEADD(hour, CASE SrNo WHEN 4 THEN 18 WHEN 5 THEN 13 ELSE 9 END, Dt), OriIn_Out = CASE WHEN SrNo IN (4, 5) THEN 'O' ELSE 'I' END,
     ReqFrom = 1, AppStatus = CASE SrNo WHEN 4 THEN 'A' ELSE 'I' END WHERE EntryDate IS NULL
 GO
+-- No mark of today lies after the load: today's clock-in is Ravi's mark (at 9, or at the load if earlier), the clock-out of 1 is at the load if that is earlier.
+UPDATE Attendence SET EntryDate = (SELECT EntryTime FROM LocationStatusList WHERE emp_code = 1001 AND EntryDt = Attendence.Dt) WHERE SrNo = 1
+GO
+UPDATE Attendence SET EntryDate = GETDATE() WHERE SrNo = 5 AND EntryDate > GETDATE()
+GO
 ALTER TABLE WebUserSetup ADD MobileIOApproval char(1) NULL, LocMandatory char(1) NULL, RemarkMandatory char(1) NULL, ShowCovid char(1) NULL, CaptureMaxTemp nvarchar(10) NULL,
     ShowMapMarkInOut char(1) NULL, MarkInOutClientMacTime char(1) NULL, SaveEmpImgMobile char(1) NULL, CaptureIP char(1) NULL, MobClockIORejEmail char(1) NULL
 GO
@@ -44,5 +49,6 @@ INSERT INTO ShiftFence VALUES (1, 1)
 GO
 CREATE TABLE TimeZoneFormat (Id int NOT NULL PRIMARY KEY, TimeZoneDisplay nvarchar(100) NOT NULL, TimeZoneUserDisplay nvarchar(100) NOT NULL)
 GO
-INSERT INTO TimeZoneFormat VALUES (1, '(UTC) Coordinated Universal Time', 'UTC')
+-- TimeZoneDisplay: the zone's DisplayName as the host's TimeZoneInfo.GetSystemTimeZones() gives it (myloc looks it up by that); Mono names zones by abbreviation.
+INSERT INTO TimeZoneFormat VALUES (1, 'GMT', 'UTC')
 GO

@@ -353,11 +353,11 @@ namespace SpineCommon
             return File.Exists(path);
         }
 
-        /// <summary>Whether the body temperature entered is a number within the maximum (0: none); err gets the reason when not.</summary>
+        /// <summary>Whether the body temperature entered is a valid temperature; err gets the reason when not. One above the maximum (max) is valid: the caller
+        /// saves the mark and then warns of it.</summary>
         public static bool ValidateBodyTemp(string temp, decimal max, ref string err)
         {
             if (!decimal.TryParse(temp, out decimal t) || t <= 0) { err = "Please enter valid body temperature."; return false; }
-            if (max > 0 && t > max) { err = "Body temperature is more than permissible body temperature (" + max + ")."; return false; }
             return true;
         }
     }

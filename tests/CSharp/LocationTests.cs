@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
 using System.Linq;
+using System.Net.Sockets;
 using System.Text;
 using System.Text.Json;
 using Site;
@@ -21,17 +22,22 @@ public class LocationTests
     static string Enc(string s) => Convert.ToBase64String(Encoding.UTF8.GetBytes(s)).TrimEnd('=').Replace('+', '-').Replace('/', '_');
 
     // The clock page as the attendance home links it; the browser's position fills the coordinates, the page's script (ClockScript) the rest.
-    Browser Clock(string inOut, string lat, string lng, string who = "employee&set=EmpCode:1004", string req = null, string emp = null, bool camera = false)
+    // With the client's time in use, the employee first chooses his time zone (by its name in the list), which posts back.
+    Browser Clock(string inOut, string lat, string lng, string who = "employee&set=EmpCode:1004", string req = null, string emp = null, bool camera = false, string zone = null, string temp = null)
     {
         var b = site.NewBrowser();
         b.Get("TestSession.aspx?as=" + who);
         b.Get("myloc.aspx?rp=" + Enc(inOut) + "&IsView=" + Enc("1") + (req == null ? "" : "&Req=" + Enc(req)));
+        if (zone != null)
+            b.Post(new Dictionary<string, string> { [N + "ddlTimeZones"] = b.Document.QuerySelectorAll("#" + P + "ddlTimeZones option").Single(o => o.TextContent == zone).GetAttribute("value") },
+                eventTarget: N + "ddlTimeZones");
         if (!b.Has(P + "btnAddNew")) return b;
         // A manager or HR chooses the team member (the list posts back and brings his fences).
         if (emp != null) b.Post(new Dictionary<string, string> { [N + "ddlEmplist"] = emp }, eventTarget: N + "ddlEmplist");
         var fields = ClockScript(b, lat, lng, emp, camera);
         if (b.Document.QuerySelector("#" + P + "ddlFence option[value='1']") != null) fields[N + "ddlFence"] = "1";
         fields[N + "txtRemark"] = "At desk";
+        if (temp != null) fields[N + "txtBodyTemp"] = temp;
         return b.Post(fields, eventTarget: N + "btnAddNew");
     }
 
@@ -48,7 +54,7 @@ public class LocationTests
         if (camera) page["camEmp"] = new { videoWidth = 4, videoHeight = 3 };
         var fields = JsonSerializer.Deserialize<Dictionary<string, string>>(Node(JsonSerializer.Serialize(page), "hdnLat.value = '" + lat + "'; hdnLog.value = '" + lng + "'; "
             + (camera ? "hdnIsCameraLoaded.value = '1'; " : "") + "await GetCity(hdnLat.value, hdnLog.value); take_snapshot();"));
-        return new[] { "hdnLat", "hdnLog", "hdnCity", "hdnSelectedEmp", "hdnImage" }.ToDictionary(f => N + f, f => fields[f]);
+        return new[] { "hdnLat", "hdnLog", "hdnCity", "hdnSelectedEmp", "hdnImage", "hdnMacdatetime" }.ToDictionary(f => N + f, f => fields[f]);
     }
 
     // node with a page of these fields (id suffix: value, options) as document; a canvas gives a fixed frame. Prints the fields' values after the code.
@@ -107,14 +113,102 @@ public class LocationTests
 
         b = Clock("in", "19.075", "72.875", "hr", "HR", "1001");
         Assert.Equal("/myloc.aspx?rp=" + Enc("out") + "&IsView=" + Enc("0") + "&Req=" + Enc("HR"), b.Url.PathAndQuery);
-        // Ravi's sample mark of 9 this morning (12_empreqhome.sql) stays the latest until 9.
-        int n = DateTime.Now.Hour < 9 ? 1 : 0;
-        Assert.Equal(("Ravi Kumar", "By HR"), (Item(b, "lblEmpName", n), Item(b, "lblAppliedBy", n)));
+        // HR's mark is the latest: Ravi's sample mark of this morning (12_empreqhome.sql) lies no later than the load.
+        Assert.Equal(("Ravi Kumar", "By HR"), (Item(b, "lblEmpName"), Item(b, "lblAppliedBy")));
         Assert.Equal("2 1003", site.Scalar("HRDB", "SELECT AppliedBy || ' ' || AppliedByEmpCode FROM LocationStatusList WHERE emp_code = 1001 ORDER BY rowid DESC LIMIT 1"));
     }
 
-    // An item of the clock list, the first (latest) by default.
-    static string Item(Browser b, string id, int n = 0) => b.Document.QuerySelector("[id$=" + id + "_" + n + "]")?.TextContent.Trim();
+    // Ravi clocked in this morning (the sample's mark, or HR's, each no later than now): he clocks out and the attendance home offers Clock In; he clocks in
+    // again and it offers it no more.
+    [Fact]
+    public void EmployeeClocksOutAndInAgainAndTheHomeOffersTheNextClock()
+    {
+        var srNo = site.Scalar("HRDB", "SELECT MAX(SrNo) FROM Attendence");
+        var mark = site.Scalar("HRDB", "SELECT MAX(rowid) FROM LocationStatusList");
+        try
+        {
+            Assert.Equal("/myloc.aspx?rp=" + Enc("out") + "&IsView=" + Enc("0"), Clock("out", "19.075", "72.875", "employee").Url.PathAndQuery);
+            var home = Home();
+            Assert.Equal(("Clock In", "/myloc.aspx?rp=" + Enc("in") + "&IsView=" + Enc("1")), (home.Text(P + "navMarkIn"), home.Document.GetElementById(P + "navMarkIn").GetAttribute("href")));
+            Clock("in", "19.075", "72.875", "employee");
+            Assert.StartsWith("Clocked In", Home().Text(P + "navMarkIn"));
+        }
+        finally
+        {
+            // His marks would await Anita (HodReqHomeTests counts them): they go, and he stays clocked in.
+            site.Scalar("HRDB", "DELETE FROM WorkFlow_Log WHERE WorkModule_ID = 11 AND App_ID > $s", ("$s", srNo));
+            site.Scalar("HRDB", "DELETE FROM Attendence WHERE SrNo > $s", ("$s", srNo));
+            site.Scalar("HRDB", "DELETE FROM LocationStatusList WHERE rowid > $m", ("$m", mark));
+        }
+    }
+
+    Browser Home()
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=employee");
+        return b.Get("EmpReqHome.aspx?cl=" + Enc("attendance"));
+    }
+
+    // With the client's time in use, Suresh chooses the sample's zone (UTC, 84_location.sql) and clocks at his clock's time, as the page's script gives it.
+    [Fact]
+    public void MarkWithTheClientsTimeInTheChosenZoneIsSaved()
+    {
+        site.Scalar("HRDB", "UPDATE WebUserSetup SET MarkInOutClientMacTime = 'Y'");
+        try
+        {
+            var before = (long)site.Scalar("HRDB", "SELECT COUNT(*) FROM LocationStatusList");
+            Assert.Equal("", Clock(Next(), "19.075", "72.875", zone: "UTC").Text(P + "lblMsgErrClock"));
+            Assert.Equal((before + 1, 1L), ((long)site.Scalar("HRDB", "SELECT COUNT(*) FROM LocationStatusList"), (long)site.Scalar("HRDB", string.Format(Latest, "TimeZoneId"))));
+            Decide("R");
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE WebUserSetup SET MarkInOutClientMacTime = 'N'");
+            site.Scalar("HRDB", "UPDATE empinfo SET LastTimeZoneId = NULL WHERE emp_code = 1004");
+        }
+    }
+
+    // A body temperature above the maximum is saved with the mark; the clock list it returns to warns of it by its startup script, run here with the served MasterPg.js.
+    [Fact]
+    public void MarkAboveTheMaximumTemperatureIsSavedAndWarned()
+    {
+        site.Scalar("HRDB", "UPDATE WebUserSetup SET ShowCovid = 'Y', CaptureMaxTemp = '99'");
+        try
+        {
+            var b = Clock(Next(), "19.075", "72.875", temp: "100.50");
+            Assert.Equal(100.5, Convert.ToDouble(site.Scalar("HRDB", string.Format(Latest, "BodyTemp"))));
+            Assert.Contains("Captured body temperature : <b>100.50</b>", b.Document.GetElementById(P + "lblSnackBar").InnerHtml);
+            var startup = b.Document.QuerySelectorAll("script:not([src])").Select(e => e.TextContent).Single(t => t.Contains("showSnackBar"));
+            // The block ends with the ScriptManager's start of its library (MicrosoftAjax.js, from ScriptResource.axd), here a no-op.
+            var shown = JsonSerializer.Deserialize<Dictionary<string, string>>(Node("{\"snackbar\":{\"value\":\"\"}}",
+                "global.Sys = { Application: { initialize() {} } };\n" + startup + "\nsnackbar.value = snackbar.className;"));
+            Assert.Equal("show", shown["snackbar"]);
+            Decide("R");
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE WebUserSetup SET ShowCovid = 'N', CaptureMaxTemp = '0'");
+        }
+    }
+
+    // Clients of the reverse-geocoding service (the address the clock page is given) that reset their connection before the answer leave it and the site
+    // running: the next clock still gets its place name.
+    [Fact]
+    public void ClientsLeavingTheGeocoderEarlyLeaveTheSiteRunning()
+    {
+        var b = site.NewBrowser();
+        b.Get("TestSession.aspx?as=employee&set=EmpCode:1004");
+        var geo = new Uri(b.Get("myloc.aspx?rp=" + Enc("in") + "&IsView=" + Enc("1")).Document.GetElementById(P + "hdnKey").GetAttribute("value"));
+        foreach (var request in new[] { "GET /?lat=19.075", "GET /?lat=19.075&lon=72.875 HTTP/1.1\r\n\r\n" })
+            using (var client = new TcpClient(geo.Host, geo.Port) { LingerState = new LingerOption(true, 0) })
+                client.GetStream().Write(Encoding.ASCII.GetBytes(request));
+        Clock(Next(), "19.075", "72.875");
+        Assert.Equal("[Mumbai Office]-Kurla, Mumbai", site.Scalar("HRDB", string.Format(Latest, "locationInfo")));
+        Decide("R");
+    }
+
+    // The first (latest) item of the clock list.
+    static string Item(Browser b, string id) => b.Document.QuerySelector("[id$=" + id + "_0]")?.TextContent.Trim();
 
     [Fact]
     public void PhotoIsTakenWhenTheSettingAsksForOne()
@@ -136,7 +230,7 @@ public class LocationTests
         }
     }
 
-    // Anita (1002) approves Ravi's sample mark of 9 this morning (29_hodreqhome.sql) on the week list HodReqHome links: it becomes his punch.
+    // Anita (1002) approves Ravi's sample mark of this morning (29_hodreqhome.sql) on the week list HodReqHome links: it becomes his punch.
     [Fact]
     public void ManagerApprovesTheSampleMarkIntoAPunch()
     {
@@ -159,7 +253,7 @@ public class LocationTests
         }
     }
 
-    const string Punch = "DELETE FROM SwipeData WHERE emp_code = 1001 AND date(Dt) = $d AND strftime('%H:%M', Entry_Time) = '09:00' AND In_Out = 'In'";
+    const string Punch = "DELETE FROM SwipeData WHERE emp_code = 1001 AND date(Dt) = $d AND strftime('%H:%M:%S', Entry_Time) = (SELECT strftime('%H:%M:%S', EntryDate) FROM Attendence WHERE SrNo = 1) AND In_Out = 'In'";
 
     [Fact]
     public void ClockingOutsideTheChosenFenceIsRefused()
