@@ -67,6 +67,8 @@ public class LocationTests
             + "(async () => { " + code + " process.stdout.write(JSON.stringify(Object.fromEntries(Object.entries(f).map(([k, v]) => [k, v.value])))); })();";
         var start = new ProcessStartInfo("node", new[] { "-e", script }) { WorkingDirectory = SiteFixture.Root, RedirectStandardOutput = true };
         start.Environment["PAGE"] = page;
+        // The browser's clock is in the zone the tests choose on the page (UTC), whatever the machine's.
+        start.Environment["TZ"] = "UTC";
         var node = Process.Start(start);
         string output = node.StandardOutput.ReadToEnd();
         node.WaitForExit();
