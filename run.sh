@@ -35,6 +35,7 @@ assemble() {
     # Mono writes the form's hidden fields (__EVENTVALIDATION) at its end: a content page's own <form> tags, nested in the master's form, would end it first.
     sed -E -e 's/ (CodeFile|CodeBehind)="[^"]*"//' -e 's/ ValidateRequestMode="[^"]*"//' -e 's/<%#:(([^%]|%[^>])*)%>/<%# System.Web.HttpUtility.HtmlEncode(\1) %>/g' -e '/MasterPageFile=/,$ s#</?form( [^>]*)?>##g' "$src" > "$OUT/site/$dst"
   done
+  cp -r node_modules/@fortawesome/fontawesome-free/webfonts "$OUT/site/"
   cp "$ROOT"/out/bin/*.dll "$OUT/site/bin/"
   [ -z "${TEST_SITE:-}" ] || cp -r "$TEST_SITE"/. "$OUT/site/"
   # The schema with this machine's settings (the SMS gateway's and the site's ports).

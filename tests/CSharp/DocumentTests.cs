@@ -77,6 +77,9 @@ public class DocumentTests
         Assert.Contains("navbar_files/MasterPg.js", b.Html);
         Assert.Contains("AjaxControlToolkit.modal(\"Button1\",\"ctl00_BodyContentPlaceHolder_pnlUpload\"", b.Html);
         Assert.Contains("AjaxControlToolkit.upload(\"ctl00_BodyContentPlaceHolder_fileuploadctrl\",\"Uploading\",\"uploadComplete\",\"uploadError\")", b.Html);
+        // The icon (an empty <i class="fa fa-upload">) is drawn by the master's Font Awesome, whose font is served beside its stylesheet.
+        var css = b.Document.QuerySelectorAll("link[rel=stylesheet]").Select(l => new Uri(b.Url, l.GetAttribute("href"))).Single(u => Fetch(b, u.ToString()).Content.ReadAsStringAsync().Result.Contains(".fa-upload:before"));
+        Assert.Equal(HttpStatusCode.OK, Fetch(b, new Uri(css, "../webfonts/fa-solid-900.woff2").ToString()).StatusCode);
         var icon = b.Document.QuerySelectorAll("a.link[id*='uploadLink']").Last();
         var clicked = ClickUploadIcon(icon.GetAttribute("href")).Split(' ');
         Assert.Equal((Convert.ToBase64String(Encoding.UTF8.GetBytes("3$Degree Certificate")), "true"), (clicked[0], clicked[1]));
