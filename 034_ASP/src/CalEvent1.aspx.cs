@@ -36,7 +36,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
         lblErr1.Text = string.Empty;
         lblErrMsg.Text = string.Empty;
         lblMsg.Text = string.Empty;
-        if (hdnDo_Upload.Value == "1") { Upload_Document(); }
+        if (hdnDo_Upload.Value == "1" && !Upload_Document()) { hdnUploadedFile.Value = ""; }
         SelmeZo.SelmeZo mgr = default(SelmeZo.SelmeZo);
             try
             {

@@ -73,13 +73,15 @@ public class SurveyQueryTests
         Assert.Equal(4L, site.Scalar("HRDB", "SELECT QuePriority FROM HRQueryMast WHERE QuerySub = 'Payslip missing bonus' AND Emp_Code = 1001 AND HeadQueryId = HRQueryId AND QueryHRSubCategoryId = 1"));
     }
 
+    // The served script, as a file is chosen: it asks for the upload and submits the form, which sends the file with its fields.
+    string UploadFlag() => site.Node("{hdnDo_Upload:{value:''}}", "document.forms=[{submit(){process.stdout.write(els.hdnDo_Upload.value)}}];SaveDocument()");
+
     [Fact]
     public void QueryAttachmentGoesUpWhenChosenAndCanBeRemovedBeforeSaving()
     {
         var b = Form("1");
         Assert.Equal("SaveDocument();", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_FileUpload1").GetAttribute("onchange"));
-        // The served script, as a file is chosen: it asks for the upload and submits the form, which sends the file with its fields.
-        string upload = site.Node("{hdnDo_Upload:{value:''}}", "document.forms=[{submit(){process.stdout.write(els.hdnDo_Upload.value)}}];SaveDocument()");
+        string upload = UploadFlag();
         Assert.Equal("1", upload);
         var pdf = Encoding.ASCII.GetBytes("%PDF-1.4 bonus");
         Browser Choose() => b.Post(new Dictionary<string, string> { [P + "hdnDo_Upload"] = upload }, file: (P + "FileUpload1", "bonus.pdf", pdf));
@@ -102,6 +104,19 @@ public class SurveyQueryTests
             site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE QuerySub = 'Bonus slip attached'");
             File.Delete(saved);
         }
+    }
+
+    [Fact]
+    public void ARefusedAttachmentIsNotSavedWithTheQuery()
+    {
+        var b = Form("1").Post(new Dictionary<string, string> { [P + "hdnDo_Upload"] = UploadFlag() }, file: (P + "FileUpload1", "notes.txt", Encoding.ASCII.GetBytes("notes")));
+        Assert.Equal("Only .pdf,.jpg,.jpeg,.png files are allowed.", b.Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));
+        try
+        {
+            Save(b, "Notes refused", "The notes were refused.");
+            Assert.Equal(System.DBNull.Value, site.Scalar("HRDB", "SELECT QueAttachFile FROM HRQueryMast WHERE QuerySub = 'Notes refused'"));
+        }
+        finally { site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE QuerySub = 'Notes refused'"); }
     }
 
     [Fact]
