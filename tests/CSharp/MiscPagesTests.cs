@@ -52,6 +52,11 @@ public class MiscPagesTests
         Assert.Contains("Leave Type : CL", list.Html); // the leave's name, not the application's kind
         var detail = b.Post(eventTarget: P + "ListView1$ctl01$lnkViewDetail");
         Assert.Contains("Family function", detail.Text("ctl00_BodyContentPlaceHolder_lblRemark"));
+        // The page's startup call (ShowArrow1, MasterPg.js) leaves the box one arrow, as hdnShowHide says.
+        string startup = System.Text.RegularExpressions.Regex.Match(detail.Html, @"ShowArrow\w*\(\)").Value;
+        string showHide = detail.Document.GetElementById("ctl00_BodyContentPlaceHolder_hdnShowHide").GetAttribute("value");
+        Assert.Equal("|none", site.Node("{imgDownArrow:{style:{}},imgUparrow:{style:{}},hdnShowHide:{value:'" + showHide + "'}}",
+            startup + ";process.stdout.write(els.imgDownArrow.style.display+'|'+els.imgUparrow.style.display)"));
         b.Post(new Dictionary<string, string> { [P + "chkAgree_DisAgree"] = "on" }, eventTarget: P + "chkAgree_DisAgree");
         var saved = b.Post(new Dictionary<string, string> { [P + "txtApprRemark"] = "Will cover" }, button: P + "btnSave");
         Assert.Equal("", saved.Text("ctl00_BodyContentPlaceHolder_lblErrMsg"));

@@ -324,15 +324,20 @@ Public Class EmpLeaveAppTests
 
     <Fact>
     Public Sub VirtualPlBalanceAddsTheMonthlyIncrementsUpToTheLastWorkingDay()
-        ' Shown on, the PL closing balance grows by Ravi's increment (1.5, 44_leaveapprove.sql) for each month from the last processed one to the from date.
+        ' Shown on, the PL closing balance grows by Ravi's increment (1.5, 44_leaveapprove.sql) for each month from the last processed one to the from date,
+        ' shown as the form loads (from today) and as the dates change.
         Value("UPDATE WebUserSetup SET ShowVirtualBalforPL = 'Y'")
         Try
+            Dim shown = Function(b As Browser) CDbl(b.Text(P & "lblVirtualPLBal")) - CDbl(b.Text(P & "lblClosePL"))
             Dim virtualBal = Function(from As Date)
                                  Dim b = Form("L")
-                                 RunScript(b, ("txtFromDate", Fmt(from), "onchange"), ("txtToDate", Fmt(from), "onchange"), ("dpType1", "Full", "onchange"))
-                                 Return CDbl(b.Text(P & "lblVirtualPLBal")) - CDbl(b.Text(P & "lblClosePL"))
+                                 RunScript(b, ("txtFromDate", Fmt(from), "onchange"), ("txtToDate", Fmt(from), "onchange"))
+                                 Return shown(b)
                              End Function
-            Dim processed = Date.Parse(Form("L").Document.GetElementById(P & "hdnLastProcessDate").GetAttribute("value"), CultureInfo.InvariantCulture)
+            Dim loaded = Form("L")
+            Dim processed = Date.Parse(loaded.Document.GetElementById(P & "hdnLastProcessDate").GetAttribute("value"), CultureInfo.InvariantCulture)
+            RunScript(loaded)
+            Assert.Equal(If(Today > processed, DateDiff(DateInterval.Month, processed, Today), 0) * 1.5, shown(loaded))
             Assert.Equal(3.0, virtualBal(processed.AddDays(1).AddMonths(1).AddDays(14)))
             ' One who has resigned gets the increments up to his last working day only.
             ResignDate(processed.AddDays(1).AddMonths(1).AddDays(-1).ToString("yyyy-MM-dd 00:00:00.000"))

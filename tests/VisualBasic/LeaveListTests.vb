@@ -121,8 +121,8 @@ Public Class LeaveListTests
         Try
             Dim b = SelectLeave(Follow("leavecancel", "navApply"), "7705")
             Assert.Equal((Day(-70), "Reason : House shifting"), (b.Text(P & "lblFromDtExd"), b.Text(P & "lblReasonexd")))
-            ' The form's own script (MasterPg.js) lets Save through: the page has no leave name box (hdnUserType) to fill.
-            Assert.Equal("true", New EmpLeaveAppTests(site).RunScript(b, ("txtFromDate", Day(-70), "onchange"), ("btnSave", Nothing, "onclick")).Last())
+            ' The form's own script (MasterPg.js) counts the days and lets Save through: the page has no leave name box (hdnUserType) or virtual PL balance.
+            Assert.Equal("true", New EmpLeaveAppTests(site).RunScript(b, ("txtFromDate", Day(-70), "onchange"), ("dpType1", "Full", "onchange"), ("btnSave", Nothing, "onclick")).Last())
             b = Save(b, Day(-70), Day(-70))
             Assert.Equal("/Leave/LeaveCancelList.aspx", b.Url.AbsolutePath)
             Assert.Equal("I", CStr(site.Scalar("HRDB", "SELECT AppStatus FROM LeaveApp WHERE RefTransNo = 7705")))

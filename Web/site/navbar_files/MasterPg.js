@@ -41,6 +41,7 @@ function ValidateDate(id) {
     var box = LeaveField(id);
     if (box.value != '' && isNaN(Date.parse(box.value))) { alert('Invalid date.'); box.value = ''; return; }
     CalcLeaveDays('txtFromDate', 'txtToDate', 'lblDays', 'dpType1', 'dpType2', 'hdnWeeklyOff', 'hdnPH', 'hdnWeeklyOffDays');
+    GetVirtualLeave();
 }
 // EmpLeaveApp: the server's startup scripts name controls by parntId; the chosen leave fills the hidden program type (dpLeaveType) and the
 // company's name of it (hdnUserType, where rendered), a chosen substitute asks for his approval; the days go to the leave's box and its closing balance
@@ -65,9 +66,10 @@ function ValidateForm() {
     if (substitute) substitute.value = member && member.value ? 'Y' : 'N';
     return true;
 }
-// The virtual PL balance at the from date (the page's GetVirtualLeave method).
+// The virtual PL balance at the from date (the page's GetVirtualLeave method), where the form shows it (on load and as the dates change).
 function GetVirtualLeave() {
-    if (LeaveField('hdnShowVirtualBalforPL').value != 'Y') return;
+    var show = LeaveField('hdnShowVirtualBalforPL');
+    if (!show || show.value != 'Y') return;
     var arg = { ShowVirtualBalforPL: 'Y', AppliedFromDate: LeaveField('txtFromDate').value, IncrementValue: LeaveField('hdnIncrementValue').value,
         LastProcessDate: LeaveField('hdnLastProcessDate').value, ClosingPL: LeaveField('lblClosePL').innerText, PeriodFromDate: LeaveField('hdnPeriodFromDate').value,
         PeriodToDate: LeaveField('hdnPeriodToDate').value, LastWorkingDate: LeaveField('hdnLastWorkingDate').value };
@@ -297,7 +299,7 @@ function showMyText() {
     var list = LeaveField('drpLeaveReason');
     document.getElementById('divLeaveReasonDisp').innerText = list.selectedIndex > 0 ? list.options[list.selectedIndex].text : '';
 }
-window.addEventListener('load', function () { ShowLeaveTypeInfo(); });
+window.addEventListener('load', function () { ShowLeaveTypeInfo(); GetVirtualLeave(); });
 // TrainingList (066): the filter form opens and closes and stays open across its postbacks; the pre-training questionnaire link follows
 // the willingness; "Click here" opens the questionnaire at once; the row link notes its row; commitments need both dates in order.
 function toggleFilterForm() {
@@ -352,3 +354,11 @@ function SaveDocument() {
 function validateOneChk(chk) {
     if (chk.checked) Array.prototype.forEach.call(document.querySelectorAll('.onlyOneChk input'), function (c) { if (c !== chk) c.checked = false; });
 }
+// TeamMemberAppr (013): the opened application's box shows one of its arrows, as hdnShowHide says (1 up, else down): ShowArrow after the list's
+// choice, ShowArrow1 after the box's own postbacks.
+function ShowArrow() {
+    var up = (LeaveField('hdnShowHide') || {}).value == '1', down = LeaveField('imgDownArrow'), upArrow = LeaveField('imgUparrow');
+    if (down) down.style.display = up ? 'none' : '';
+    if (upArrow) upArrow.style.display = up ? '' : 'none';
+}
+function ShowArrow1() { ShowArrow(); }
