@@ -26,28 +26,33 @@ listener.Start();
 Console.WriteLine("listening");
 while (true)
 {
-    using var client = listener.AcceptTcpClient();
-    // A client that closes its connection early (reset, broken pipe) ends its own request only.
-    try
+    var client = listener.AcceptTcpClient();
+    // Each client is served on its own: one that keeps its connection open without asking (a browser's spare connection) holds up no other, and one
+    // that closes it early (reset, broken pipe) ends its own request only.
+    Task.Run(() =>
     {
-        var stream = client.GetStream();
-        var reader = new StreamReader(stream, Encoding.ASCII);
-        string requestLine = reader.ReadLine() ?? "", line;
-        while (!string.IsNullOrEmpty(line = reader.ReadLine())) { }
-        var target = requestLine.Split(' ').Skip(1).FirstOrDefault() ?? "/";
-        var query = System.Web.HttpUtility.ParseQueryString(target.Contains('?') ? target[(target.IndexOf('?') + 1)..] : "");
-        string status = "200 OK", body;
-        if (double.TryParse(query["lat"], NumberStyles.Float, CultureInfo.InvariantCulture, out var lat) && double.TryParse(query["lon"], NumberStyles.Float, CultureInfo.InvariantCulture, out var lon))
-            body = "{\"name\":\"" + places.MinBy(p => Km(lat, lon, p.Lat, p.Lon)).Name + "\"}";
-        else
+        using (client)
+        try
         {
-            status = "400 Bad Request";
-            body = "{\"error\":\"lat and lon are required\"}";
+            var stream = client.GetStream();
+            var reader = new StreamReader(stream, Encoding.ASCII);
+            string requestLine = reader.ReadLine() ?? "", line;
+            while (!string.IsNullOrEmpty(line = reader.ReadLine())) { }
+            var target = requestLine.Split(' ').Skip(1).FirstOrDefault() ?? "/";
+            var query = System.Web.HttpUtility.ParseQueryString(target.Contains('?') ? target[(target.IndexOf('?') + 1)..] : "");
+            string status = "200 OK", body;
+            if (double.TryParse(query["lat"], NumberStyles.Float, CultureInfo.InvariantCulture, out var lat) && double.TryParse(query["lon"], NumberStyles.Float, CultureInfo.InvariantCulture, out var lon))
+                body = "{\"name\":\"" + places.MinBy(p => Km(lat, lon, p.Lat, p.Lon)).Name + "\"}";
+            else
+            {
+                status = "400 Bad Request";
+                body = "{\"error\":\"lat and lon are required\"}";
+            }
+            var bytes = Encoding.UTF8.GetBytes(body);
+            // The browser asks from the site's own address: the answer allows any origin.
+            stream.Write(Encoding.ASCII.GetBytes($"HTTP/1.1 {status}\r\nContent-Type: application/json\r\nAccess-Control-Allow-Origin: *\r\nContent-Length: {bytes.Length}\r\nConnection: close\r\n\r\n"));
+            stream.Write(bytes);
         }
-        var bytes = Encoding.UTF8.GetBytes(body);
-        // The browser asks from the site's own address: the answer allows any origin.
-        stream.Write(Encoding.ASCII.GetBytes($"HTTP/1.1 {status}\r\nContent-Type: application/json\r\nAccess-Control-Allow-Origin: *\r\nContent-Length: {bytes.Length}\r\nConnection: close\r\n\r\n"));
-        stream.Write(bytes);
-    }
-    catch (IOException) { }
+        catch (IOException) { }
+    });
 }

@@ -61,7 +61,7 @@ public class LocationTests
     static string Node(string page, string code)
     {
         string script = "const f = JSON.parse(process.env.PAGE); Object.assign(global, f); global.window = { addEventListener() {} }; global.navigator = {};"
-            + "global.document = { addEventListener() {}, querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null, getElementById: id => f[id] || null,"
+            + "global.document = { addEventListener() {}, querySelector: s => f[/\\$=\"(\\w+)\"/.exec(s)[1]] || null, getElementById: id => f[id] || null, querySelectorAll: () => f.rows || [],"
             + " createElement: () => ({ getContext: () => ({ drawImage() {} }), toDataURL: t => 'data:' + t + ';base64,/9j/2wBD' }) };"
             + "eval(require('fs').readFileSync('Web/site/navbar_files/MasterPg.js', 'utf8'));"
             + "(async () => { " + code + " process.stdout.write(JSON.stringify(Object.fromEntries(Object.entries(f).map(([k, v]) => [k, v.value])))); })();";
@@ -170,7 +170,8 @@ public class LocationTests
         }
     }
 
-    // A body temperature above the maximum is saved with the mark; the clock list it returns to warns of it by its startup script, run here with the served MasterPg.js.
+    // A body temperature above the maximum is saved with the mark; the clock list it returns to warns of it by its startup script, run here with the served MasterPg.js,
+    // which shows the warning the stylesheet hides.
     [Fact]
     public void MarkAboveTheMaximumTemperatureIsSavedAndWarned()
     {
@@ -185,6 +186,9 @@ public class LocationTests
             var shown = JsonSerializer.Deserialize<Dictionary<string, string>>(Node("{\"snackbar\":{\"value\":\"\"}}",
                 "global.Sys = { Application: { initialize() {} } };\n" + startup + "\nsnackbar.value = snackbar.className;"));
             Assert.Equal("show", shown["snackbar"]);
+            // The page's stylesheets keep the warning hidden until then.
+            var css = string.Concat(b.Document.QuerySelectorAll("link[rel=stylesheet]").Select(l => site.NewBrowser().Get(l.GetAttribute("href").TrimStart('/')).Html));
+            Assert.Contains("#snackbar { visibility: hidden; }\n#snackbar.show { visibility: visible; }", css);
             Decide("R");
         }
         finally
@@ -193,8 +197,8 @@ public class LocationTests
         }
     }
 
-    // Clients of the reverse-geocoding service (the address the clock page is given) that reset their connection before the answer leave it and the site
-    // running: the next clock still gets its place name.
+    // Clients of the reverse-geocoding service (the address the clock page is given) that reset their connection before the answer, or hold one idle, leave it
+    // and the site running: the next clock still gets its place name.
     [Fact]
     public void ClientsLeavingTheGeocoderEarlyLeaveTheSiteRunning()
     {
@@ -204,6 +208,9 @@ public class LocationTests
         foreach (var request in new[] { "GET /?lat=19.075", "GET /?lat=19.075&lon=72.875 HTTP/1.1\r\n\r\n" })
             using (var client = new TcpClient(geo.Host, geo.Port) { LingerState = new LingerOption(true, 0) })
                 client.GetStream().Write(Encoding.ASCII.GetBytes(request));
+        // A client that keeps its connection open without asking (a browser's spare connection) holds up no other.
+        using (new TcpClient(geo.Host, geo.Port))
+            Assert.Equal("{\"name\":\"Kurla, Mumbai\"}", new System.Net.Http.HttpClient { Timeout = TimeSpan.FromSeconds(10) }.GetStringAsync(geo + "?lat=19.075&lon=72.875").Result);
         Clock(Next(), "19.075", "72.875");
         Assert.Equal("[Mumbai Office]-Kurla, Mumbai", site.Scalar("HRDB", string.Format(Latest, "locationInfo")));
         Decide("R");
@@ -253,6 +260,23 @@ public class LocationTests
             site.Scalar("HRDB", "UPDATE WorkFlow_Log SET Action_ID = 0, Apr_Emp_Code_Actual = NULL, Feedback_Apr = NULL WHERE WorkModule_ID = 11 AND App_ID = 1");
             site.Scalar("HRDB", Punch, ("$d", DateTime.Today.ToString("yyyy-MM-dd")));
         }
+    }
+
+    // The approval list's startup script (FilterData, run here with the served MasterPg.js) makes its search box show the marks that hold its text.
+    [Fact]
+    public void ApproverSearchesTheMarksList()
+    {
+        var a = site.NewBrowser();
+        a.Get("TestSession.aspx?as=manager");
+        a.Get("HodReqHome.aspx?cl=" + Enc("attendance"));
+        a.Get(a.Document.GetElementById(P + "navRecent").GetAttribute("href").TrimStart('/'));
+        var startup = a.Document.QuerySelectorAll("script:not([src])").Select(e => e.TextContent).Single(t => t.Contains("FilterData"));
+        var rows = a.Document.QuerySelectorAll("#" + P + "pnlList .leaveRow").Select(r => new { textContent = r.TextContent, style = new { display = "" } }).ToArray();
+        var shown = JsonSerializer.Deserialize<Dictionary<string, string>>(Node(JsonSerializer.Serialize(new { txtSearch = new { value = "" }, shown = new { value = "" }, rows }),
+            "global.Sys = { Application: { initialize() {} } };\n" + startup + "\nconst count = t => { txtSearch.value = t; txtSearch.oninput(); return rows.filter(r => r.style.display != 'none').length; };"
+            + " shown.value = count('nobody') + ' ' + count('ravi KUMAR');"));
+        Assert.Equal("0 " + rows.Length, shown["shown"]);
+        Assert.NotEmpty(rows);
     }
 
     const string Punch = "DELETE FROM SwipeData WHERE emp_code = 1001 AND date(Dt) = $d AND strftime('%H:%M:%S', Entry_Time) = (SELECT strftime('%H:%M:%S', EntryDate) FROM Attendence WHERE SrNo = 1) AND In_Out = 'In'";

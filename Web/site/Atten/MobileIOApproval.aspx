@@ -8,6 +8,7 @@
     <asp:MultiView ID="MultiView1" runat="server">
         <asp:View ID="View1" runat="server">
             <asp:Panel ID="pnlList" runat="server">
+                <asp:TextBox ID="txtSearch" runat="server" placeholder="Search" />
                 <asp:Repeater ID="Repeater1" runat="server" OnItemCommand="Repeater1_ItemCommand" OnItemDataBound="Repeater1_ItemDataBound">
                     <ItemTemplate>
                         <div class="leaveRow">

@@ -221,6 +221,14 @@ function showSnackBar() {
     bar.className = 'show';
     setTimeout(function () { bar.className = ''; }, 5000);
 }
+// MobileIOApproval (084): the list shows the marks whose text holds what the search box holds (FilterData, the page's startup script, at each load).
+function FilterData() {
+    var box = LeaveField('txtSearch');
+    if (box) box.oninput = function () {
+        var t = box.value.toLowerCase();
+        Array.prototype.forEach.call(document.querySelectorAll('[id$=pnlList] .leaveRow'), function (r) { r.style.display = r.textContent.toLowerCase().indexOf(t) < 0 ? 'none' : ''; });
+    };
+}
 function RoundDecimalVal(places, id) {
     var box = LeaveField(id);
     box.value = (Number(box.value) || 0).toFixed(places);
