@@ -24,25 +24,19 @@ public class TrainingTests
         return b;
     }
 
-    // The page's stray closing tags (its lost static HTML held their openers) end the form early for the test's parser; a browser still posts
-    // the fields after them, as here.
-    static Dictionary<string, string> Form(Browser b, Dictionary<string, string> fields)
-    {
-        fields["__EVENTVALIDATION"] = b.Document.GetElementById("__EVENTVALIDATION").GetAttribute("value");
-        return fields;
-    }
-
     // The apply page as the training home links it, a topic chosen (its trainings come with it).
     Browser Apply(string who, string topic = "1")
     {
         var b = Session(who);
         b.Get("EmpReqHome.aspx?cl=" + Enc("training"));
         b.Get(b.Document.GetElementById(P + "navApply").GetAttribute("href").TrimStart('/'));
-        return b.Post(Form(b, new() { [N + "drpTrainingTopic"] = topic }), eventTarget: N + "drpTrainingTopic");
+        // The form's hidden fields lie inside it, as a browser posts them: no form tag the generated page nests in it ends it before them.
+        Assert.True(b.Html.IndexOf("</form>") > b.Html.IndexOf("name=\"__EVENTVALIDATION\""));
+        return b.Post(new Dictionary<string, string> { [N + "drpTrainingTopic"] = topic }, eventTarget: N + "drpTrainingTopic");
     }
 
     static Browser Save(Browser b, string training) =>
-        b.Post(Form(b, new() { [N + "drpTrainingTopic"] = "1", [N + "drpTrainingName"] = training, [N + "txtRemark"] = "Want to lead better" }), button: N + "btnSave");
+        b.Post(new Dictionary<string, string> { [N + "drpTrainingTopic"] = "1", [N + "drpTrainingName"] = training, [N + "txtRemark"] = "Want to lead better" }, button: N + "btnSave");
 
     // The topic's open trainings, less the one he already asked for (Coaching Basics, in process).
     [Fact]
