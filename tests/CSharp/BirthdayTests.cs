@@ -1,5 +1,7 @@
 using System;
 using System.Collections.Generic;
+using System.Diagnostics;
+using System.Linq;
 using Site;
 using Xunit;
 
@@ -52,5 +54,19 @@ public class BirthdayTests
         if (DateTime.Today is { Month: 2, Day: 29 }) Assert.DoesNotContain("Kavya Menon", b.Html);
         else Assert.Contains("Kavya Menon", b.Html);
         Assert.DoesNotContain("Arjun Patel", b.Html);
+    }
+
+    // Notifications not allowed (a browser's default): the page's script prompts with swal, which a script the page links (the master's SweetAlert) defines, run in node.
+    [Fact]
+    public void WorkAnniversaryListLinksTheSweetAlertItsPromptCalls()
+    {
+        var b = Open("employee", "WorkAnniversaryList.aspx");
+        Assert.Contains("swal({", b.Html);
+        var node = Process.Start(new ProcessStartInfo("node") { RedirectStandardInput = true, RedirectStandardOutput = true });
+        node.StandardInput.Write("global.window = global; global.document = {};" + string.Concat(b.Document.QuerySelectorAll("script[src]").Select(s =>
+            "try { (0, eval)(" + System.Text.Json.JsonSerializer.Serialize(site.NewBrowser().Get(s.GetAttribute("src")).Html) + "); } catch (e) {}\n")) + "process.stdout.write(typeof swal); process.exit();");
+        node.StandardInput.Close();
+        Assert.Equal("function", node.StandardOutput.ReadToEnd());
+        Assert.Contains(".sweet-alert", site.NewBrowser().Get(b.Document.QuerySelector("link[href$='sweetalert.css']").GetAttribute("href")).Html);
     }
 }
