@@ -51,6 +51,15 @@ public class OvertimeTests
         Assert.Equal("* In OT Hours Decimal value can not be greater than 59.", b.Text(P + "lblErrMsg"));
     }
 
+    // Anita Sharma (1002) has no OT approvers: the apply page says so (its category list, left without a select command, gives no data).
+    [Fact]
+    public void ApplyWithoutApproversSaysSo()
+    {
+        var b = Open("manager", "../../EmpReqHome.aspx?cl=" + Enc("ot"));
+        b.Get(b.Document.GetElementById(P + "navApply").GetAttribute("href"));
+        Assert.Equal("Approvers are not properly defined for you, Contact your administrator.", b.Text(P + "lblErrMsg"));
+    }
+
     // The approver's list of a status and the field-name prefix of the request's item.
     (Browser, string) Approvals(string status, string reqId)
     {
