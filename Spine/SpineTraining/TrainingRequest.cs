@@ -45,8 +45,17 @@ namespace SpineTraining
 
         /// <summary>The approver's list of requests for a report type, with the employee, topic and training names.</summary>
         public void GetAdminSql(SqlDataSource ds, string reportType, string empCode, bool a4, bool a5) =>
-            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.Training, "TrainingRequest", "ReqNo", reportType, empCode, columns: "TrainingRequest.*, e.emp_t_code, e.emp_name AS Emp_Name, "
-                + "(SELECT t.TopicName FROM TrainingTopic t WHERE t.TopicId = TrainingRequest.TopicId) AS TopicName, (SELECT m.TR_NAME FROM TrainingMast m WHERE m.TR_ID = TrainingRequest.TR_ID) AS TR_NAME");
+            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.Training, "TrainingRequest", "ReqNo", reportType, empCode, columns: Columns);
+
+        /// <summary>The employee's own requests for a report type, by their latest stage (as his OT list), with the topic and training names.</summary>
+        public void GetEmpSql(SqlDataSource ds, string reportType, int empCode)
+        {
+            WorkFlowRules.ApproverList(ds, provider, WorkFlowRules.Modules.Training, "TrainingRequest", "ReqNo", reportType, empCode.ToString(), " AND TrainingRequest.Emp_code = @p4", true, Columns);
+            ds.SelectParameters.Add("p4", TypeCode.Int32, empCode.ToString());
+        }
+
+        const string Columns = "TrainingRequest.*, e.emp_t_code, e.emp_name AS Emp_Name, "
+            + "(SELECT t.TopicName FROM TrainingTopic t WHERE t.TopicId = TrainingRequest.TopicId) AS TopicName, (SELECT m.TR_NAME FROM TrainingMast m WHERE m.TR_ID = TrainingRequest.TR_ID) AS TR_NAME";
 
         /// <summary>Loads the request ReqNo.</summary>
         public void FillTrainingRequest()

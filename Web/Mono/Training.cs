@@ -18,3 +18,12 @@ public partial class Training_TrainingList
 {
     public new System.Web.UI.ValidateRequestMode ValidateRequestMode { get; set; }
 }
+
+public partial class Training_TrainingReqList
+{
+    protected override void OnInit(System.EventArgs e)
+    {
+        var created = SqlDataSource1.SelectParameters;
+        base.OnInit(e);
+    }
+}

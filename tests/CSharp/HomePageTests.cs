@@ -75,8 +75,6 @@ public class HomePageTests
         var menu = Menu(b);
         Assert.Equal(new[] { "Leave", "Leave Cancellation", "Outdoor Duty", "CO+", "Swipe", "Shift Change", "Training", "Time Sheet", "Travel", "Expense", "Short Time Off", "OT",
             "Survey", "Query Desk", "Virtual ID Card", "My Attendance" }, menu.TakeWhile(m => !m.Name.EndsWith("Approvals")).Select(m => m.Name));
-        // The training request list: no file of the program holds that page.
-        var notYetBuilt = new[] { "/Training/TrainingReqList.aspx" };
         var seen = new System.Collections.Generic.HashSet<string>();
         foreach (var (name, href) in menu.Where(m => m.Href.Contains("/EmpReqHome.aspx")))
         {
@@ -84,7 +82,7 @@ public class HomePageTests
             Served(hub, name);
             Assert.NotEqual("", hub.Text(P + "lblHeader"));
             foreach (var a in hub.Document.QuerySelectorAll("a[id^=" + P + "nav]").Select(a => a.GetAttribute("href")).Where(h => h != "#" && seen.Add(new Uri(h).AbsolutePath)).ToArray())
-                if (!notYetBuilt.Any(a.Contains)) Served(hub.Get(a), name + " " + a);
+                Served(hub.Get(a), name + " " + a);
         }
         Assert.Contains("/Leave/EmpLeaveApp.aspx", seen);
         Assert.Contains("/myloc.aspx", seen);

@@ -107,6 +107,19 @@ public class TrainingTests
         Assert.False(b.Has(P + "pnlEdit"));
     }
 
+    // The training home's status links list his own requests (Training/TrainingReqList.aspx): Ravi's approved one, none rejected.
+    [Fact]
+    public void EmployeeListsHisRequestsByStatus()
+    {
+        var b = Session("employee").Get("EmpReqHome.aspx?cl=" + Enc("training"));
+        string rejected = b.Document.GetElementById(P + "navRejected").GetAttribute("href").TrimStart('/');
+        b.Get(b.Document.GetElementById(P + "navApproved").GetAttribute("href").TrimStart('/'));
+        Assert.Equal("Approved Applications", b.Text(P + "lblHeader"));
+        Assert.Equal(new[] { "Fire Safety" }, Names(b));
+        Assert.Contains("Go ahead", b.Html);
+        Assert.Equal("Details not found.", b.Get(rejected).Text(P + "lblMsg"));
+    }
+
     // My trainings (Training/TrainingList.aspx): Vikram Das (1006) is invited to Coaching Basics, attended Fire Safety, and First Aid is locked (66_traininglist.sql).
     const string L = N + "ListView1$";
 
