@@ -287,7 +287,7 @@ using SpineCommon;
         protected void btnSave_Click(object sender, EventArgs e)
         {
             CheckBox chkItem = null;
-            bool isSelected = false;
+            bool isSelected = false, isSaved = false;
             objSwipe = new SpineAttendance.SwipeRequest();
             objSwipe.RequestForShift = true;
 
@@ -328,7 +328,7 @@ using SpineCommon;
                     if (!(MaxApprovalLevel != 0 && objWorkFlow.ValidateApplicationApproverCheck(Convert.ToInt32(objSwipe.EmpCode), Convert.ToInt32(SpineWorkFlow.WorkFlowRules.Modules.mdlShiftChange), MaxApprovalLevel)))
                     {
                         lblErrMsg.Text = "Can not take action for Employee [#EmployeeName - #EmployeeCode] as Approver are not properly defined, Contact your administrator.".Replace("#EmployeeName", HttpUtility.HtmlEncode(hdnemp_name.Value)).Replace("#EmployeeCode", HttpUtility.HtmlEncode(hdnemp_t_code.Value));
-                        return;
+                        break;
                     }
 
                     objSwipe.FinalApproverEmpCode = General.GetCurrentEmp();
@@ -378,13 +378,21 @@ using SpineCommon;
                     }
                     else
                     {
-                        Response.Redirect("~/HodReqHome.aspx?cl=" + General.EncodeData("ApproveShift"), false);
+                        isSaved = true;
                     }
                 }   
             }
             if (isSelected == false)
             {
                 lblErrMsg.Text = "* Please Select Atleast One Record";
+            }
+            else if (isSaved && lblErrMsg.Text == "")
+            {
+                Response.Redirect("~/HodReqHome.aspx?cl=" + General.EncodeData("ApproveShift"), false);
+            }
+            else if (isSaved)
+            {
+                FillList();
             }
 
         }
