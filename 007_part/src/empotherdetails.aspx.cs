@@ -90,14 +90,14 @@ public partial class EmpOtherDetails : System.Web.UI.Page
                             if (Convert.ToString(myds.Tables[0].Columns[j].ColumnName).ToLower() == "organizations")
                             {
                                 sb.Append("<td>");
-                                sb.Append(myds.Tables[0].Rows[i]["Organizations"].ToString());
+                                sb.Append(HttpUtility.HtmlEncode(myds.Tables[0].Rows[i]["Organizations"].ToString()));
                                 sb.Append("</td>");
 
                             }
                             else if (Convert.ToString(myds.Tables[0].Columns[j].ColumnName).ToLower() == "post")
                             {
                                 sb.Append("<td>");
-                                sb.Append(myds.Tables[0].Rows[i]["Post"].ToString());
+                                sb.Append(HttpUtility.HtmlEncode(myds.Tables[0].Rows[i]["Post"].ToString()));
                                 sb.Append("</td>");
                             }
                             else if (Convert.ToString(myds.Tables[0].Columns[j].ColumnName).ToLower() == "duration")
