@@ -129,7 +129,7 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
         ListView1.DataBind();
 
         DataSourceSelectArguments args = new DataSourceSelectArguments();
-        ds = (DataSet)SqlDataSource1.Select(args);
+        ds = ((DataView)SqlDataSource1.Select(args)).Table.DataSet;
     }
 
     protected void btnBack_Click(object sender, EventArgs e)
@@ -592,6 +592,8 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                         System.Data.SqlClient.SqlCommand mySqlCommand;
                         SqlConnection SqlConn = new SqlConnection();
                         SqlConn = SysParam.OpenSqlConnection();
+                        try
+                        {
                         SqlTransaction trans = SqlConn.BeginTransaction();
 
                         mySqlCommand = new System.Data.SqlClient.SqlCommand(objSysParam.getSysparameterValue("UpdateLeaveRequest"), SqlConn, trans);
@@ -609,7 +611,6 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                         adap.SelectCommand = mySqlCommand;
                         adap.Fill(DS1, "tblItem");
 
-                        mySqlCommand.ExecuteNonQuery();
                         trans.Commit();
 
                         if (DS1.Tables[0] != null)
@@ -759,6 +760,11 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                         }
 
 
+                        }
+                        finally
+                        {
+                            SqlConn.Close();
+                        }
                     }
                     else
                     {
@@ -767,7 +773,7 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                     }
                 }
 
-                if (!IsLeaveRequUpdate || ApprovedStatus != 2)
+                if (!(WorkFlowAuto == true && Convert.ToString(cboStatus.SelectedItem.Value) != "" && (IsLeaveRequUpdate || ApprovedStatus == 2)))
                 {
 
                     objResult.FilterStatus = Convert.ToInt32(hdnReqestFilter.Value);
@@ -1222,12 +1228,13 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                                 OutTime = dtGetTimeDiff.Rows[0]["OutTime"].ToString();
                                 if (InTime != "") InTime = InTime.Substring(0, 2) + "/" + InTime.Substring(2, 2);
                                 if (OutTime != "") OutTime = OutTime.Substring(0, 2) + "/" + OutTime.Substring(2, 2);
+                                if (InTime != "" && OutTime != "")
                                 objWork.SaveTECalculation(Convert.ToInt32(Session["Comp_Code"]), Session["UserCode"].ToString(), objSubstitute.WorkingEmpCode, SysPara.ConvertDate(nextday.ToString()),
                                   Convert.ToInt32(InTime.Substring(0, 2)), Convert.ToInt32(InTime.Substring(3, 2)), Convert.ToInt32(OutTime.Substring(0, 2)), Convert.ToInt32(OutTime.Substring(3, 2)),
                                1, 0, "N", 1, 0, Session["General.PreShiftTimeMins"].ToString(), Session["General.PostShiftTimeMins"].ToString(),
                                Session["General.LatecomMins"].ToString(), Session["General.OutTimeMins"].ToString(), Session["General.InTimeMins"].ToString());
-                                DateTime FromDate2 = SysPara.ConvertDate1(objSubstitute.WorkingEmpCode);
-                                DateTime ToDate2 = SysPara.ConvertDate1(objSubstitute.WorkingEmpCode);
+                                DateTime FromDate2 = nextday;
+                                DateTime ToDate2 = nextday;
                                 objWork.SaveNightuptoSelectedDate(objSubstitute.WorkingEmpCode, Convert.ToInt32(Session["Comp_Code"].ToString()), Session["UserCode"].ToString(), FromDate2, ToDate2, false);
                             }
 
@@ -1239,17 +1246,18 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                                 OutTime = dtGetTimeDiff1.Rows[0]["OutTime"].ToString();
                                 if (InTime != "") InTime = InTime.Substring(0, 2) + "/" + InTime.Substring(2, 2);
                                 if (OutTime != "") OutTime = OutTime.Substring(0, 2) + "/" + OutTime.Substring(2, 2);
+                                if (InTime != "" && OutTime != "")
                                 objWork.SaveTECalculation(Convert.ToInt32(Session["Comp_Code"]), Session["UserCode"].ToString(), objSubstitute.AdjustedEmpCode, SysPara.ConvertDate(nextday.ToString()),
                                   Convert.ToInt32(InTime.Substring(0, 2)), Convert.ToInt32(InTime.Substring(3, 2)), Convert.ToInt32(OutTime.Substring(0, 2)), Convert.ToInt32(OutTime.Substring(3, 2)),
                                1, 0, "J", 1, 0, Session["General.PreShiftTimeMins"].ToString(), Session["General.PostShiftTimeMins"].ToString(),
                                Session["General.LatecomMins"].ToString(), Session["General.OutTimeMins"].ToString(), Session["General.InTimeMins"].ToString());
-                                DateTime FromDate2 = SysPara.ConvertDate1(objSubstitute.AdjustedEmpCode);
-                                DateTime ToDate2 = SysPara.ConvertDate1(objSubstitute.AdjustedEmpCode);
+                                DateTime FromDate2 = nextday;
+                                DateTime ToDate2 = nextday;
                                 objWork.SaveNightuptoSelectedDate(objSubstitute.AdjustedEmpCode, Convert.ToInt32(Session["Comp_Code"].ToString()), Session["UserCode"].ToString(), FromDate2, ToDate2, false);
                             }
                         }
 
-                        DataTable DtRcBalHr = (DataTable)(objWork.EmpTE_WorkShiftRiseCalan(SysPara.ConvertDate(objSubstitute.WorkingEmpCode), SysPara.ConvertDate(objSubstitute.WorkingEmpCode))).Tables[0];
+                        DataTable DtRcBalHr = (DataTable)(objWork.EmpTE_WorkShiftRiseCalan(SysPara.ConvertDate(objSubstitute.AdjustedFromDate), SysPara.ConvertDate(objSubstitute.AdjustedToDate))).Tables[0];
                         if (DtRcBalHr.Rows.Count > 0)
                         {
                             if (DtRcBalHr.Rows[0]["BalHrs"].ToString() != "")
@@ -1332,12 +1340,13 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                         OutTime = dtGetTimeDiff.Rows[0]["OutTime"].ToString();
                         if (InTime != "") InTime = InTime.Substring(0, 2) + "/" + InTime.Substring(2, 2);
                         if (OutTime != "") OutTime = OutTime.Substring(0, 2) + "/" + OutTime.Substring(2, 2);
+                        if (InTime != "" && OutTime != "")
                         objWork.SaveTECalculation(Convert.ToInt32(Session["Comp_Code"]), Session["UserCode"].ToString(), objSubstitute.WorkingEmpCode, SysPara.ConvertDate(nextday.ToString()),
                           Convert.ToInt32(InTime.Substring(0, 2)), Convert.ToInt32(InTime.Substring(3, 2)), Convert.ToInt32(OutTime.Substring(0, 2)), Convert.ToInt32(OutTime.Substring(3, 2)),
                        1, 0, "N", 1, 0, Session["General.PreShiftTimeMins"].ToString(), Session["General.PostShiftTimeMins"].ToString(),
                        Session["General.LatecomMins"].ToString(), Session["General.OutTimeMins"].ToString(), Session["General.InTimeMins"].ToString());
-                        DateTime FromDate2 = SysPara.ConvertDate1(objSubstitute.WorkingEmpCode);
-                        DateTime ToDate2 = SysPara.ConvertDate1(objSubstitute.WorkingEmpCode);
+                        DateTime FromDate2 = nextday;
+                        DateTime ToDate2 = nextday;
                         objWork.SaveNightuptoSelectedDate(objSubstitute.WorkingEmpCode, Convert.ToInt32(Session["Comp_Code"].ToString()), Session["UserCode"].ToString(), FromDate2, ToDate2, false);
                     }
 
@@ -1349,12 +1358,13 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                         OutTime = dtGetTimeDiff1.Rows[0]["OutTime"].ToString();
                         if (InTime != "") InTime = InTime.Substring(0, 2) + "/" + InTime.Substring(2, 2);
                         if (OutTime != "") OutTime = OutTime.Substring(0, 2) + "/" + OutTime.Substring(2, 2);
+                        if (InTime != "" && OutTime != "")
                         objWork.SaveTECalculation(Convert.ToInt32(Session["Comp_Code"]), Session["UserCode"].ToString(), objSubstitute.AdjustedEmpCode, SysPara.ConvertDate(nextday.ToString()),
                           Convert.ToInt32(InTime.Substring(0, 2)), Convert.ToInt32(InTime.Substring(3, 2)), Convert.ToInt32(OutTime.Substring(0, 2)), Convert.ToInt32(OutTime.Substring(3, 2)),
                        1, 0, "J", 1, 0, Session["General.PreShiftTimeMins"].ToString(), Session["General.PostShiftTimeMins"].ToString(),
                        Session["General.LatecomMins"].ToString(), Session["General.OutTimeMins"].ToString(), Session["General.InTimeMins"].ToString());
-                        DateTime FromDate2 = SysPara.ConvertDate1(objSubstitute.AdjustedEmpCode);
-                        DateTime ToDate2 = SysPara.ConvertDate1(objSubstitute.AdjustedEmpCode);
+                        DateTime FromDate2 = nextday;
+                        DateTime ToDate2 = nextday;
                         objWork.SaveNightuptoSelectedDate(objSubstitute.AdjustedEmpCode, Convert.ToInt32(Session["Comp_Code"].ToString()), Session["UserCode"].ToString(), FromDate2, ToDate2, false);
                     }
                 }
