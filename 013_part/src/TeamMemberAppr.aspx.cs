@@ -42,7 +42,7 @@ public partial class Leave_TeamMemberAppr: System.Web.UI.Page
             hdnIsShowCurrency.Value = objUserSetUp.ShowCurrConvTE;
             btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx" + "?cl=" + General.EncodeData("Substitute");
             lblTopHeader.Text = "Substitute Approver ";
-            lblHeader.Text = Convert.ToString(hdnReqestFilter.Value ?? "");
+            lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value ?? ""));
 
             FillExpenseApproveList();
             ManageView(true);
@@ -86,8 +86,10 @@ public partial class Leave_TeamMemberAppr: System.Web.UI.Page
                     lblDept = (Label)e.Item.FindControl("lbldept");
                     lblGrade = (Label)e.Item.FindControl("lblGrade"); 
                     lblBranch = (Label)e.Item.FindControl("lblBranch");                  
+                    imgEmployee = (HtmlControl)e.Item.FindControl("imgEmployee");
+                    hdnEmpCode = (HiddenField)e.Item.FindControl("hdnEmpCode");
 
-                    if ((imgEmployee != null && lblDesigName != null) && lblDept != null)
+                    if ((imgEmployee != null && lblDesigName != null) && lblDept != null && hdnEmpCode != null)
                     {
                         objempinfo.CallFill_EmpInfo(Convert.ToInt32(Conversion.Val(hdnEmpCode.Value ?? "")));
                         if ((objempinfo.Photo.Trim() != "") && General.CheckFileExists(General.GetUserDataPath(Expense_EmpPhoto,objempinfo.Photo )))
