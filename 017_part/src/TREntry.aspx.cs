@@ -481,7 +481,16 @@ public partial class TravelDesk_TREntry : System.Web.UI.Page, System.Web.Session
                 #endregion
 
                 objTR.TravelReqId = Convert.ToInt32(hdnTravelReqID.Value);
-                objTR.emp_code = Convert.ToInt32(hdnEmpcode.Value);
+                if (objTR.TravelReqId == 0)
+                {
+                    objTR.emp_code = Convert.ToInt32(General.GetCurrentEmp());
+                }
+                else
+                {
+                    TravelRequest objSavedTR = new TravelRequest();
+                    objSavedTR.FillTravelRequest(objTR.TravelReqId);
+                    objTR.emp_code = objSavedTR.emp_code;
+                }
                 objTR.AppStatus = "I";
 
                 //Travel Request Details
@@ -563,6 +572,11 @@ public partial class TravelDesk_TREntry : System.Web.UI.Page, System.Web.Session
 
                 if (hdnCallFrom.Value == "HOD")
                 {
+                    if (objTR.emp_code == Convert.ToInt32(General.GetCurrentEmp()))
+                    {
+                        lblErrMsg.Text = "You can not take action on your own request.";
+                        return;
+                    }
                     objTR.AppStatus = cboStatus.SelectedValue;
                     objTR.AdminFeedback = txtAprRemark.Text;
 
