@@ -27,8 +27,11 @@ public partial class Atten_TimeSheetDailyDetailsList : System.Web.UI.Page
         {
             DataTable TimeSheetProjIds = (DataTable)Session["TimeSheetProjIds"];
 
-            this.txtFromDate.Text = TimeSheetProjIds.Rows[0]["weekFromDt"].ToString();
-            this.txtToDate.Text = TimeSheetProjIds.Rows[0]["weekToDt"].ToString();
+            if (TimeSheetProjIds != null && TimeSheetProjIds.Rows.Count > 0)
+            {
+                this.txtFromDate.Text = TimeSheetProjIds.Rows[0]["weekFromDt"].ToString();
+                this.txtToDate.Text = TimeSheetProjIds.Rows[0]["weekToDt"].ToString();
+            }
 
 
             // Order matters: FillTimeSheet binds drpTimeSheetProjId, whose first value
@@ -36,14 +39,14 @@ public partial class Atten_TimeSheetDailyDetailsList : System.Web.UI.Page
             // replace the week dates taken from the session.
             FillTimeSheet();
             FillTimeSheetProject();
+            // Runs before FillProjectList so that _ActiveEmployeeNo is set when the project list
+            // is requested.
+            FillEmployeeDetails();
             
             FillProjectList();
             // Defaults the actual date to the week start; yyyy-MM-dd gives ten characters, e.g.
             // 2016-03-07, which is longer than the box's MaxLength of 9 on client input.
             this.txtActualDate.Text = Convert.ToDateTime(this.txtFromDate.Text).ToString("yyyy-MM-dd");
-            // Runs after FillProjectList, so the project list is requested while _ActiveEmployeeNo
-            // is still unset on this request.
-            FillEmployeeDetails();
         }
 
 
@@ -167,8 +170,7 @@ public partial class Atten_TimeSheetDailyDetailsList : System.Web.UI.Page
 
         try
         {
-            // Reads the hidden list, whose selection is not changed from drpTimeSheet in the shown
-            // code.
+            // Reads the hidden list, whose selection follows drpTimeSheet when the user changes it.
             objfillProId = objProc.FillDrpTS_ProjectList(drpTimeSheetProjId.SelectedValue);
 
             objfillProId.Fill(objdidTable);
@@ -250,6 +252,7 @@ public partial class Atten_TimeSheetDailyDetailsList : System.Web.UI.Page
 
     protected void drpTimeSheet_SelectedIndexChanged(object sender, EventArgs e)
     {
+        drpTimeSheetProjId.SelectedIndex = drpTimeSheet.SelectedIndex;
         FillTimeSheetProject();
     }
 
