@@ -87,6 +87,8 @@ public partial class EmpProf : System.Web.UI.Page
                 {
 
                     navCTC.HRef = "DownloadDocs.aspx?reqfr=" + General.EncodeData("CTC");
+                    navPayslip.HRef = "DownloadDocs.aspx?reqfr=" + General.EncodeData("payslip");
+                    navTax.HRef = "DownloadDocs.aspx?reqfr=" + General.EncodeData("taxprojection");
                     divLnkCTC.Visible = false;
                 }
 
@@ -122,7 +124,9 @@ public partial class EmpProf : System.Web.UI.Page
                 }
             }
             catch (Exception ex)
-            { }
+            {
+                System.Diagnostics.Trace.TraceError("EmpProf Page_Load: " + ex.ToString());
+            }
 
         }
 
