@@ -183,6 +183,7 @@ public partial class Training_TrainingReq : System.Web.UI.Page, System.Web.Sessi
         }
         catch (Exception)
         {
+            lblErr.Text = " * Request can not be sent.";
         }
     }
 
