@@ -231,8 +231,7 @@ public class homepage : System.Web.UI.Page, IRequiresSessionState
                 if (objView != null)
                 {
                     // This counts rows whose AltStatus is 1. Compute returns 0 for an empty table.
-                    // An empty set of columns would throw, and the catch below would skip the rest
-                    // of the setup.
+                    // An empty set of columns would throw, and the catch below passes it on.
                     SubCount = Convert.ToInt32(objView.ToTable().Compute("count(TransNo)", "AltStatus=1"));// To Show Substitute requisition counts
                 }
                 //Pending Approvals to show in Approval Tab
@@ -526,7 +525,7 @@ public class homepage : System.Web.UI.Page, IRequiresSessionState
             }
             catch (Exception)
             {
-
+                throw;
             }
         }
         // This runs on every request, postbacks included, and outside the try. A failure here is
