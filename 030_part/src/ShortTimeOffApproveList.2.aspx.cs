@@ -126,7 +126,7 @@ public partial class ShortTime_ShortTimeOffApproveList : System.Web.UI.Page
                         ViewState["mApileaveData"] = mApileaveData;
                         if(InsertServiceQue() || Application["serviceque"] == null || Application["serviceque"].ToString() == "")
                             HttpContext.Current.Response.Redirect("~/ShortTime/ShortTimeOffApproveList.aspx", false);
-                            return;
+                        continue;
                         #endregion
                     }
                 }
