@@ -413,6 +413,8 @@ public partial class ShortTime_ShortTimeOffApproveList : System.Web.UI.Page
                                 if (!objShortLeaves.SaveShortLeaveTrans(false, false))
                                 {
                                     lblErrMsg.Text = objShortLeaves.ErrorMsg;
+                                    FillShortTimeOff();
+                                    return;
                                 }
 
 
