@@ -214,6 +214,12 @@ public partial class CandidateMaster : BasePage
             // also clears them for the resume and the other slots.
             Session.Add("FileExtension", null);
             Session.Add("ExtensionOriginal", null);
+
+            hlCanDoc1.Text = "";
+            hlCanDoc1.Visible = false;
+            fuCanDocument1.Visible = true;
+            imgbtnCanDoc1.Visible = false;
+            lblCanDocument1.Visible = true;
         }
         fuCanDocument1.Attributes.Clear();
         fuCanDocument1.Attributes.Add("onChange", "CanDoc1_changed()");
@@ -236,6 +242,12 @@ public partial class CandidateMaster : BasePage
             Session.Add("FileName2", null);
             Session.Add("FileExtension", null);
             Session.Add("ExtensionOriginal", null);
+
+            hlCanDoc2.Text = "";
+            hlCanDoc2.Visible = false;
+            fuCanDocument2.Visible = true;
+            imgbtnCanDoc2.Visible = false;
+            lblCanDocument2.Visible = true;
         }
         fuCanDocument2.Attributes.Clear();
         fuCanDocument2.Attributes.Add("onChange", "CanDoc2_changed()");
@@ -258,6 +270,12 @@ public partial class CandidateMaster : BasePage
             Session.Add("FileName3", null);
             Session.Add("FileExtension", null);
             Session.Add("ExtensionOriginal", null);
+
+            hlCanDoc3.Text = "";
+            hlCanDoc3.Visible = false;
+            fuCanDocument3.Visible = true;
+            imgbtnCanDoc3.Visible = false;
+            lblCanDocument3.Visible = true;
         }
         fuCanDocument3.Attributes.Clear();
         fuCanDocument3.Attributes.Add("onChange", "CanDoc3_changed()");
@@ -280,6 +298,12 @@ public partial class CandidateMaster : BasePage
             Session.Add("FileName4", null);
             Session.Add("FileExtension", null);
             Session.Add("ExtensionOriginal", null);
+
+            hlCanDoc4.Text = "";
+            hlCanDoc4.Visible = false;
+            fuCanDocument4.Visible = true;
+            imgbtnCanDoc4.Visible = false;
+            lblCanDocument4.Visible = true;
         }
         fuCanDocument4.Attributes.Clear();
         fuCanDocument4.Attributes.Add("onChange", "CanDoc4_changed()");
@@ -302,6 +326,12 @@ public partial class CandidateMaster : BasePage
             Session.Add("FileName5", null);
             Session.Add("FileExtension", null);
             Session.Add("ExtensionOriginal", null);
+
+            hlCanDoc5.Text = "";
+            hlCanDoc5.Visible = false;
+            fuCanDocument5.Visible = true;
+            imgbtnCanDoc5.Visible = false;
+            lblCanDocument5.Visible = true;
         }
         fuCanDocument5.Attributes.Clear();
         fuCanDocument5.Attributes.Add("onChange", "CanDoc5_changed()");
@@ -324,7 +354,11 @@ public partial class CandidateMaster : BasePage
             // tgtValues uses "^|$" and "[~]" as field separators. The "@@UserMessageTemplate"
             // prefix marks a template-driven message.
             if (chkDeclaration.Checked == false)
+            {
                 tgtValues = "@@UserMessageTemplate^|$@@Please confirm that the information given is true";
+                lbl_MsgArea.Text = "Please confirm that the information given is true";
+                return;
+            }
             else
                 tgtValues = "Thank you";
 
