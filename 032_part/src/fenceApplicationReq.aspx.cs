@@ -105,6 +105,7 @@ public partial class fenceApplication : System.Web.UI.Page
         catch (Exception exc)
         {
             lblMsg.Visible = false;
+            SpineOperation.ShowMessage(lblErrMsg, "Your request could not be saved. Please check the co-ordinates and try again.", SpineOperation.MessageType.Warning);
             Trace.Write(exc.ToString());
         }
     }
@@ -222,7 +223,7 @@ public partial class fenceApplication : System.Web.UI.Page
         {
             // The list total comes from the rows the select returned, not from the current page.
             hdnTotalRecordCount.Value = e.AffectedRows.ToString();
-            if (listView1.Items.Count == 0)
+            if (e.AffectedRows == 0)
             {
                 SpineOperation.ShowMessage(lblErrMsg1, "No Record found");
             }
