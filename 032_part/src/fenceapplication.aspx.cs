@@ -175,7 +175,7 @@ public partial class fenceApplication : System.Web.UI.Page, System.Web.SessionSt
             objDailyAtten.SEY = Convert.ToDouble(Microsoft.VisualBasic.Conversion.Val(txtSEY.Text));
             objDailyAtten.SWX = Convert.ToDouble(Microsoft.VisualBasic.Conversion.Val(txtSWX.Text));
             objDailyAtten.SWY = Convert.ToDouble(Microsoft.VisualBasic.Conversion.Val(txtSWY.Text));
-            objDailyAtten.emp_code = Convert.ToInt32(hdnEmpCode.Value);
+            objDailyAtten.emp_code = Convert.ToInt32(General.GetCurrentEmp());
             objDailyAtten.FenceCreatedDate = SpineCommon.GlobalFunctions.getDateTimeNow();
             objDailyAtten.FenceReqStatus = 1;
 
@@ -225,7 +225,7 @@ public partial class fenceApplication : System.Web.UI.Page, System.Web.SessionSt
                             lblErrMsg1.Text = "Unable to remove fence " + lblFenceName.Text + ", Since Fence is in use";
                             break;
                         }
-                        objDailyAtten.emp_code = Convert.ToInt32(hdnEmpCode.Value);
+                        objDailyAtten.emp_code = Convert.ToInt32(General.GetCurrentEmp());
                         if (objDailyAtten.DeleteFence(Convert.ToInt32(hdnAppId.Value), true) == false)
                         {
                             blnChanged = false;
