@@ -539,7 +539,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
             }
             else
             {
-                lblQuery.Text += Server.HtmlDecode((hdnQueryText.Value.Length > 100) ? hdnQueryText.Value = hdnQueryText.Value.Substring(0, 100) + "....." : hdnQueryText.Value);
+                lblQuery.Text += Server.HtmlEncode(Server.HtmlDecode((hdnQueryText.Value.Length > 100) ? hdnQueryText.Value = hdnQueryText.Value.Substring(0, 100) + "....." : hdnQueryText.Value));
 
 
             }
@@ -1013,7 +1013,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
             btnSave.Visible = true;
             btnClear.Text = "Cancel";
             Multiview1.ActiveViewIndex = 1;
-            this.Page.ClientScript.RegisterClientScriptBlock(this.GetType(), "ApplyRichText", "ApplyRichText()", false);
+            this.Page.ClientScript.RegisterClientScriptBlock(this.GetType(), "ApplyRichText", "ApplyRichText()", true);
         }
         catch (Exception ex)
         {
@@ -1235,7 +1235,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
         string sMessage;
         try
         {
-            if (IsPlainFileName(hdnUploadedFile.Value) && General.CheckFileExists(General.GetUserDataPath(QueryToHR_DocPath, hdnUploadedFile.Value)))
+            if (IsPlainFileName(hdnUploadedFile.Value) && hdnUploadedFile.Value.StartsWith("QueryHR_" + Convert.ToString(Session["EmpTCode"]) + "_") && General.CheckFileExists(General.GetUserDataPath(QueryToHR_DocPath, hdnUploadedFile.Value)))
             {
                 if (!General.DeleteFile(General.GetUserDataPath(QueryToHR_DocPath, hdnUploadedFile.Value)))
                 {
