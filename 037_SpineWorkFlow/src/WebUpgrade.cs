@@ -459,17 +459,17 @@ namespace SpineWorkFlow
                                 sb.Append(" INSERT INTO ConstMast (TabName, FieldName, ItemText, ItemVal) ");
                                 sb.Append(" SELECT *");
                                 sb.Append(" FROM (");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Brother', 3 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Daughter', 6 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Father', 1 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Father-in-law', 8 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Mother', 2 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Mother-in-law', 7 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'No relation', 10 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Other', 9 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Sister', 4 UNION ALL");
-                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Son', 5");
-                                sb.Append(" ) AS src (TabName, FieldName, ItemText, ItemVal)");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Brother', 3 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Daughter', 6 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Father', 1 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Father-in-law', 8 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Mother', 2 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Mother-in-law', 7 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'No relation', 10 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Other', 9 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Sister', 4 FROM DUAL UNION ALL");
+                                sb.Append(" SELECT 'EXPENSES', 'RELWITHOWNER', 'Son', 5 FROM DUAL");
+                                sb.Append(" ) src");
                                 mCmd1.CommandText = sb.ToString();
                                 mCmd1.Parameters.Clear();
                                 try
@@ -573,7 +573,7 @@ namespace SpineWorkFlow
                         sb.Append(" CREATE TABLE MsgPopupMast( ");
                         sb.Append(" Id Number(10) NOT NULL, ");
                         sb.Append(" Msg_title varchar2 (150) NOT NULL, ");
-                        sb.Append(" MsgInfo varchar2 (max) NULL, ");
+                        sb.Append(" MsgInfo CLOB NULL ");
                         sb.Append(" ) ");
                         mCmd1.CommandText = sb.ToString();
                         mCmd1.Parameters.Clear();
@@ -598,9 +598,9 @@ namespace SpineWorkFlow
                         }
 
                         sb.Clear();
-                        sb.Append(" CREATE TABLE dbo.MsgPopupTrans( ");
+                        sb.Append(" CREATE TABLE MsgPopupTrans( ");
                         sb.Append(" emp_code Number(10) NOT NULL, ");
-                        sb.Append(" MsgPopup_Id Number(10) NOT NULL, ");
+                        sb.Append(" MsgPopup_Id Number(10) NOT NULL ");
                         sb.Append(" ) ");
                         mCmd1.CommandText = sb.ToString();
                         mCmd1.Parameters.Clear();
