@@ -468,7 +468,8 @@ public partial class myLoc : System.Web.UI.Page
         }
         catch (Exception ex)
         {
-
+            lblErrMsg.Text = "Unable to " + btnAddNew.Text + ", data not saved. Please try again.";
+            lblErrMsg.Attributes.Add("class", "warning");
         }
     }
 
