@@ -359,6 +359,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
                                 if (intMaxStage == 0 || objWorkFlow.ValidateApplicationApproverCheck(Convert.ToInt32(objSwipe.EmpCode), Convert.ToInt32(WorkFlowRules.Modules.Swipe), intMaxStage) == false)
                                 {
                                     lblErrMsg.Text = "Can not take action for Employee [#EmployeeName - #EmployeeCode] as Approver are not properly defined, Contact your administrator.".Replace("#EmployeeName", objSwipe.EmpName_WF).Replace("#EmployeeCode", objSwipe.EmpTcode_WF);
+                                    isItemSuccess = false;
                                     break;
                                 }
 
@@ -367,6 +368,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
                                     if (AttendanceLockStatus == 1)
                                     {
                                         lblErrMsg.Text = "* Can not approve swipe request as selected date " + GlobalFunctions.FormatDate(objSwipe.FromDate, 6) + " is locked by admin.";
+                                        isItemSuccess = false;
                                         break;
                                     }
                                 }
@@ -435,6 +437,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
         }
         catch (Exception ex)
         {
+            lblErrMsg.Text = "* Record not saved";
         }
     }
     protected void ListView1_DataBound(object sender, EventArgs e)
