@@ -202,16 +202,16 @@ public partial class SwipeApproveList : System.Web.UI.Page
                 string LvGrid = "ListView";
 
                 int index = int.Parse(((ListViewDataItem)e.Item).DataItemIndex.ToString());
-                object value = ListView1.DataKeys[((ListViewDataItem)e.Item).DataItemIndex].Value;
+                object value = ListView1.DataKeys[((ListViewDataItem)e.Item).DisplayIndex].Value;
 
                 ListViewDataItem item = (ListViewDataItem)(e.Item as ListViewDataItem);
-                string companyId = ListView1.DataKeys[item.DataItemIndex]["comp_code"].ToString();
-                string unitId = ListView1.DataKeys[item.DataItemIndex]["unit_code"].ToString();
-                string tranNo = ListView1.DataKeys[item.DataItemIndex]["transno"].ToString();
-                string reqStDate = ListView1.DataKeys[item.DataItemIndex]["Frm"].ToString();
-                string reqEndDate = ListView1.DataKeys[item.DataItemIndex]["To"].ToString();
+                string companyId = ListView1.DataKeys[item.DisplayIndex]["comp_code"].ToString();
+                string unitId = ListView1.DataKeys[item.DisplayIndex]["unit_code"].ToString();
+                string tranNo = ListView1.DataKeys[item.DisplayIndex]["transno"].ToString();
+                string reqStDate = ListView1.DataKeys[item.DisplayIndex]["Frm"].ToString();
+                string reqEndDate = ListView1.DataKeys[item.DisplayIndex]["To"].ToString();
 
-                string empCode = ListView1.DataKeys[item.DataItemIndex]["emp_code"].ToString();
+                string empCode = ListView1.DataKeys[item.DisplayIndex]["emp_code"].ToString();
 
                 GridView gvDetails = (GridView)e.Item.FindControl("gvDetails");
 
@@ -252,11 +252,11 @@ public partial class SwipeApproveList : System.Web.UI.Page
 
                 gvDetails.Visible = true;
 
-                RemoveViewStateData();
-                AddViewStateData(dt2, LvGrid + "_DISPLAY_" + value.ToString());
-
                 ViewState["DisType"] = DisplayInfo.Request.ToString();
                 ViewState["DisIndex"] = index;
+
+                RemoveViewStateData();
+                AddViewStateData(dt2, LvGrid + "_DISPLAY_" + value.ToString());
 
                 break;
         }
@@ -535,6 +535,9 @@ public partial class SwipeApproveList : System.Web.UI.Page
                     tblSource = UtilityModule.ConvertArrayListToDataTable(BLL.SelectObjects(strCon, sql));
                 }
                 break;
+            default:
+                tblSource = new DataTable();
+                break;
         }
 
 
@@ -655,7 +658,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
         }
         #endregion
 
-        else if (drpAppStatus.SelectedValue != null && drpAppStatus.SelectedValue == ApproveStatus.Select.ToString())
+        else if (drpAppStatus.SelectedValue != null && drpAppStatus.SelectedValue == "0")
         {
             stb.AppendLine("<script language=" + "javascript" + ">");
             stb.Append("alert('Please select the status...');");
