@@ -89,6 +89,7 @@ public partial class SelfService_Surveyfrm : System.Web.UI.Page
                 // The questions, options and pending answers are kept in ViewState so they survive
                 // postbacks without another database read.
                 ViewState["dtQuestion"] = dt;
+                ViewState["QSheetID"] = hdnQSheetID.Value;
                 DataTable dtSurveysave = new DataTable();
                 dtSurveysave.Columns.Add("Emp_code");
                 dtSurveysave.Columns.Add("Qsheet_id");
@@ -290,7 +291,7 @@ public partial class SelfService_Surveyfrm : System.Web.UI.Page
                         {
                             ifExits = true;
                             dt.DefaultView[0].Row["Emp_code"] = General.GetCurrentEmp().ToString();
-                            dt.DefaultView[0].Row["Qsheet_id"] = hdnQSheetID.Value;
+                            dt.DefaultView[0].Row["Qsheet_id"] = Convert.ToString(ViewState["QSheetID"]);
                             dt.DefaultView[0].Row["Que_id"] = row.Cells[cQue_id].Text;
                             dt.DefaultView[0].Row["Ans_id"] = row.Cells[cAns_id].Text;
                             if (rd.Text == "If others,please specify")
@@ -305,7 +306,7 @@ public partial class SelfService_Surveyfrm : System.Web.UI.Page
                         {
                             dr = dt.NewRow();
                             dr["Emp_code"] = General.GetCurrentEmp().ToString();
-                            dr["Qsheet_id"] = hdnQSheetID.Value;
+                            dr["Qsheet_id"] = Convert.ToString(ViewState["QSheetID"]);
                             dr["Que_id"] = row.Cells[cQue_id].Text;
                             dr["Ans_id"] = row.Cells[cAns_id].Text;
                             if (rd.Text == "If others,please specify")
