@@ -93,7 +93,7 @@ public partial class LanguageInfo : System.Web.UI.Page, IRequiresSessionState
                             if (Convert.ToString(myDS.Tables[0].Columns[colIndex].ColumnName).ToLower() == "languages")
                             {
                                 sb.Append("<td>");
-                                sb.Append(myDS.Tables[0].Rows[rowIndex]["Languages"].ToString());
+                                sb.Append(HttpUtility.HtmlEncode(myDS.Tables[0].Rows[rowIndex]["Languages"].ToString()));
                                 sb.Append("</td>");
                             }
                             else if (Convert.ToString(myDS.Tables[0].Columns[colIndex].ColumnName).ToLower() == "fluency")
