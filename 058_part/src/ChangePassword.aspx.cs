@@ -160,6 +160,8 @@ public partial class ChangePassword : System.Web.UI.Page
                 objEmpLogin = new HRLeave.EmpLogin(Convert.ToString(Session["CompanyCode"]));
                 string _Error = string.Empty;
 
+                objPassword.CompanyCode = Convert.ToString(Session["CompanyCode"]);
+                objPassword.EmpCode = General.GetCurrentEmp();
                 objPassword.GetSetupValue();
 
                 objEmpLogin.CompanyCode = Convert.ToString(Session["CompanyCode"]);
