@@ -491,7 +491,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 // ToTable(true, "Location") yields one row per distinct location, in order of
                 // first appearance.
                 var uniqueVal = Ds.Tables[0].DefaultView.ToTable(true, "Location").AsEnumerable();
-                dslist = uniqueVal.Select(x => x.Field<string>("Location").ToString()).ToList();
+                dslist = uniqueVal.Select(x => Convert.ToString(x.Field<string>("Location"))).ToList();
                 strBld.Append("<table border='0' width='100%'>");
 
                 strBld.Append("<tr>");
