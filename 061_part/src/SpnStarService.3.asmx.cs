@@ -330,7 +330,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                             htmlBuilder.Append("<div class='rightContentRow'>");
                             htmlBuilder.Append("<div class='empName'>");
                             // Names are shown in proper case whatever their stored casing.
-                            htmlBuilder.Append(Microsoft.VisualBasic.Strings.StrConv(Convert.ToString(view[i]["emp_name"]), Microsoft.VisualBasic.VbStrConv.ProperCase, 0).ToString());
+                            htmlBuilder.Append(HttpUtility.HtmlEncode(Microsoft.VisualBasic.Strings.StrConv(Convert.ToString(view[i]["emp_name"]), Microsoft.VisualBasic.VbStrConv.ProperCase, 0).ToString()));
                             htmlBuilder.Append("</div>");
                             htmlBuilder.Append("<div class='empCode'> - ");
                             htmlBuilder.Append(Convert.ToString(view[i]["emp_t_code"]));
@@ -338,7 +338,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                             htmlBuilder.Append("</div>");
                             htmlBuilder.Append("<div class='rightContentRow'>");
                             htmlBuilder.Append("<div class='namePatch'>");
-                            htmlBuilder.Append(Convert.ToString(view[i]["DesigName"]));
+                            htmlBuilder.Append(HttpUtility.HtmlEncode(Convert.ToString(view[i]["DesigName"])));
                             htmlBuilder.Append("</div>");
                             // The separator is emitted only when both designation and department
                             // are non-blank, so a lone value has no stray pipe.
@@ -347,7 +347,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                                 htmlBuilder.Append("<div class='pipe'>&nbsp;</div>");
                             }
                             htmlBuilder.Append("<div class='codePatch'>");
-                            htmlBuilder.Append(Convert.ToString(view[i]["dept"]));
+                            htmlBuilder.Append(HttpUtility.HtmlEncode(Convert.ToString(view[i]["dept"])));
                             htmlBuilder.Append("</div>");
                             htmlBuilder.Append("</div>");
                             htmlBuilder.Append("<div class='rightContentRow'>");
