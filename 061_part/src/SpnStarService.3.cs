@@ -374,6 +374,10 @@ public partial class SpnStarService : System.Web.Services.WebService
             {
                 // Set as soon as any day has data. If it stays false, the fallback text below is
                 // written instead of any bars.
+                if (Ctrl_t)
+                {
+                    htmlBuilder.Append("</div> ");
+                }
                 Ctrl_t = true;
                 ss2 = Convert.ToString(Conversion.Val(ds1.Tables[0].Rows[0]["TotHrs"]));
                 // Conversion.Val returns a plain number, so whole hours such as "8" come back
@@ -400,9 +404,16 @@ public partial class SpnStarService : System.Web.Services.WebService
                     }
                     // Percentage of shift hours actually worked. For example, 7.50 worked against
                     // a 9.00-hour shift gives 7.50 / 9.00 * 100 = 83.33, which falls in the orange
-                    // band. The divisor comes from CalcWorkingHrs, so a zero-length shift makes
-                    // this division throw.
-                    OverallPer = Convert.ToDecimal(Conversion.Val(ss2)) / Convert.ToDecimal(Conversion.Val(ss1)) * 100;
+                    // band. The divisor comes from CalcWorkingHrs, so a zero-length shift is
+                    // shown as 0%.
+                    if (Conversion.Val(ss1) != 0)
+                    {
+                        OverallPer = Convert.ToDecimal(Conversion.Val(ss2)) / Convert.ToDecimal(Conversion.Val(ss1)) * 100;
+                    }
+                    else
+                    {
+                        OverallPer = 0;
+                    }
                 }
                 else
                 {
@@ -444,7 +455,7 @@ public partial class SpnStarService : System.Web.Services.WebService
             }
         }
         // The three closing tags below close the stats-list, card-body and att-statistics
-        // wrappers. The stats-list opened per day is closed inside the loop, so with no data this
+        // wrappers. Earlier days' stats-list divs are closed inside the loop, and with no data this
         // leaves one extra closing div.
         if (!Ctrl_t)
         {
