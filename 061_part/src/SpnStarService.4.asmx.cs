@@ -43,8 +43,8 @@ public partial class SpnStarService : System.Web.Services.WebService
         System.Data.DataTable myTbl = new System.Data.DataTable("PendingList");
 
         myTbl.Columns.Add(new System.Data.DataColumn("WorkModule_Name", "System.String".GetType()));
-        myTbl.Columns.Add(new System.Data.DataColumn("ApproverCount", "System.Int32".GetType()));
-        myTbl.Columns.Add(new System.Data.DataColumn("EmpCount", "System.Int32".GetType()));
+        myTbl.Columns.Add(new System.Data.DataColumn("ApproverCount", typeof(System.Int32)));
+        myTbl.Columns.Add(new System.Data.DataColumn("EmpCount", typeof(System.Int32)));
         myTbl.Columns.Add(new System.Data.DataColumn("LastYear", "System.String".GetType()));
         myTbl.Columns.Add(new System.Data.DataColumn("LastMonth", "System.String".GetType()));
         myTbl.Columns.Add(new System.Data.DataColumn("CurrentYear", "System.String".GetType()));
@@ -149,7 +149,7 @@ public partial class SpnStarService : System.Web.Services.WebService
             {
                 // Every icon src is built from this application root path followed by
                 // "/images/...".
-                sPath = Server.MapPath("~/");
+                sPath = VirtualPathUtility.ToAbsolute("~/").TrimEnd('/');
                 htmlBuilder.Append("<table style='width: 100%'>");
                 htmlBuilder.Append("<tr>");
                 htmlBuilder.Append("<td>");
