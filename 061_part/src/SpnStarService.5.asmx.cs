@@ -64,7 +64,7 @@ public partial class SpnStarService : System.Web.Services.WebService {
                     }
                     htmlBuilder.Append(" Style='");
                     htmlBuilder.Append("width:");
-                    htmlBuilder.Append(Convert.ToInt32(dv[i]["DivWidth"]));
+                    htmlBuilder.Append(DivWidthValue(dv[i]));
                     htmlBuilder.Append("px; height:");
                     htmlBuilder.Append(Convert.ToInt32(dv[i]["DivHeight"]));
                     htmlBuilder.Append(@"px; text-align:left; vertical-align:top;'>");
@@ -77,8 +77,8 @@ public partial class SpnStarService : System.Web.Services.WebService {
                        "<div class='dvtrack' id='dvtrack" + Convert.ToString(dv[i]["divid"]) + "'>" +
                        "<div class='dvthumb' id='dvthumb" + Convert.ToString(dv[i]["divid"]) + "'>" +
                        "<div class='dvend'></div></div></div></div>" +
-                       "<div class='dvviewport' style='height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (Convert.ToInt32(dv[i]["DivWidth"]) - 25) + "px'>" +
-                       "<div class='dvoverview' style='text-align:center; vertical-align:middle; height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (Convert.ToInt32(dv[i]["DivWidth"]) - 28) + "px' id=" + Convert.ToString(dv[i]["divid"]) + ">" +
+                       "<div class='dvviewport' style='height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (DivWidthValue(dv[i]) - 25) + "px'>" +
+                       "<div class='dvoverview' style='text-align:center; vertical-align:middle; height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (DivWidthValue(dv[i]) - 28) + "px' id=" + Convert.ToString(dv[i]["divid"]) + ">" +
                        "<img id=b" + Convert.ToString(dv[i]["divid"]) + " src='Images/ajax-loader.gif' width='32px' height='32px' />" +
                        "</div></div></div></td></tr></table>"
                    );
@@ -97,7 +97,7 @@ public partial class SpnStarService : System.Web.Services.WebService {
                         htmlBuilder.Append(Convert.ToInt32(dv[i]["ColSpan"]));
                     }
                     htmlBuilder.Append(" Style='width:");
-                    htmlBuilder.Append(Convert.ToInt32(dv[i]["DivWidth"]));
+                    htmlBuilder.Append(DivWidthValue(dv[i]));
                     htmlBuilder.Append("px; height:");
                     htmlBuilder.Append(Convert.ToInt32(dv[i]["DivHeight"]));
                     htmlBuilder.Append("px; text-align:left; vertical-align:top;'>");
@@ -110,8 +110,8 @@ public partial class SpnStarService : System.Web.Services.WebService {
                        "<div class='dvtrack' id='dvtrack" + Convert.ToString(dv[i]["divid"]) + "'>" +
                        "<div class='dvthumb' id='dvthumb" + Convert.ToString(dv[i]["divid"]) + "'>" +
                        "<div class='dvend'></div></div></div></div>" +
-                       "<div class='dvviewport' style='height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (Convert.ToInt32(dv[i]["DivWidth"]) - 25) + "px'>" +
-                       "<div class='dvoverview' style='text-align:center; vertical-align:middle; height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (Convert.ToInt32(dv[i]["DivWidth"]) - 28) + "px' id=" + Convert.ToString(dv[i]["divid"]) + ">" +
+                       "<div class='dvviewport' style='height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (DivWidthValue(dv[i]) - 25) + "px'>" +
+                       "<div class='dvoverview' style='text-align:center; vertical-align:middle; height:" + Convert.ToInt32(dv[i]["DivHeight"]) + "px; width:" + (DivWidthValue(dv[i]) - 28) + "px' id=" + Convert.ToString(dv[i]["divid"]) + ">" +
                        "<img id=b" + Convert.ToString(dv[i]["divid"]) + " src='Images/ajax-loader.gif' width='32px' height='32px' />" +
                        "</div></div></div></td></tr></table>"
                    );
@@ -126,6 +126,10 @@ public partial class SpnStarService : System.Web.Services.WebService {
         }
 
         return htmlBuilder.ToString();
+    }
+
+    private static int DivWidthValue(DataRowView row) {
+        return row["DivWidth"] == DBNull.Value ? 0 : Convert.ToInt32(row["DivWidth"]);
     }
 
     [WebMethod(EnableSession = true)]
@@ -182,7 +186,7 @@ public partial class SpnStarService : System.Web.Services.WebService {
                                 if (begnewdt > DateTime.Today || DateTime.Today > endnewdt) continue;
                             }
                         }
-                        bssb.Replace("none", "block");
+                        bssb.Replace("none", "block", bssb.Length - 6, 6);
 
                         bssb.Append("&nbsp;&nbsp;");
                         if (Convert.ToString(ds.Tables[0].Rows[i]["DocUrl"] + "") != "") {
