@@ -150,7 +150,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 }
                 if (Desc.ToLower().Contains("&empcode"))
                 {
-                    Desc = Desc.ToLower().Replace("&empcode", "&empcode=" + UTF8Encr(Convert.ToString(HttpContext.Current.Session["EmpTCode"])));
+                    Desc = (Desc.ToLower().Contains("?empcode") ? Desc : Desc.ToLower()).Replace("&empcode", "&empcode=" + UTF8Encr(Convert.ToString(HttpContext.Current.Session["EmpTCode"])));
                 }
             }
             return Desc;
@@ -829,9 +829,9 @@ public partial class SpnStarService : System.Web.Services.WebService
         if (DateTime.TryParse(sFromDt, out FromDt) && DateTime.TryParse(sToDt, out ToDt))
         {
             TimeSpan ts = ToDt - FromDt;
-            // When the span is not positive in hours (the To date is earlier, or the span is under
-            // one hour), it is flipped so the components below read as positive.
-            if (!(ts.Hours > 0))
+            // When the span is negative (the To date is earlier), it is flipped so the components
+            // below read as positive.
+            if (ts < TimeSpan.Zero)
             { ts = ts.Negate(); }
 
             int Hrs = 0;
