@@ -286,6 +286,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                         remaining = remaining - upcomingLimit;
                     }
 
+                    remaining = Math.Max(remaining, 0);
                     if (largestSection == "T")
                     {
                         todayLimit = remaining;
@@ -298,6 +299,8 @@ public partial class SpnStarService : System.Web.Services.WebService
                     {
                         upcomingLimit = remaining;
                     }
+                    pastLimit = Math.Min(pastLimit, maxRows - todayLimit);
+                    upcomingLimit = Math.Min(upcomingLimit, maxRows - todayLimit - pastLimit);
                 }
 
                 for (int section = 0; section < 3; section++)
@@ -353,7 +356,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                         htmlBuilder.Append(" </h5> ");
                         htmlBuilder.Append(" </div> ");
                     }
-                    // A section with a limit of zero, or a negative remainder, starts at or above
+                    // A section with a limit of zero starts at or above
                     // maxRows and adds no rows.
                     if (shownCount < maxRows)
                     {
@@ -476,7 +479,7 @@ public partial class SpnStarService : System.Web.Services.WebService
             sb1.Append(" <h5 class='Cardhead'> ");
             sb1.Append("Work Anniversary");
 
-            sb1.Append("<a href='BirthdayList.aspx'>");
+            sb1.Append("<a href='WorkAnniversaryList.aspx'>");
             sb1.Append("<small>View All</small> </a>");
             sb1.Append(" </h5> ");
             sb1.Append(" </div> ");
@@ -517,7 +520,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 sb1.Append("<div class='rightContentRow'>");
                 sb1.Append("<div class='date'> Completed Years : ");
                 sb1.Append(HttpUtility.HtmlEncode(Convert.ToString(dv[i]["NoOfYear"] + "")));
-                sb1.Append(" Years </div></div></div></div></div></div> ");
+                sb1.Append(" Years </div></div></div></div></div> ");
             }
         }
         // This closing tag is always appended, even when no rows matched and the opening col-md-12
@@ -556,7 +559,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 // block holding all of its vacancies.
                 var dtloca = dt.Tables[0].DefaultView.ToTable(true, "Location").AsEnumerable();
 
-                locations = dtloca.Select(x => x.Field<string>("Location").ToString()).ToList();
+                locations = dtloca.Select(x => x.Field<string>("Location") ?? "").ToList();
 
                 sb.Append("<table border='0' width='100%'>");
 
