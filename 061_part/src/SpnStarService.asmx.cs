@@ -63,7 +63,7 @@ public partial class SpnStarService : System.Web.Services.WebService
             {
                 string[] LstUT = System.Convert.ToString(this.Session["UserType"]).Trim().Split(',');
                 // Every comma-separated part must parse as an integer; a blank or non-numeric part
-                // throws, which lands in the catch and returns whatever HTML was built so far.
+                // throws, which lands in the catch and is passed on to the caller.
                 UTypeList = LstUT.Select(n => int.Parse(n)).ToList();
                 if (UTypeList != null)
                 {
@@ -353,7 +353,7 @@ public partial class SpnStarService : System.Web.Services.WebService
         }
         catch (Exception)
         {
-
+            throw;
         }
 
         return htmlBuilder.ToString();
