@@ -39,11 +39,11 @@ public partial class SpnStarService : System.Web.Services.WebService
         DataSet dSetS = null;
         DateTime dtFromDate, dtEndDate, ServerEndDate;
         DataView dv = new DataView();
-        // The month comes first in the date string, so Convert.ToDateTime reads it with the
-        // current culture's date order. dtFromDate is then moved forward one day for each cell
+        // The dates are built from the month and year numbers, so the culture's date order does
+        // not matter. dtFromDate is then moved forward one day for each cell
         // that gets a date, and the grid loops test it.
-        dtFromDate = Convert.ToDateTime(mMnth + "/01/" + mYr);
-        dtEndDate = Convert.ToDateTime(mMnth + "/" + DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)) + "/" + mYr);
+        dtFromDate = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), 1);
+        dtEndDate = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)));
         dSet = objComp.DailyAttendenceDashboard(General.GetCurrentEmp(), dtFromDate.ToString(), dtEndDate.ToString(), "", false);
         dv.Table = dSet.Tables[0];
         objDailyAtten = new HRLeave.DailyAtten(Convert.ToString(Session["Provider"]));
