@@ -59,8 +59,8 @@ public partial class SpnStarService : System.Web.Services.WebService
         ds_hol = null;
         dv_HolidayShowAtten = new DataView();
 
-        dt_fromdt = Convert.ToDateTime(mMnth + "/01/" + mYr);
-        dt_todt = Convert.ToDateTime(mMnth + "/" + DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)) + "/" + mYr);
+        dt_fromdt = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), 1);
+        dt_todt = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)));
 
         ds_dashAttendence = objComp.DailyAttendenceDashboard(General.GetCurrentEmp(), dt_fromdt.ToString(), dt_todt.ToString(), "", false);
         dv_showAtten.Table = ds_dashAttendence.Tables[0];
@@ -337,7 +337,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                     wDAttHrs = CalcWorkingHrs(Convert.ToString(Emp_ShiftInTime), Convert.ToString(Emp_ShiftOutTime));
                 }
 
-                perDayPortion = Convert.ToDecimal(Conversion.Val(wDAttenInHrs)) / Convert.ToDecimal(Conversion.Val(wDAttHrs)) * 100;
+                perDayPortion = Conversion.Val(wDAttHrs) != 0 ? Convert.ToDecimal(Conversion.Val(wDAttenInHrs)) / Convert.ToDecimal(Conversion.Val(wDAttHrs)) * 100 : 0;
 
                 wDAttenInHrs = Math.Round(Convert.ToDecimal(wDAttenInHrs + "0"), 2).ToString();
                 wDAttHrs = Math.Round(Convert.ToDecimal(wDAttHrs + "0"), 2).ToString();
