@@ -545,9 +545,9 @@ public partial class SelfService_EmpPersonalDetailsEdit : System.Web.UI.Page
                             drp2.Items.Add(new ListItem("Hearing", "H"));
                             drp2.Items.Add(new ListItem("Others", "O"));
                             drp2.Items.Insert(0, new ListItem("", ""));
-                            // Only L, V and H are re-selected from the saved value. A saved "O"
+                            // L, V, H and O are re-selected from the saved value. Any other value
                             // shows as the blank first item.
-                            if (Convert.ToString(drv1[Item]) == "L" || Convert.ToString(drv1[Item]) == "V" || Convert.ToString(drv1[Item]) == "H")
+                            if (Convert.ToString(drv1[Item]) == "L" || Convert.ToString(drv1[Item]) == "V" || Convert.ToString(drv1[Item]) == "H" || Convert.ToString(drv1[Item]) == "O")
                             {
                                 drp2.SelectedValue = Convert.ToString(drv1[Item]);
                             }
@@ -1478,10 +1478,11 @@ public partial class SelfService_EmpPersonalDetailsEdit : System.Web.UI.Page
 
             return ds;
         }
-        catch (Exception)
+        catch (Exception ex)
         {
-            // Any unexpected error yields null with no message of its own. btnUpdate then does
+            // Any unexpected error yields null and shows its message. btnUpdate then does
             // nothing.
+            ReturnToErrorPage(ex);
             ds = null;         
             return null;
         }
