@@ -102,7 +102,7 @@ public partial class SelfService_ContactInfoEdit : System.Web.UI.Page
                 string StrSQL = "";
                 if (e.CommandName == "Update")
                 {
-                    if (Key[0].ToString() == "ADDR")
+                    if (Key[0].ToString() == "ADDR" || Key[0].ToString() == "ADDRA")
                     {
                         TextBox TBadd1 = (TextBox)FormView1.FindControl("TBadd1");
                         TextBox TBcity = (TextBox)FormView1.FindControl("TBcity");
@@ -128,7 +128,7 @@ public partial class SelfService_ContactInfoEdit : System.Web.UI.Page
                     }
                     else
                     {
-                        if (Key[0].ToString() == "PHON")
+                        if (Key[0].ToString() == "PHON" || Key[0].ToString() == "PHONA")
                         {
                             TextBox TBcphn = (TextBox)FormView1.FindControl("TBcphn");
                             TextBox TBhphn = (TextBox)FormView1.FindControl("TBhph");
@@ -139,7 +139,7 @@ public partial class SelfService_ContactInfoEdit : System.Web.UI.Page
                         }
                         else
                         {
-                            if (Key[0].ToString() == "EMAL")
+                            if (Key[0].ToString() == "EMAL" || Key[0].ToString() == "EMALA")
                             {
                                 TextBox TBemail = (TextBox)FormView1.FindControl("TBemail");
                                 TextBox tyepcode = (TextBox)FormView1.FindControl("Contacttype");
@@ -158,7 +158,7 @@ public partial class SelfService_ContactInfoEdit : System.Web.UI.Page
                             }
                             else
                             {
-                                if (Key[0].ToString() == "URLA")
+                                if (Key[0].ToString() == "URLA" || Key[0].ToString() == "URLAA")
                                 {
                                     TextBox TBurl = (TextBox)FormView1.FindControl("TBurl");
                                     TextBox tyepcode = (TextBox)FormView1.FindControl("Contacttype");
