@@ -189,6 +189,9 @@ public partial class DownloadDocs : System.Web.UI.Page
     /// </summary>
     protected void ListView1_PagePropertiesChanged(object sender, EventArgs e)
     {
+        objPayslip = new Payslip(Convert.ToString(Session["Provider"]));
+        hdnCompCode.Value = objPayslip.GetDatabaseName(GlobalFunctions.ServerDecodeData(Convert.ToString(Session["Provider"])));
+        hdnCallFrm.Value = Convert.ToString(Request.QueryString["reqfr"] ?? "").Trim() != "" ? General.DecodeData(Request.QueryString["reqfr"]) : "";
         FillDocs(hdnCallFrm.Value);
     }
     #endregion
