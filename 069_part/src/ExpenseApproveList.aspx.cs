@@ -477,7 +477,7 @@ public partial class Expense_ExpenseApproveList : System.Web.UI.Page
             FillConvertedAmount(lblApproveAmt, lblConvApproveAmt);
 
             lblConvDisApproveAmt = (Label)e.Item.FindControl("lblConvDisApproveAmt");
-            FillConvertedAmount(lblClaimedAmt, lblConvDisApproveAmt);
+            FillConvertedAmount(lblDisApproveAmt, lblConvDisApproveAmt);
 
             txtApproveAmt = (TextBox)e.Item.FindControl("txtApproveAmt");
             if (txtApproveAmt != null)
@@ -767,12 +767,15 @@ public partial class Expense_ExpenseApproveList : System.Web.UI.Page
 
                         if (ClaimedCalSkip == false)
                         {
+                            string prevCutoff = chkCutoff;
                             DataSet dsLimits = objExpenseEntry.GetExpenseLimits(Convert.ToInt32(hdnempcode.Value)
                             , Convert.ToInt32(hdnExpenseID.Value)
                             , Convert.ToDateTime(hdnFromDate.Value)
                             , Convert.ToDateTime(expenseselectDt[0])
                             , Convert.ToInt32(Conversion.Val(hdnCityTypeID.Value))
                             , Convert.ToInt32(Conversion.Val(lblTravelTypeId.Text)), out chkCutoff);
+                            if (prevCutoff == "1")
+                                chkCutoff = "1";
 
 
 
