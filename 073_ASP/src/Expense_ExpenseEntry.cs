@@ -1219,10 +1219,10 @@ public class Expense_ExpenseEntry : System.Web.UI.Page, System.Web.SessionState.
                         }
                         else
                         {
-                            dtPost = Convert.ToDateTime(obExpense.AttenProcFromDate);
+                            DateTime dtProcFrom = Convert.ToDateTime(obExpense.AttenProcFromDate);
                             dtPost = Convert.ToDateTime(obExpense.AttenProcToDate);
                             string Msg = "";
-                            dsLimitResult = obExpense.GetExpenseLimits(General.GetCurrentEmp(), iExpenseId, dtPost, dtPost, Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnCityTypeID.Value)),
+                            dsLimitResult = obExpense.GetExpenseLimits(General.GetCurrentEmp(), iExpenseId, dtProcFrom, dtPost, Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnCityTypeID.Value)),
                                                                        Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(ddlTravelType.SelectedValue)), out Msg);
                         }
                     }
@@ -2678,6 +2678,12 @@ public class Expense_ExpenseEntry : System.Web.UI.Page, System.Web.SessionState.
         bool function_res = false;
         if (mFileName != string.Empty)
         {
+            string sEmpTCode = Convert.ToString(Session["EmpTCode"]);
+            if (mFileName != Path.GetFileName(mFileName) ||
+                !(mFileName.StartsWith("ExpVouch_" + sEmpTCode + "_") || mFileName.StartsWith("ExpPayVouch_" + sEmpTCode + "_")))
+            {
+                return false;
+            }
             if (General.CheckFileExists_Delete(General.GetUserDataPath(Claim_ExpenseVouch, mFileName), ref MsgDeleteFile))
             {
                 return false;
