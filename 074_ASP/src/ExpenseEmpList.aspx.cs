@@ -309,10 +309,10 @@ public partial class Expense_ExpenseEmpList : System.Web.UI.Page
             FillConvertedAmount(lblClaimedAmt, lblConvClaimedAmt);
 
             lblConvApproveAmt = (Label)e.Item.FindControl("lblConvApproveAmt");
-            FillConvertedAmount(lblClaimedAmt, lblConvApproveAmt);
+            FillConvertedAmount(lblApproveAmt, lblConvApproveAmt);
 
             lblConvDisApproveAmt = (Label)e.Item.FindControl("lblConvDisApproveAmt");
-            FillConvertedAmount(lblClaimedAmt, lblConvDisApproveAmt);
+            FillConvertedAmount(lblDisApproveAmt, lblConvDisApproveAmt);
 
             divClaimedAmt = (System.Web.UI.HtmlControls.HtmlControl)e.Item.FindControl("divClaimedAmt");
             divApproveAmt = (System.Web.UI.HtmlControls.HtmlControl)e.Item.FindControl("divApproveAmt");
