@@ -30,7 +30,7 @@ public partial class Atten_ShiftChangeRequestList : System.Web.UI.Page
             }
             else
             {
-                lblHeader.Text = Convert.ToString(hdnReqestFilter.Value + " Applications");
+                lblHeader.Text = Convert.ToString(System.Web.HttpUtility.HtmlEncode(hdnReqestFilter.Value) + " Applications");
                 btnDelete.Visible = false;
             }
             
@@ -105,7 +105,7 @@ public partial class Atten_ShiftChangeRequestList : System.Web.UI.Page
         }
         lbl2.Text = "<b> Existing Shift : </b>" + hd2.Value + " <b>In</b> : " + SpineCommon.GlobalFunctions.FormatTime(hd3.Value, 106) + " <b>Out</b> : " + SpineCommon.GlobalFunctions.FormatTime(hd4.Value, 106);
         lbl3.Text = "<b> New Shift : </b>" + hd5.Value + " <b>In</b> : " + SpineCommon.GlobalFunctions.FormatTime(hd6.Value, 106) + " <b>Out</b> : " + SpineCommon.GlobalFunctions.FormatTime(hd7.Value, 106);
-        lbl4.Text = "<b> Remark : </b> <span class='AppRemark'>" + hd8.Value + "</span>";
+        lbl4.Text = "<b> Remark : </b> <span class='AppRemark'>" + System.Web.HttpUtility.HtmlEncode(hd8.Value) + "</span>";
 
         if (Convert.ToString(hdnReqestFilter.Value ?? "") == "In Process" )
         {
