@@ -112,7 +112,7 @@ public partial class TravelDesk_TourMaster : System.Web.UI.Page
             SqlCmd.Parameters["@TOURID"].Value =Common.ToInteger( hdnTourId.Value);
 
             SqlCmd.Parameters.Add("@TOURCODE", SqlDbType.VarChar, 50);
-            SqlCmd.Parameters["@TOURCODE"].Value = Common.ToInteger(hdnTourCode.Value);
+            SqlCmd.Parameters["@TOURCODE"].Value = Common.ToString(hdnTourCode.Value);
 
             SqlCmd.Parameters.Add("@FROMDT", SqlDbType.DateTime);
             SqlCmd.Parameters["@FROMDT"].Value = Common.ConvertDate(txtFromDt.Text);
@@ -258,6 +258,8 @@ public partial class TravelDesk_TourMaster : System.Web.UI.Page
             SqlDataSource1.ConnectionString = ConfigurationManager.ConnectionStrings["theDB"].ConnectionString;
             SqlDataSource1.SelectCommand = "NEWTRAVELDESK_GET_TOURMASTER";
             SqlDataSource1.SelectCommandType = SqlDataSourceCommandType.StoredProcedure;
+            if (SqlDataSource1.SelectParameters["CALLFROM"] != null) SqlDataSource1.SelectParameters.Remove(SqlDataSource1.SelectParameters["CALLFROM"]);
+            if (SqlDataSource1.SelectParameters["EMP_CODE"] != null) SqlDataSource1.SelectParameters.Remove(SqlDataSource1.SelectParameters["EMP_CODE"]);
             SqlDataSource1.SelectParameters.Add("CALLFROM", Common.ToInteger(Session["UID"]) == 1 ? "ADMIN" : "USER");
             SqlDataSource1.SelectParameters.Add("EMP_CODE", Common.ToString(Session["CurSessionID"]));
            
