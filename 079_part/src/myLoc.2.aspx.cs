@@ -123,7 +123,7 @@ public partial class myLoc : CommonPage
         using (SqlConnection Con = new SqlConnection(Session["REFConnectionString"].ToString()))
         {
             SqlCommand cmd1 = new SqlCommand("INSERT INTO attmarkio(clmarkio_unit,clmarkio_emp_tcode,clmarkio_date,clmarkio_time, clmarkio_cancelled,clmarkio_authorised,clmarkio_entryby,clmarkio_empip,clmarkio_remark,clmarkio_locid,clmarkio_latitude,clmarkio_longitude,clmarkio_inoutflag,clmarkio_macdate,clmarkio_macin,clmarkio_statusmsg, clmarkio_filename,clmarkio_source,clmarkio_locname,clmarkio_fenceid,clmarkio_entry_via,clmarkio_entry_foo,clmarkio_inp9,clmarkio_dec1,clmarkio_dec2) "
-                                               + " values (" + SafeString(unitid) + "," + SafeString(hdnEmpTCode.Value) + ",CONVERT(date,GETDATE(),111),CONVERT(time, GETDATE()),@cancelled,@authorised," + SafeString(Session["Username"]) + ",@empip,@remark,@locid,@lat,@log,@inoutflag,@macdate,@macin,@statusmsg"
+                                               + " values (@unit," + SafeString(hdnEmpTCode.Value) + ",CONVERT(date,GETDATE(),111),CONVERT(time, GETDATE()),@cancelled,@authorised," + SafeString(Session["Username"]) + ",@empip,@remark,@locid,@lat,@log,@inoutflag,@macdate,@macin,@statusmsg"
                                                + "," + SafeString(hdnUploadedFile.Value) + ",'Mobile',@locname,@fenceid,'M','A'," + SafeString(hdnEmpTCode.Value) + "," + _Emp.SafeDecimal(txtBodyTemp.Text) + ",@zone)", Con);
             cmd1.Parameters.AddWithValue("@cancelled", Convert.ToString(Mstatus.clmarkio_cancelled));
             cmd1.Parameters.AddWithValue("@authorised", Convert.ToString(Mstatus.clmarkio_authorised));
@@ -146,6 +146,10 @@ public partial class myLoc : CommonPage
             try
             {
                 cmd1.Transaction = trns;
+                SqlCommand cmdMax = new SqlCommand("Select ISNULL(max(convert(int,Substring(clmarkio_unit,4, len(clmarkio_unit)))),0)+1 from attmarkio WITH (UPDLOCK, HOLDLOCK) where ISNumeric(Substring(clmarkio_unit,4, len(clmarkio_unit)))=1", Con, trns);
+                MaxNo = (int)cmdMax.ExecuteScalar();
+                unitid = "MI_" + MaxNo;
+                cmd1.Parameters.AddWithValue("@unit", unitid);
                 count = cmd1.ExecuteNonQuery();
                 if (count > 0)
                 {
