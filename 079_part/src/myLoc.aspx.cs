@@ -289,6 +289,17 @@ public partial class myLoc : System.Web.UI.Page
             }
             hdnSaveEmpHDImg.Value = "Y";
             hdnCaptureClientIp.Value = Convert.ToString(objUserSetup.CaptureIP ?? "");
+            hdnAllowEmpfence.Value = Convert.ToString(objUserSetup.AllowEmpFenceNew ?? "");
+            hdnShowFenceFor.Value = Convert.ToString(objUserSetup.ShowFenceFor ?? "");
+            hdnMobileIOApproval.Value = Convert.ToString(objUserSetup.MobileIOApproval ?? "");
+            hdnLocMandatory.Value = Convert.ToString(objUserSetup.LocMandatory ?? "");
+            hdnRemarkMandatory.Value = Convert.ToString(objUserSetup.RemarkMandatory ?? "");
+            hdnMacTimeEnabled.Value = Convert.ToString(objUserSetup.MarkInOutClientMacTime ?? "");
+            if (hdnIsMapView.Value == "1")
+            {
+                hdnShowCovidField.Value = Convert.ToString(objUserSetup.ShowCovid ?? "");
+                hdnMaximumTemp.Value = Convert.ToString(objUserSetup.CaptureMaxTemp ?? "");
+            }
 
 
             DivEmplist.Visible = false;
@@ -765,7 +776,7 @@ public partial class myLoc : System.Web.UI.Page
                 lblErrMsg.Attributes.Add("class", "warning");
             }
         }
-        catch (Exception ex) { }
+        catch (Exception ex) { lblMsgErrClock.Text = "Data not saved."; }
     }
 
     private int getShiftDetails(SpineAttendance.DailyAttenInfo objAtten, int Empcode, string dt)
@@ -958,9 +969,13 @@ public partial class myLoc : System.Web.UI.Page
             objuserLogin.GetEmployeeLastSelectedTimezoneid();
             if (Convert.ToInt32(Conversion.Val(objuserLogin.TimeZoneId + "")) != 0)
             {
-                ddlTimeZones.SelectedValue = ddlTimeZones.Items.Cast<ListItem>().Where(x => x.Value.Contains(Convert.ToString(objuserLogin.TimeZoneId))).FirstOrDefault().Value;
-                ddlTimeZones_SelectedIndexChanged(null, null);
-                ddlTimeZones.Visible = false;
+                ListItem tzItem = ddlTimeZones.Items.Cast<ListItem>().FirstOrDefault(x => x.Value.StartsWith(Convert.ToString(objuserLogin.TimeZoneId) + "$"));
+                if (tzItem != null)
+                {
+                    ddlTimeZones.SelectedValue = tzItem.Value;
+                    ddlTimeZones_SelectedIndexChanged(null, null);
+                    ddlTimeZones.Visible = false;
+                }
             }
         }
         catch (Exception ex)
