@@ -264,6 +264,9 @@ public partial class Training_TrainingApproveList : System.Web.UI.Page
                         reqType = "39";
                         stSQL = "SPROC_TrainingRqst_Approval " + reqNo + ",'" + approverCode + "'";
                         break;
+                    default:
+                        ShowMessage("Please select Approve or Reject status");
+                        return;
 
                 }
 
