@@ -29,7 +29,7 @@ public partial class Training_TrainingApproveList : System.Web.UI.Page
             }
             btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx?cl=" + General.EncodeData("training");
             lblTopHeader.Text = "Training ";
-            lblHeader.Text =Convert.ToString( hdnReqestFilter.Value ?? "");
+            lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString( hdnReqestFilter.Value ?? ""));
 
             if (Convert.ToString(hdnReqestFilter.Value ?? "") != "Recent Applications")
             {
@@ -268,7 +268,9 @@ public partial class Training_TrainingApproveList : System.Web.UI.Page
 
 
         catch (Exception ex)
-        { }
+        {
+            lblMsg.Text = "Record not saved";
+        }
 
     }
     protected void SqlDataSource1_Selected(object sender, SqlDataSourceStatusEventArgs e)
