@@ -54,7 +54,7 @@ public partial class Atten_AddTimeSheet : System.Web.UI.Page
                 }
                 else
                 {
-                    lblHeader.Text = hdnCallFrom.Value;
+                    lblHeader.Text = HttpUtility.HtmlEncode(hdnCallFrom.Value);
                 }
 
                 objUserSetUp = new HRUserSetup.PayslipUserSetUp(Convert.ToString(Session["Provider"]));
@@ -277,7 +277,7 @@ public partial class Atten_AddTimeSheet : System.Web.UI.Page
                                 // Looks up the attendance row for the day that matches the current
                                 // column. The filter date comes from dtSheetFromDate, which this
                                 // loop advances.
-                                dsDailyAttendance.Tables[0].DefaultView.RowFilter = "dt=#" + Convert.ToDateTime(dtSheetFromDate).ToShortDateString() + "#";
+                                dsDailyAttendance.Tables[0].DefaultView.RowFilter = "dt=#" + Convert.ToDateTime(dtSheetFromDate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "#";
                                 if (dsDailyAttendance.Tables[0].DefaultView.Count > 0)
                                 {
                                     dcActualToalHrs = Convert.ToDecimal(Conversion.Val(Convert.ToString(dsDailyAttendance.Tables[0].DefaultView[0]["TotHrs"])));
