@@ -11,6 +11,7 @@ using System.Web.UI.WebControls;
 using System.Web.UI.WebControls.WebParts;
 using System.Web.UI.HtmlControls;
 using System.Text;
+using System.Globalization;
 using Microsoft.VisualBasic;
 using SpineCommon;
 using SpineAttendance;
@@ -342,7 +343,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
 
             if (hdnInTimeOutTimeValidation.Value != "")
             {
-                validationFields = (hdnInTimeOutTimeValidation.Value).Split(new Char[] { '$' }, StringSplitOptions.RemoveEmptyEntries);
+                validationFields = (hdnInTimeOutTimeValidation.Value).Split(new Char[] { '$' }, StringSplitOptions.None);
                 if (validationFields != null)
                 {
                     for (int i = 0; i < validationFields.Length; i++)
@@ -453,6 +454,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
         }
         catch (Exception)
         {
+            lblErrMsg.Text = "* Record not saved. Please check the entered values.";
         }
     }
 
@@ -595,7 +597,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
             {
                 if (dsDailyAttendance.Tables.Count > 0)
                 {
-                    dsDailyAttendance.Tables[0].DefaultView.RowFilter = "dt=#" + Convert.ToDateTime(txtEffectiveDate.Text).ToShortDateString() + "#";
+                    dsDailyAttendance.Tables[0].DefaultView.RowFilter = "dt=#" + Convert.ToDateTime(txtEffectiveDate.Text).ToString("MM/dd/yyyy", CultureInfo.InvariantCulture) + "#";
 
                     if (dsDailyAttendance.Tables[0].DefaultView.Count > 0)
                     {
@@ -1065,6 +1067,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
     protected void drpGroupAccNo5_SelectedIndexChanged(object sender, EventArgs e)
     {
         hdnGroupAccNo5.Value = General.EncodeData(drpGroupAccNo5.SelectedValue);
+        objTimeSheet = new TimeSheet();
         setIfSingleProject(ds, "", true);
     }
 
