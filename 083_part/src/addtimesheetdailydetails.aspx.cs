@@ -16,11 +16,17 @@ using SpineBAL;
 ///  </summary>
 public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
 {
-    private static Int32 GlobalEmpCode = 0;
-    private static DateTime LastTimeSheetCutOffDate;
-    private static DateTime LastDailyEntryFinalizedDate;
-    private static DateTime TimeSheetEntryFormDate;
-    private static DateTime TimeSheetEntryToDate;
+    private Int32 GlobalEmpCode = 0;
+    private DateTime LastTimeSheetCutOffDate { get { return ViewStateDate("LastTimeSheetCutOffDate"); } set { ViewState["LastTimeSheetCutOffDate"] = value; } }
+    private DateTime LastDailyEntryFinalizedDate { get { return ViewStateDate("LastDailyEntryFinalizedDate"); } set { ViewState["LastDailyEntryFinalizedDate"] = value; } }
+    private DateTime TimeSheetEntryFormDate { get { return ViewStateDate("TimeSheetEntryFormDate"); } set { ViewState["TimeSheetEntryFormDate"] = value; } }
+    private DateTime TimeSheetEntryToDate { get { return ViewStateDate("TimeSheetEntryToDate"); } set { ViewState["TimeSheetEntryToDate"] = value; } }
+
+    private DateTime ViewStateDate(string key)
+    {
+        object value = ViewState[key];
+        return value == null ? DateTime.MinValue : (DateTime)value;
+    }
     ElmahErrorLogging heandleErorLog = new ElmahErrorLogging();
 
     #region Load Method
@@ -152,6 +158,7 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
                             hdnEmpcode.Value = dr["TimeSheetEmpCode"].ToString();
                             GlobalEmpCode = Convert.ToInt32(dr["TimeSheetEmpCode"].ToString());
                         }
+                        dr.Close();
                     }
                     if (drpTimeSheet.SelectedIndex <= 0)
                     {
@@ -1653,17 +1660,20 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
         TimeSheetEntryBAL empblalcls = new TimeSheetEntryBAL(Settings.Instance.UserID, MenuPageUsers.PageName);
         hdnDayTypeWorkingValidDates.Value = empblalcls.EployeeForDayTypeWorkingValidDates().ToString();
         hdnDayTypeWorking.Value = empblalcls.GetDayTypeWorking().ToString();
-        hdnTSMandatoryRemark.Value = empblalcls.CheckTSMandatoryRemark().ToString();
+        hdnTSMandatoryRemark.Value = empblalcls.CheckTSMandatoryRemark().Equals(1) ? "Mandatory" : "Optional";
         int TimesheetInOutTime;
         int temp = Convert.ToInt16(hdnGroupAccNo1.Value) + Convert.ToInt16(hdnGroupAccNo2.Value) + Convert.ToInt16(hdnGroupAccNo3.Value) + Convert.ToInt16(hdnGroupAccNo4.Value) + Convert.ToInt16(hdnGroupAccNo5.Value);
-        hdnInTimeOutTimeValidation.Value = empblalcls.CheckInTimeOutTimeValidation().ToString();
-        hdnTSShowEffectiveDate.Value = empblalcls.CheckTimeSheetEffectiveDate().ToString();
+        hdnInTimeOutTimeValidation.Value = empblalcls.CheckInTimeOutTimeValidation().Equals(1) ? "Optional" : "Mandatory";
+        hdnTSShowEffectiveDate.Value = empblalcls.CheckTimeSheetEffectiveDate().Equals(1) ? "Hide" : "Show";
 
-        hdnTSShowFrmTimeToTime.Value = empblalcls.CheckFromTimeToTime().ToString();
-        hdnDefaultServerTimeMode.Value = empblalcls.CheckDefaultServerTimeMode().ToString();
-        hdnShowActiveProject.Value = empblalcls.SetActiveProjectsFilter().ToString();
+        hdnTSShowFrmTimeToTime.Value = empblalcls.CheckFromTimeToTime().Equals(1) ? "Optional" : "Mandatory";
+        hdnDefaultServerTimeMode.Value = empblalcls.CheckDefaultServerTimeMode().Equals(1) ? "zero" : "one";
+        hdnShowActiveProject.Value = empblalcls.SetActiveProjectsFilter().Equals(1) ? "zero" : "one";
 
-        TimesheetInOutTime = empblalcls.findIntimeOutTimeToCurrenttime(Convert.ToDateTime(txtFromTime.Text.Trim()), Convert.ToDateTime(txtToTime.Text.Trim()));
+        if (txtFromTime.Text.Trim() != "" && txtToTime.Text.Trim() != "")
+        {
+            TimesheetInOutTime = empblalcls.findIntimeOutTimeToCurrenttime(Convert.ToDateTime(txtFromTime.Text.Trim()), Convert.ToDateTime(txtToTime.Text.Trim()));
+        }
 
         dvShowFilter.Visible = true;
         if (temp <= 1)
