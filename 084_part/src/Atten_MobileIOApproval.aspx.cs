@@ -140,8 +140,8 @@ public partial class Atten_MobileIOApproval : System.Web.UI.Page
                     lblDept.Text = Convert.ToString(dt.Rows[0]["dept"]);
                     lblDt.Text = Convert.ToString(Convert.ToDateTime(dt.Rows[0]["EntryDate"]).ToString("dd-MMM-yyyy hh:mm tt"));
                     lblIO.Text = Convert.ToString(dt.Rows[0]["OriIn_Out"]);
-                    lblRemark.Text = "<b> Emp. Remark: </b> " + Convert.ToString(dt.Rows[0]["MobEmpRemark"]) + " </br> <b> Location: </b> " +
-                        Convert.ToString(dt.Rows[0]["UserMacName"]);
+                    lblRemark.Text = "<b> Emp. Remark: </b> " + HttpUtility.HtmlEncode(Convert.ToString(dt.Rows[0]["MobEmpRemark"])) + " </br> <b> Location: </b> " +
+                        HttpUtility.HtmlEncode(Convert.ToString(dt.Rows[0]["UserMacName"]));
 
                      imgEmpPhoto.Visible = false;
                     if (hdnSaveEmpImgMobile.Value == "Y")
@@ -151,7 +151,7 @@ public partial class Atten_MobileIOApproval : System.Web.UI.Page
                         {
 
                             img_name = GetEmpMobImageDataFromOrcl(img_name);
-                            imgEmpPhoto.Text = "<img src='" + img_name + "' class='maxImgSize' />";
+                            imgEmpPhoto.Text = "<img src='" + HttpUtility.HtmlAttributeEncode(img_name) + "' class='maxImgSize' />";
                         }
                     }
 
