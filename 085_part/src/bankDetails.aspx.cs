@@ -94,31 +94,31 @@ public class bankDetails : System.Web.UI.Page
                             if (Convert.ToString(ds1.Tables[0].Columns[q].ColumnName ?? "").ToLower() == "bank_name")
                             {
                                 strB.Append("<td>");
-                                strB.Append(ds1.Tables[0].Rows[p]["Bank_Name"].ToString());
+                                strB.Append(HttpUtility.HtmlEncode(ds1.Tables[0].Rows[p]["Bank_Name"].ToString()));
                                 strB.Append("</td>");
                             }
                             else if (Convert.ToString(ds1.Tables[0].Columns[q].ColumnName ?? "").ToLower() == "account_type")
                             {
                                 strB.Append("<td>");
-                                strB.Append(ds1.Tables[0].Rows[p]["Account_Type"].ToString());
+                                strB.Append(HttpUtility.HtmlEncode(ds1.Tables[0].Rows[p]["Account_Type"].ToString()));
                                 strB.Append("</td>");
                             }
                             else if (Convert.ToString(ds1.Tables[0].Columns[q].ColumnName ?? "").ToLower() == "account_no")
                             {
                                 strB.Append("<td>");
-                                strB.Append(ds1.Tables[0].Rows[p]["Account_No"].ToString());
+                                strB.Append(HttpUtility.HtmlEncode(ds1.Tables[0].Rows[p]["Account_No"].ToString()));
                                 strB.Append("</td>");
                             }
                             else if (Convert.ToString(ds1.Tables[0].Columns[q].ColumnName ?? "").ToLower() == "branch_name")
                             {
                                 strB.Append("<td>");
-                                strB.Append(ds1.Tables[0].Rows[p]["Branch_Name"].ToString());
+                                strB.Append(HttpUtility.HtmlEncode(ds1.Tables[0].Rows[p]["Branch_Name"].ToString()));
                                 strB.Append("</td>");
                             }
                             else if (Convert.ToString(ds1.Tables[0].Columns[q].ColumnName ?? "").ToLower() == "ifsccode")
                             {
                                 strB.Append("<td>");
-                                strB.Append(ds1.Tables[0].Rows[p]["IFSCCode"].ToString());
+                                strB.Append(HttpUtility.HtmlEncode(ds1.Tables[0].Rows[p]["IFSCCode"].ToString()));
                                 strB.Append("</td>");
                             }
                         }
