@@ -71,7 +71,7 @@ public partial class Atten_OT_OTEmpList : System.Web.UI.Page
     }
     protected void Message(string sMess)
     {
-        Page.RegisterStartupScript("sMess", "<SCRIPT language='javascript'>alert('" + sMess + " ')</SCRIPT>");
+        Page.RegisterStartupScript("sMess", "<SCRIPT language='javascript'>alert('" + HttpUtility.JavaScriptStringEncode(sMess) + " ')</SCRIPT>");
     }
     /// <summary>
     /// Save Custom Error
