@@ -324,6 +324,10 @@ public partial class Atten_ShiftChangeRequest : System.Web.UI.Page, System.Web.S
             {
                 objSwipe.GetEmpSql(ref objDS, General.GetCurrentEmp(), "History");
             }
+            else
+            {
+                objSwipe.GetEmpSql(ref objDS, Convert.ToInt32(Conversion.Val(hdnEmpCode.Value ?? "")), "History");
+            }
 
             DataTable objTbl = ((DataView)objDS.Select(DataSourceSelectArguments.Empty)).ToTable();
 
@@ -399,7 +403,8 @@ public partial class Atten_ShiftChangeRequest : System.Web.UI.Page, System.Web.S
         }
         catch (Exception ex)
         {
-            lblErrMsg.Text = ex.ToString();
+            SpineCommon.GlobalFunctions.gException = ex;
+            lblErrMsg.Text = "Record not saved or modified";
         }
     }
 
