@@ -160,9 +160,9 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
                     int mcMinFromTime = Convert.ToInt32(strMC_FROM_TIME.Split(':')[0]) * 60 + Convert.ToInt32(strMC_FROM_TIME.Split(':')[1]);
                     int mcMinToTime = Convert.ToInt32(strMC_TO_TIME.Split(':')[0]) * 60 + Convert.ToInt32(strMC_TO_TIME.Split(':')[1]);
 
-                    int mcStartTime = datMC_FROM_DT.Year == datMC_TO_DT.Year ? mcMinFromTime - 30 : mcMinToTime - 30;
+                    int mcStartTime = mcMinFromTime - 30;
 
-                    int mcEndTime = datMC_FROM_DT.Year == datMC_TO_DT.Year ? mcMinToTime + 30 : mcMinFromTime + (24 * 60) + 30;
+                    int mcEndTime = mcMinToTime + ((datMC_TO_DT.Date - datMC_FROM_DT.Date).Days * 24 * 60) + 30;
 
                     int otHours = mcEndTime - mcStartTime;
 
