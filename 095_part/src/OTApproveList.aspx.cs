@@ -340,7 +340,7 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
             ltrTimeDetails.Text = "<b>In Time : </b> " + GlobalFunctions.FormatTime(hdnInTime.Value, 106)
                 + " <b>Out Time : </b>" + GlobalFunctions.FormatTime(hdnOutTime.Value, 106);
 
-            ltrCategory.Text = "<b>Category : </b> " + hdnOTCategory.Value + "<br><b>Remark : </b>" + hdnRemark.Value;
+            ltrCategory.Text = "<b>Category : </b> " + hdnOTCategory.Value + "<br><b>Remark : </b>" + Server.HtmlEncode(hdnRemark.Value);
 
             if (Convert.ToString(hdnReqestFilter.Value) == "Recent Applications")
             {
@@ -677,6 +677,10 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
                         objOt.InOTHrsByHOD = Convert.ToDouble(txtInOtHrsByHOD.Text);
                         objOt.OutOTHrsByHOD = Convert.ToDouble(txtOutOtHrsByHOD.Text);
                         objOt.OtHrsByHOD = Convert.ToDouble(txtOTHrsByHOD.Text);
+                        if (hdnOTtoCOPlusApproval.Value == "1")
+                        {
+                            objOt.COPlusHrsHOD = Convert.ToDouble(Conversion.Val(txtCOPlusHrsHOD.Text));
+                        }
                     }                    
                     objOt.Remark = hdnRemark.Value.Trim();
                     objOt.Appr_Remark = txtManagerRemark.Text;
