@@ -598,6 +598,7 @@ public partial class AddSwipeRequest : System.Web.UI.Page
         }
         catch (Exception X)
         {
+            lblErrMsg.Text = " * Request can not be sent.";
         }
     }
 
@@ -741,7 +742,7 @@ public partial class AddSwipeRequest : System.Web.UI.Page
             {
                 DataView dv = new DataView((DataTable)Session["SwipeCategory"]);
                 dv.RowFilter = "";
-                dv.RowFilter = "SwipeReqCategoryId = " + drpSwipeCategory.SelectedValue;
+                dv.RowFilter = "SwipeReqCategoryId = " + Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(drpSwipeCategory.SelectedValue));
 
                 DataTable dt1 = dv.ToTable();
                 if (dt1 != null)
