@@ -360,26 +360,26 @@ namespace ASP {
                                 // (too short for Substring, or an unparsable year) is skipped
                                 // without losing the rest of the list.
                                 try {
-                                    // Only the last 13 characters of the full directory path are
-                                    // kept as the folder name. For "...\2023-2024" that yields a
-                                    // fragment whose split on '-' gives at least two parts; a
-                                    // folder without '-' falls through to its last 8 characters
-                                    // read as two four-digit years.
-                                    string folder = directory.Substring(directory.Length - 13);
+                                    // Only the last segment of the directory path is kept as the
+                                    // folder name. For "...\2023-2024" that yields "2023-2024",
+                                    // whose split on '-' gives at least two parts; a folder
+                                    // without '-' falls through to its last 8 characters read as
+                                    // two four-digit years.
+                                    string folder = System.IO.Path.GetFileName(directory);
                                     int fromYear;
                                     int toYear;
                                     string[] parts = folder.Split('-');
                                     if (parts.Length >= 2) {
                                         // Conversion.Val reads leading digits and stops at the
-                                        // first other character, so any path separators or letters
-                                        // caught in the 13-character slice make the parsed year 0,
+                                        // first other character, so any letters in the folder
+                                        // name before the digits make the parsed year 0,
                                         // and the folder is then skipped by the zero check below.
                                         fromYear = Convert.ToInt32(Conversion.Val(parts[0] ?? ""));
                                         toYear = Convert.ToInt32(Conversion.Val(parts[1]));
                                     } else {
                                         // Reassigning folder here means the file path below uses
                                         // the 8-character name, whereas the split branch keeps the
-                                        // full 13-character slice.
+                                        // full folder name.
                                         folder = folder.Substring(folder.Length - 8);
                                         fromYear = Convert.ToInt32(Conversion.Val(folder.Substring(0, 4) ?? ""));
                                         toYear = Convert.ToInt32(Conversion.Val(folder.Substring(4, 4) ?? ""));
