@@ -32,7 +32,7 @@ Partial Public Class ErrorPage
                     GoTo sessionENdPoint
                 End If
                 If Not GlobalFunctions.gException.Equals(Ex) Then
-                    If GlobalFunctions.gException.TargetSite.Name = "GetCurrentEmp" And GlobalFunctions.gException.Message = "Thread was being aborted." Then
+                    If GlobalFunctions.gException.TargetSite IsNot Nothing AndAlso GlobalFunctions.gException.TargetSite.Name = "GetCurrentEmp" AndAlso GlobalFunctions.gException.Message = "Thread was being aborted." Then
                         GlobalFunctions.gException = Nothing
                     Else
                         If Session("ErrorMsg") <> "" Then
@@ -77,7 +77,9 @@ sessionENdPoint:
             lblCap3.Visible = True
 
             lblErrorMsg.Text = HttpUtility.HtmlEncode(Session("gErrorMsg"))
-            lblData.Text = " Data :" & HttpUtility.HtmlEncode(Session("gException"))
+            If Request.IsLocal Then
+                lblData.Text = " Data :" & HttpUtility.HtmlEncode(Session("gException"))
+            End If
             lblSource.Text = " Error Source : " & vbNewLine & HttpUtility.HtmlEncode(Session("gSource"))
             LinkButton1.Visible = False
         Catch ex As NullReferenceException
