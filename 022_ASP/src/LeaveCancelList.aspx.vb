@@ -501,6 +501,8 @@ Partial Class Leave_LeaveCancelList
 
 
         Catch ex As Exception
+            GlobalFunctions.gException = ex
+            Response.Redirect("~/ErrorPage.aspx")
         End Try
     End Sub
 
@@ -845,7 +847,8 @@ Partial Class Leave_LeaveCancelList
                     obj.TransNo = Val(hdnTransNo.Value)
                     If Not obj.DeleteLeaveApp(returnMsg) Then
                         lblErrMsg1.Text = returnMsg
-                        Response.Redirect("~/ErrorPage.aspx")
+                        GlobalFunctions.gException = New Exception(returnMsg)
+                        Response.Redirect("~/ErrorPage.aspx", False)
                     Else
                         isDeleted = True
                     End If
