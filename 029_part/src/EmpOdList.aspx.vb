@@ -65,7 +65,8 @@ Partial Class Leave_EmpOdList
                           "O", Convert.ToString(hdnRequestForModule.Value & ""), False)
             ListView1.DataBind()
         Catch ex As Exception
-
+            lblMsg.Text = "Unable to load details. Please try again."
+            lblMsg.Attributes.Add("class", "DisMsg")
         End Try
 
     End Sub
