@@ -292,7 +292,7 @@ Partial Public Class EmpLeaveApp
                         If strCatMsg = "CO" Then
                             strCatMsg = "CO-"
                         End If
-                        dv.RowFilter = "SpineType = '" & strCatMsg & "' AND UserAttenType = '" & hdnUserType.Value & "'"
+                        dv.RowFilter = "SpineType = '" & strCatMsg & "' AND UserAttenType = '" & hdnUserType.Value.Replace("'", "''") & "'"
                         dv.RowStateFilter = DataViewRowState.CurrentRows
 
                         If dv.Count = 0 Then
