@@ -86,11 +86,11 @@ Partial Class EmpLeaveApp
         End If
 
         If hdnPeriodFromDate.Value <> "" Then
-            If CDate(hdnLastProcessDate.Value) <> Nothing Then
+            If hdnLastProcessDate.Value <> "" AndAlso CDate(hdnLastProcessDate.Value) <> Nothing Then
                 If CDate(hdnLastProcessDate.Value) < CDate(hdnPeriodFromDate.Value) Then
                     hdnLastProcessDate.Value = CDate(hdnPeriodFromDate.Value).AddMonths(-1)
                 End If
-            ElseIf CDate(hdnLastProcessDate.Value) = Nothing Then
+            ElseIf hdnLastProcessDate.Value = "" OrElse CDate(hdnLastProcessDate.Value) = Nothing Then
                 If CDate(hdnPeriodFromDate.Value) < CDate(hdnDoJoin.Value) Then
                     hdnLastProcessDate.Value = CDate(hdnPeriodFromDate.Value).AddMonths(-1)
                 Else
