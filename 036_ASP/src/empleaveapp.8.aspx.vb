@@ -192,6 +192,9 @@ Partial Class EmpLeaveApp
         Try
             Dim objHREssLeaveApp As HRLeave.EmpLeaveApp
             Dim ValToBeReturned As Object = Nothing
+            If Val(mEmpCode) <> Val(General.GetCurrentEmp()) Then
+                Return String.Empty
+            End If
             If IsDate(mApplyDate) = True Then
                 objHREssLeaveApp = New HRLeave.EmpLeaveApp
                 ValToBeReturned = objHREssLeaveApp.GetCOAdjDate(Convert.ToInt32(mEmpCode), Convert.ToDateTime(mApplyDate), pInnerFilter)
@@ -397,6 +400,9 @@ Partial Class EmpLeaveApp
     Public Shared Function FillCoAdjDates(ByVal mApplyDate As String, ByVal mTransNo As String, ByVal mEmpCode As String,
     ByVal mPeriodFromDate As String, ByVal mPeriodToDate As String) As List(Of System.Web.UI.WebControls.ListItem)
         Dim ListofDates As New List(Of ListItem)
+        If Val(mEmpCode) <> Val(General.GetCurrentEmp()) Then
+            Return ListofDates
+        End If
         Dim dt As New DataTable
         Dim mfilterTransno As String = ""
         Dim mFromDate As String = ""
