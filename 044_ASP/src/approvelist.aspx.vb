@@ -65,7 +65,7 @@ Partial Class Leave_ApproveList
                 End If
             End If
         Catch ex As Exception
-
+            lblErrMsg.Text = ex.Message
         End Try
     End Sub
 
@@ -228,7 +228,7 @@ Partial Class Leave_ApproveList
                 End If
             Next
             If anyselection = False Then lblErrMsg.Text = "* Please select a record" : Exit Sub
-            If blnIsSaved = True Then
+            If blnIsSaved = True AndAlso lblErrMsg.Text = "" Then
                 FillLeaveList()
                 Response.Redirect("~/HodReqHome.aspx?cl=" & General.EncodeData("leave"), False)
             ElseIf blnIsSaved = False Then
@@ -236,6 +236,7 @@ Partial Class Leave_ApproveList
 
         Catch ex As Exception
             Dim strmsg As String = ex.Message
+            lblErrMsg.Text = strmsg
         End Try
     End Sub
 
