@@ -125,6 +125,8 @@ Public Class forgotPass
             End If
 
             If General.DecodeData(System.Convert.ToString(System.Web.HttpContext.Current.Session("UserOTP") & "")) <> txtUserOTP.Text.Trim() Then
+                Session("OTPTries") = Val(Session("OTPTries") & "") + 1
+                If Session("OTPTries") >= 3 Then System.Web.HttpContext.Current.Session("UserOTP") = ""
                 lblError.Text = "* You have enter invalid OTP."
                 lblError.Visible = True
                 txtUserOTP.Visible = True
@@ -184,6 +186,7 @@ Public Class forgotPass
         Dim OTP As String = String.Empty
         OTP = GenerateOTP(rng)
         System.Web.HttpContext.Current.Session("UserOTP") = General.EncodeData(OTP)
+        Session("OTPTries") = 0
         If PasswordPoliciesObj.SendOTPforChangPassword(txtUser.Text.Trim(), OTP) = False Then
             lblError.Text = "* No email/Mobile No is registered !! Please contact your administrator. "
             lblError.Visible = True
