@@ -104,11 +104,13 @@ Partial Class Leave_OdApproveList
                                 MaxStage = objWorkflow.GetMaxStage(1, obj.transNo)
                                 If MaxStage = 0 Or objWorkflow.ValidateApplicationApproverCheck(obj.EmpCode, 1, MaxStage) = False Then
                                     lblErrMsg.Text = "Can not take action for Employee [#EmployeeName - #EmployeeCode] as Approver are not properly defined, Contact your administrator.".Replace("#EmployeeName", obj.EmpName).Replace("#EmployeeCode", obj.EmpTcode)
+                                    isSaved = False
                                     Exit For
                                 End If
                                 If Val(obj.transNo & "") <> 0 Then
                                     If objDailyAttendance.chkIsDayLock(obj.EmpCode, obj.LeaveFromDate, obj.LeaveToDate) And drpAppStatus.SelectedValue = "A" Then
                                         lblErrMsg.Text = "* Can not approve " & IIf(hdnRequestForModule.Value = "", "OD", "CO+") & " request as selected date is locked by admin. [" & obj.EmpTcode & " - " & System.Convert.ToString(obj.transNo) & "]"
+                                        isSaved = False
                                         Exit For
                                     End If
                                     obj.IsEditable = "Y"
@@ -122,10 +124,10 @@ Partial Class Leave_OdApproveList
                                     obj.FinalApproverEmpCode = General.GetCurrentEmp()
                                     obj.ActualApproverCode = General.GetCurrentEmp()
                                     If obj.SaveFill(False, errMessage, False, False) = False Then
+                                        lblMsg.Text = "Record not saved"
                                         If errMessage <> "" Then
                                             lblMsg.Text = errMessage
                                         End If
-                                        lblMsg.Text = "Record not saved"
                                         isSaved = False
                                         Exit For
                                     End If
