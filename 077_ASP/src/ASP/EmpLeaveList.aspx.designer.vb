@@ -313,7 +313,7 @@ Public Class leave_empleavelist_aspx
         Dim dataItem As ListViewDataItem
         Dim target As Label = DirectCast(sender, Label)
         dataItem = DirectCast(target.BindingContainer, ListViewDataItem)
-        target.Text = Convert.ToString(Me.Eval("SubAprName"), Globalization.CultureInfo.CurrentCulture)
+        target.Text = System.Web.HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("SubAprName"), Globalization.CultureInfo.CurrentCulture))
     End Sub
 
     <DebuggerNonUserCode>
@@ -330,7 +330,7 @@ Public Class leave_empleavelist_aspx
         Dim dataItem As ListViewDataItem
         Dim target As Label = DirectCast(sender, Label)
         dataItem = DirectCast(target.BindingContainer, ListViewDataItem)
-        target.Text = Convert.ToString(Me.Eval("SubAprCode"), Globalization.CultureInfo.CurrentCulture)
+        target.Text = System.Web.HttpUtility.HtmlEncode(Convert.ToString(Me.Eval("SubAprCode"), Globalization.CultureInfo.CurrentCulture))
     End Sub
 
     <DebuggerNonUserCode>
