@@ -53,7 +53,7 @@ Partial Class Leave_EmpLeaveList
             obj.GetEmpSql(SqlDataSource1, Convert.ToString(hdnReqestFilter.Value & ""), "---", "", True)
             ListView1.DataBind()
         Catch ex As Exception
-
+            lblMsg.Text = "Unable to load leave details."
         End Try
     End Sub
 
@@ -139,6 +139,7 @@ Partial Class Leave_EmpLeaveList
         obj.TransNo = hdnTransNo.Value
 
         Dim ErrMsg As String = ""
+        hdnUploadedFile.Value = ""
         If obj.CallFill_LeaveApp(ErrMsg) = True Then
             hdnUploadedFile.Value = obj.AppDocs & ""
         End If
