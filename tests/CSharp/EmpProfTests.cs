@@ -55,7 +55,7 @@ public class EmpProfTests
             Assert.Equal(new[] { null, "DownloadDocs.aspx?reqfr=dGF4cHJvamVjdGlvbg", "#" }, Downloads(494));
             Assert.Equal(new[] { "DownloadDocs.aspx?reqfr=cGF5c2xpcA", null, "#" }, Downloads(495));
             Assert.Equal(new string[] { null, null, "#" }, Downloads(494, 495));
-            Assert.Equal(new[] { "#", "#", null }, Downloads(866));
+            Assert.Equal(new[] { "DownloadDocs.aspx?reqfr=cGF5c2xpcA", "DownloadDocs.aspx?reqfr=dGF4cHJvamVjdGlvbg", null }, Downloads(866));
         }
         finally { Downloads(); }
     }
