@@ -131,6 +131,21 @@ public class DocumentTests
     }
 
     [Fact]
+    public void WebPayrollTaxProjectionOfADashedYearFolderIsListed()
+    {
+        string dir = Path.Combine(SiteFixture.Out, "site/UserData/TaxProjection/2023-2024");
+        Directory.CreateDirectory(dir);
+        File.WriteAllText(Path.Combine(dir, "HRDBTax-EMP1001.pdf"), "%PDF-1.4 tax");
+        try
+        {
+            var b = Open("employee&set=IsWebPayrollDB:True", "DownloadDocs_Pay.aspx?reqfr=" + Enc("taxprojection"));
+            var link = Links(b).Single(l => l.Text == "2023 - 2024");
+            Assert.Equal("%PDF-1.4 tax", Fetch(b, link.Href).Content.ReadAsStringAsync().Result);
+        }
+        finally { Directory.Delete(dir, true); }
+    }
+
+    [Fact]
     public void PassportDocumentOfAnEditRequestIsUploadedAndOpens()
     {
         var b = Open("employee", "SelfService/EmpPersonalDetailsEdit.aspx?mod=MTg");
