@@ -111,6 +111,7 @@ public class ProfileListTests
     [InlineData("Mg", "txt4", "05-Jan-2099", "Marriage date cannot be greater than today's date.")]
     [InlineData("MTc", "txt6", "2", "* No of child in Hostel can not be more than Children (For CED)")]
     [InlineData("MTg", "txt3", "01-Jan-2030", "Passport Issue Date cannot be greater than Passport Expiry Date.")]
+    [InlineData("MTg", "txt3", "31-Feb-2024", "String was not recognized as a valid DateTime.")]
     [InlineData("MTg", "txt5", "Navi-Mumbai", "* Place of Issue should be Alphabetic")]
     [InlineData("MTk", "txt2", "", "License No. can not be blank.")]
     public void PersonalDetailsEditRefusesAnInvalidValue(string mod, string field, string value, string message)
