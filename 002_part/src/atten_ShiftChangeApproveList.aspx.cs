@@ -38,7 +38,7 @@ using SpineCommon;
                 
                 btnBack.NavigateUrl = Convert.ToString(Session["AppBaseUrl"]) + "/HodReqHome.aspx?cl=" + General.EncodeData("ApproveShift");
                 lblTopHeader.Text = "Shift Change ";
-                lblHeader.Text = Convert.ToString(hdnReqestFilter.Value ?? "") == "In Process" ? hdnReqestFilter.Value = "Recent Applications" : hdnReqestFilter.Value = Convert.ToString(hdnReqestFilter.Value + " Applications");
+                lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value ?? "") == "In Process" ? hdnReqestFilter.Value = "Recent Applications" : hdnReqestFilter.Value = Convert.ToString(hdnReqestFilter.Value + " Applications"));
 
                 if (Convert.ToString(hdnReqestFilter.Value ?? "") != "Recent Applications")
                 {
