@@ -47,7 +47,7 @@ public partial class ShortTime_ShortTimeOffApproveList : System.Web.UI.Page
                 lblErrMsg.Text = "";
                 btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx?cl=" + General.EncodeData(("ShortTime"));
                 lblTopHeader.Text = "Short Time Off";
-                lblHeader.Text = Convert.ToString(hdnReqestFilter.Value ?? "");
+                lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value ?? ""));
                 #region Recent Application Request Details
                 if (Convert.ToString(hdnReqestFilter.Value ?? "") != "Recent Applications")
                 {
