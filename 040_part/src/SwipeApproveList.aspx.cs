@@ -55,7 +55,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
             btnBack.NavigateUrl = Convert.ToString(Session["AppBaseUrl"]) + "/HodReqHome.aspx?cl=" + General.EncodeData("swipe");
 
             lblTopHeader.Text = "Swipe ";
-            lblHeader.Text = Convert.ToString(hdnReqestFilter.Value ?? "");
+            lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value ?? ""));
 
 
             if (Convert.ToString(hdnReqestFilter.Value ?? "") != "Recent Applications")
