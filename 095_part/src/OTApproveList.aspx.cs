@@ -72,7 +72,7 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
 
             btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx?cl=" + General.EncodeData("OT");
             lblTopHeader.Text = (hdnNomenclatureOT.Value.Trim() == "" ? "OT" : hdnNomenclatureOT.Value.Trim()) + " Approval";
-            lblHeader.Text = Convert.ToString(hdnReqestFilter.Value);
+            lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value));
 
             hdnEmpCode.Value = Convert.ToString(General.GetCurrentEmp());
 
