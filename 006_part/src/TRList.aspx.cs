@@ -39,7 +39,7 @@ public partial class TravelDesk_TRList : System.Web.UI.Page
                 lblErrMsg.Text = "";
                 btnBack.NavigateUrl = Session["AppBaseUrl"] + "/HodReqHome.aspx?cl=" + General.EncodeData("travel");
                 lblTopHeader.Text = "Travel Request";
-                lblHeader.Text = Convert.ToString(hdnReqestFilter.Value ?? "");
+                lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value ?? ""));
 
                 if (Convert.ToString(hdnReqestFilter.Value ?? "") != "Recent Applications")
                 {
