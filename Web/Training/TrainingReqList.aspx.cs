@@ -26,7 +26,7 @@ public partial class Training_TrainingReqList : Page
         btnBack.NavigateUrl = Session["AppBaseUrl"] + "/EmpReqHome.aspx?cl=" + General.EncodeData("training");
         lblTopHeader.Text = "Training ";
         // EmpReqHome links "In Process" as Recent Applications.
-        lblHeader.Text = hdnReqestFilter.Value == "In Process" ? "Recent Applications" : hdnReqestFilter.Value + " Applications";
+        lblHeader.Text = hdnReqestFilter.Value == "In Process" ? "Recent Applications" : Server.HtmlEncode(hdnReqestFilter.Value) + " Applications";
         FillTrainingList();
     }
 
