@@ -38,7 +38,7 @@ public partial class Atten_OT_OTEmpList : Page
 
         btnBack.NavigateUrl = Session["AppBaseUrl"] + "/EmpReqHome.aspx?cl=" + General.EncodeData("ot");
         lblTopHeader.Text = Nomenclature;
-        lblHeader.Text = InProcess ? "Recent Applications" : hdnReqestFilter.Value + " Applications";
+        lblHeader.Text = InProcess ? "Recent Applications" : Server.HtmlEncode(hdnReqestFilter.Value) + " Applications";
         btnDelete.Visible = InProcess;
         FillList();
         if (lblMsg.Text.Trim() != "") lblMsg.Attributes.Add("class", "DisMsg");
