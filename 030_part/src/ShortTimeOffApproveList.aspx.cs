@@ -182,7 +182,7 @@ public partial class ShortTime_ShortTimeOffApproveList : System.Web.UI.Page
             {
                 if (lblRemark.Text.Trim() != "")
                 {
-                    lblRemark.Text = "Remark : " + lblRemark.Text;
+                    lblRemark.Text = "Remark : " + HttpUtility.HtmlEncode(lblRemark.Text);
                 }
             }
 
