@@ -100,5 +100,20 @@ public class ShiftChangeTests
         b.Post(new Dictionary<string, string> { [Tick(b, "9093")] = "on", [F + "drpAppStatus"] = "A" }, F + "btnSave");
         Assert.StartsWith("* Can not approve shift change request for Kiran Shah-EMP1090 on ", b.Text(P + "lblErrMsg"));
         Assert.Equal(0L, Db("SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = 9093"));
+        // Ticked with a newer request listed above it, which is approved, the locked day is still reported.
+        Save(Apply(), Day(30), "2", "Line trial");
+        var trans = Db("SELECT MAX(TransNo) FROM ShiftChangeReq").ToString();
+        try
+        {
+            b = As("manager", 1005, "Atten/ShiftChangeApproveList.aspx?rp=" + Enc("In Process"));
+            b.Post(new Dictionary<string, string> { [Tick(b, trans)] = "on", [Tick(b, "9093")] = "on", [F + "drpAppStatus"] = "A" }, F + "btnSave");
+            Assert.StartsWith("* Can not approve shift change request for Kiran Shah-EMP1090 on ", b.Text(P + "lblErrMsg"));
+            Assert.Equal(2L, Db($"SELECT Action_ID FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = {trans}"));
+        }
+        finally
+        {
+            // Only 9091's approval changes the roster in these tests.
+            Db($"DELETE FROM EmpShift WHERE rowid = (SELECT MAX(rowid) FROM EmpShift WHERE emp_code = 1090) AND EXISTS (SELECT 1 FROM WorkFlow_Log WHERE WorkModule_ID = 10 AND App_ID = {trans} AND Action_ID = 2)");
+        }
     }
 }
