@@ -110,5 +110,9 @@ public class ShortTimeOffTests
         Assert.Equal("* To make request, day type should be marked with any of the following DP, ABS, WOP, PHP, CO +", Decide(b, 5702, "A", "Ok").Text(P + "lblErrMsg"));
         Assert.Equal("* Can not Approve Short Time Off as selected date is locked by admin.", Decide(b, 5703, "A", "Ok").Text(P + "lblErrMsg"));
         Assert.Equal("I I", Value("SELECT GROUP_CONCAT(AppStatus, ' ') FROM ShortLeaveReq WHERE TransNo IN (5702, 5703)"));
+        // A list left open in another tab: its save fails and says so.
+        b = Approvals();
+        Decide(Approvals(), 5703, "R", "Locked day");
+        Assert.Equal("The request awaits no approval.", Decide(b, 5703, "R", "Locked day").Text(P + "lblErrMsg"));
     }
 }
