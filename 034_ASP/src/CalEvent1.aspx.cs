@@ -886,7 +886,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
 
                
                 lblDispQuerySub.Text = objEmpQuery.QuerySub;
-                ltrDispQueryDesc.Text = objEmpQuery.QueryText;
+                ltrDispQueryDesc.Text = System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(Server.HtmlEncode(objEmpQuery.QueryText), "&lt;(/?(b|i|u|p|div|span|strong|em|br) ?/?)&gt;", "<$1>"), "&amp;(#?\\w+;)", "&$1");
                 txtSubject.Text = "Re : " + objEmpQuery.QuerySub;
 
                 ltrDispPosted.Text = "<span style='color:#959595'>Posted <span style='color:#F45C1C'>" +
