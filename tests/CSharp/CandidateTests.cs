@@ -106,6 +106,7 @@ public class CandidateTests
     public void SubmittedProfileShowsTheJobBoardCandidatesReference()
     {
         var b = Candidate("CandidateId:1,MobNo:9876500001", 7);
+        Assert.Equal("Please confirm that the information given is true", b.Post(button: P + "btnSubmit").Text("ctl00_ContentPlaceHolder1_lbl_MsgArea"));
         b.Post(new Dictionary<string, string> { [P + "chkDeclaration"] = "on" }, button: P + "btnSubmit");
         Assert.Equal("Thanks for profile submission (Your Reference No: CAN1)", b.Text("ctl00_ContentPlaceHolder1_lbl_UserMessage"));
     }
