@@ -39,6 +39,25 @@ public class ExpenseTests
     }
 
     [Fact]
+    public void ConvertedAmountsOfAnApprovedLineFollowTheApprovedAmount()
+    {
+        site.Scalar("HRDB", "UPDATE WebUserSetup SET ShowCurrConvTE = 'Y'");
+        site.Scalar("HRDB", "UPDATE TravelExpenseTrans SET ApproveAmt = 300, DisApproveAmt = 100, ConvRate = 2 WHERE VouchNo = 9002");
+        try
+        {
+            var b = As("employee", 1004).Get("Expense/ExpenseEmpList.aspx?rp=" + Enc("Approved"));
+            b.Post(eventTarget: N + "ListView1$ctl01$lnkViewDetail");
+            Assert.Equal("Voucher No. : 9002", b.Text(P + "lblVouchNoD"));
+            Assert.Equal("600.00", b.Text(P + "ListView2_ctl01_ctl00_lblConvApproveAmt_0"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE WebUserSetup SET ShowCurrConvTE = 'N'");
+            site.Scalar("HRDB", "UPDATE TravelExpenseTrans SET ApproveAmt = 400, DisApproveAmt = 0, ConvRate = 1 WHERE VouchNo = 9002");
+        }
+    }
+
+    [Fact]
     public void ReimbursementDetailsShowHeadsOfThePeriodThenUsesAndVouchers()
     {
         var b = As("employee", 1001).Get("SelfService/ReimDetails.aspx");
