@@ -145,12 +145,14 @@ public class SurveyQueryTests
             var b = Open("hr", "QryDesk/AddQuery.aspx?cl=YWRtaW4");
             b.Post(eventTarget: Row(b, id) + "lnkData");
             Assert.Contains("Details of Form 16 copy", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_Accordion1").TextContent);
-            b.Post(new Dictionary<string, string> { [P + "txtrQuery"] = "Sent by mail.", [P + "drpClose"] = "1", [P + "txtCloseRemark"] = "Done" }, P + "btnSave");
+            b.Post(new Dictionary<string, string> { [P + "txtrQuery"] = "Sent by <b>mail</b>.", [P + "drpClose"] = "1", [P + "txtCloseRemark"] = "Done" }, P + "btnSave");
             Assert.Equal("1 Done|1 Done", site.Scalar("HRDB", "SELECT group_concat(IsClosed || ' ' || CloseRemark, '|') FROM HRQueryMast WHERE HeadQueryId = @id", ("@id", id)));
             b = Open("employee", "QryDesk/AddQuery.aspx?cl=ZW1w");
             b.Post(new Dictionary<string, string> { [P + "drpIsClosed"] = "1" }, eventTarget: P + "drpIsClosed");
             b.Post(eventTarget: Row(b, id) + "lnkData");
             Assert.Contains("Sent by mail.", b.Document.GetElementById("ctl00_BodyContentPlaceHolder_Accordion1").TextContent);
+            // The editor's rich text shows as such.
+            Assert.Equal("mail", b.Document.QuerySelector("#ctl00_BodyContentPlaceHolder_Accordion1 b")?.TextContent);
             Assert.False(b.Has("ctl00_BodyContentPlaceHolder_btnSave"));
         }
         finally { site.Scalar("HRDB", "DELETE FROM HRQueryMast WHERE HeadQueryId = @id", ("@id", id)); }
