@@ -157,7 +157,7 @@ public partial class CorporateGuidelines : System.Web.UI.Page
 
                 if (Desc.ToLower().Contains("&empcode"))
                 {
-                    Desc = Desc.ToLower().Replace("&empcode", "&empcode=" + UTF8Encr(Convert.ToString(HttpContext.Current.Session["EmpTCode"])));
+                    Desc = (Desc.ToLower().Contains("?empcode") ? Desc : Desc.ToLower()).Replace("&empcode", "&empcode=" + UTF8Encr(Convert.ToString(HttpContext.Current.Session["EmpTCode"])));
                 }
             }
 
