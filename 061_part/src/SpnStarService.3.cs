@@ -46,11 +46,11 @@ public partial class SpnStarService : System.Web.Services.WebService
         dsShift = null;
         dsHldyWknd = null;
         dsHldys = null;
-        // The first and last day are built as month/day/year strings, so parsing relies on a
-        // culture that reads the month first. An empty mMnth or mYr is replaced by the current
+        // The first and last day are built from the month and year numbers, whatever the
+        // culture's date order. An empty mMnth or mYr is replaced by the current
         // month and year before this point.
-        idt = Convert.ToDateTime(mMnth + "/01/" + mYr);
-        idt1 = Convert.ToDateTime(mMnth + "/" + DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)) + "/" + mYr);
+        idt = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), 1);
+        idt1 = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), DateTime.DaysInMonth(Convert.ToInt32(mYr), Convert.ToInt32(mMnth)));
 
         dsHldyWknd = objComp.DailyAttendenceDashboard(General.GetCurrentEmp(), idt.ToString(), idt1.ToString(), "", false);
         dvAttendance.Table = dsHldyWknd.Tables[0];
