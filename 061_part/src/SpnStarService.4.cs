@@ -40,9 +40,9 @@ public partial class SpnStarService : System.Web.Services.WebService
         DataView dvinout = new DataView();
         #region attendanceDisplay
         
-        dtStr = Convert.ToDateTime(mMnth + "/01/" + mYr);
-        dtEnd = Convert.ToDateTime(mMnth + "/" + System.DateTime.DaysInMonth(Convert.ToInt32(mYr),
-            Convert.ToInt32(mMnth)) + "/" + mYr);
+        dtStr = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), 1);
+        dtEnd = new DateTime(Convert.ToInt32(mYr), Convert.ToInt32(mMnth), System.DateTime.DaysInMonth(Convert.ToInt32(mYr),
+            Convert.ToInt32(mMnth)));
         ds = objComp.DailyAttendenceDashboard(General.GetCurrentEmp(), dtStr.ToString(), dtEnd.ToString(), "", false);
         dvinout.Table = ds.Tables[0];
 
