@@ -92,7 +92,9 @@ public class WebServiceTests
         using var http = new HttpClient(new HttpClientHandler { CookieContainer = b.Cookies }) { BaseAddress = new Uri(b.Url, "/") };
         string Call(string method) => http.PostAsync("SpnStarService.asmx/" + method, new StringContent("{}", Encoding.UTF8, "application/json")).Result.Content.ReadAsStringAsync().Result;
         // Anita's two pending leaves: one of this month (sub), one of last month (sup).
-        Assert.Contains("<span>2</span><sub style='font-size:9px;color:#236cc5'>1</sub><sup style='font-size:9px;color:green'>1</sup>", System.Text.Json.JsonDocument.Parse(Call("FillPendingList")).RootElement.GetProperty("d").GetString());
+        var pending = System.Text.Json.JsonDocument.Parse(Call("FillPendingList")).RootElement.GetProperty("d").GetString();
+        Assert.Contains("<span>2</span><sub style='font-size:9px;color:#236cc5'>1</sub><sup style='font-size:9px;color:green'>1</sup>", pending);
+        Assert.Contains("<Img src='/images/leave1.png'", pending);   // its icon, at the site's address
         // The topics laid out by rows (HomePageTopic's places).
         var table = System.Text.Json.JsonDocument.Parse(Call("HomePageInit1")).RootElement.GetProperty("d").GetString();
         Assert.Contains("<tr id=row1><td  Style='width:300px; height:250px;", table);
