@@ -58,7 +58,8 @@ public class SurveyQueryTests
         var b = site.NewBrowser();
         b.Get("TestSession.aspx?as=employee");
         b.Get("QryDesk/AddQuery.aspx?cl=ZW1w");
-        b.Post(button: P + "btnAdd");
+        // The new query's text box is made rich text by the page's script.
+        Assert.Contains(b.Post(button: P + "btnAdd").Document.Scripts, s => s.TextContent.Contains("ApplyRichText()"));
         b.Post(new Dictionary<string, string> { [P + "dpQueHRCategory"] = category }, eventTarget: P + "dpQueHRCategory");
         return b;
     }
