@@ -101,11 +101,11 @@
                                             <asp:Label ID="lblAppliedBy" runat="server" Text='<%# Eval("AppliedBy") %>'></asp:Label>
                                         </div>
                                         <p>
-                                            <asp:Label ID="lbllocationInfo1" runat="server" Text='<%# Eval("locationInfo") %>'></asp:Label>
+                                            <asp:Label ID="lbllocationInfo1" runat="server" Text='<%#: Eval("locationInfo") %>'></asp:Label>
 
                                             <br />
                                             
-                                            <asp:Label ID="lblRemark" runat="server" CssClass="Cust-lblRemark" Text='<%# Eval("MobEmpRemark") %>'></asp:Label>
+                                            <asp:Label ID="lblRemark" runat="server" CssClass="Cust-lblRemark" Text='<%#: Eval("MobEmpRemark") %>'></asp:Label>
                                         </p>
                                         <div class="Cust-lblDiffTime ">
                                             <asp:Label ID="lblDiffTime" runat="server" Text=""></asp:Label>
