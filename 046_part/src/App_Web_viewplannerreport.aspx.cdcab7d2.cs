@@ -463,7 +463,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     }
                 }
                 // Keeps the rows whose from–to range contains the report day.
-                dv.RowFilter = "fromDate <= #" + dtMonth + "# And toDate >= #" + dtMonth + "# and UtiFlag='N'";
+                dv.RowFilter = "fromDate <= #" + dtMonth.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# And toDate >= #" + dtMonth.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# and UtiFlag='N'";
                 if (dv.Count > 0)
                 {
                     for (int j = 0; j < dv.Count; j++)
@@ -680,7 +680,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     }
 
                     DataView dvLeaveRecords = new DataView(dtEmpLeavePlanned);
-                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
+                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# ";
                     if (dvLeaveRecords.Count > 0)
                     {
                         for (int j = 0; j < dvLeaveRecords.Count; j++)
@@ -712,7 +712,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                     int cp = 0;
                     string weekdef = "";
                     DataView dvLeaveRecords = new DataView(dtLeaveRecords);
-                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
+                    dvLeaveRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# ";
                     if (dvLeaveRecords.Count > 0)
                     {
                         for (int j = 0; j < dvLeaveRecords.Count; j++)
@@ -815,7 +815,7 @@ public class ViewPlannerReport : System.Web.UI.Page
                         // to a pending mark.
                         bool processflag = false;
                         DataView dvLeavesRecords = new DataView(dtEmpLeavePlanned);
-                        dvLeavesRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date + "# ";
+                        dvLeavesRecords.RowFilter = "fromDate <= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# And toDate >= #" + new DateTime(dtMonth.Year, dtMonth.Month, dtMonth.Day).Date.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "# ";
                         if (dvLeavesRecords.Count > 0)
                         {
                             for (int j = 0; j < dvLeavesRecords.Count; j++)
