@@ -55,6 +55,16 @@ public class SwipeTests
         Assert.Equal("0 ,1005,", site.Scalar("HRDB", "SELECT Action_ID || ' ' || AvlbApproverList FROM WorkFlow_Log WHERE WorkModule_ID = 5 AND App_ID = $t", ("$t", trans)));
     }
 
+    // The apply page as first shown, no category chosen yet, offers the in/out modes the settings allow.
+    [Fact]
+    public void ApplyPageOffersTheModesBeforeACategoryIsChosen()
+    {
+        var b = Session("employee&set=EmpCode:1004");
+        b.Get("EmpReqHome.aspx?cl=" + Enc("swipe"));
+        b.Get(b.Document.GetElementById(P + "navApply").GetAttribute("href").TrimStart('/'));
+        Assert.Equal(new[] { "I", "O", "B" }, b.Document.QuerySelectorAll("#" + P + "dpInout option").Select(o => o.GetAttribute("value")));
+    }
+
     // The page's Save runs ValidateForm (MasterPg.js, which the served page loads): a browser posts no request without a reason.
     [Fact]
     public void SaveNeedsAReason()
