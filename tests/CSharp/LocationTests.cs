@@ -23,7 +23,7 @@ public class LocationTests
 
     // The clock page as the attendance home links it; the browser's position fills the coordinates, the page's script (ClockScript) the rest.
     // With the client's time in use, the employee first chooses his time zone (by its name in the list), which posts back.
-    Browser Clock(string inOut, string lat, string lng, string who = "employee&set=EmpCode:1004", string req = null, string emp = null, bool camera = false, string zone = null, string temp = null)
+    Browser Clock(string inOut, string lat, string lng, string who = "employee&set=EmpCode:1004", string req = null, string emp = null, bool camera = false, string zone = null, string temp = null, string remark = "At desk")
     {
         var b = site.NewBrowser();
         b.Get("TestSession.aspx?as=" + who);
@@ -36,7 +36,7 @@ public class LocationTests
         if (emp != null) b.Post(new Dictionary<string, string> { [N + "ddlEmplist"] = emp }, eventTarget: N + "ddlEmplist");
         var fields = ClockScript(b, lat, lng, emp, camera);
         if (b.Document.QuerySelector("#" + P + "ddlFence option[value='1']") != null) fields[N + "ddlFence"] = "1";
-        fields[N + "txtRemark"] = "At desk";
+        fields[N + "txtRemark"] = remark;
         if (temp != null) fields[N + "txtBodyTemp"] = temp;
         return b.Post(fields, eventTarget: N + "btnAddNew");
     }
@@ -300,6 +300,21 @@ public class LocationTests
         var check = a.Document.QuerySelector("input[type=hidden][value='" + srNo + "']").GetAttribute("name").Replace("hdnSrNo", "chkItem");
         a.Post(new Dictionary<string, string> { [check] = "on", [N + "ddlActionBot"] = action, [N + "txtRemarkBottom"] = "Checked" }, button: N + "btnSave");
         return srNo;
+    }
+
+    // Suresh's remark shows as he typed it on his clock list, and when the approver opens his mark from hers.
+    [Fact]
+    public void RemarkShowsAsTyped()
+    {
+        Assert.Equal("Met client <Andheri office>", Item(Clock(Next(), "19.075", "72.875", remark: "Met client <Andheri office>"), "lblRemark"));
+        var srNo = site.Scalar("HRDB", "SELECT MAX(SrNo) FROM Attendence WHERE Emp_code = 1004").ToString();
+        var a = site.NewBrowser();
+        a.Get("TestSession.aspx?as=manager&set=EmpCode:1005");
+        string day = DateTime.Today.ToString("dd-MMM-yy", System.Globalization.CultureInfo.InvariantCulture);
+        a.Get("Atten/MobileIOApproval.aspx?frmdt=" + Enc(day) + "&Todt=" + Enc(day) + "&Callfrom=" + Enc(""));
+        var link = a.Document.QuerySelector("input[type=hidden][value='" + srNo + "']").GetAttribute("name").Replace("hdnSrNo", "lnkDetails");
+        Assert.Contains("Met client <Andheri office>", a.Post(eventTarget: link).Text(P + "lblRemark"));
+        Decide("R");
     }
 
     [Fact]
