@@ -274,6 +274,9 @@ Partial Class EmpLeaveApp
             Dim ValToBeReturned As String = String.Empty
             Dim mFromDate As String = ""
             Dim mToDate As String = ""
+            If Val(mEmpCode) <> Val(General.GetCurrentEmp()) Then
+                Return String.Empty
+            End If
             If mPeriodFromDate <> "" Then
                 mFromDate = GlobalFunctions.GetStartDateOfMonth(Convert.ToInt32(mPeriodFromDate))
             End If
@@ -433,6 +436,9 @@ Partial Class EmpLeaveApp
             Dim ValToBeReturned As String = String.Empty
             Dim mCoType As String = ""
             Dim mAdTime As String = ""
+            If Val(mEmpCode) <> Val(General.GetCurrentEmp()) Then
+                Return String.Empty
+            End If
             If IsDate(SelectedDate) = True Then
                 Dim objHREssLeaveApp As New HRLeave.EmpLeaveApp
                 objHREssLeaveApp.GetTypesForCOPlusFromMuster(mCoType, mAdTime, SelectedDate, CInt(mEmpCode))
