@@ -19,7 +19,7 @@ Partial Class EmpLeaveApp
             Dim mToDate As String = ForPeriodToDate
             Dim mEmpCd As Integer = Convert.ToInt32(Val(mEmpCode))
             Dim mRetVal As String = String.Empty
-            If LeaveType <> "" And mEmpCd > 0 Then
+            If LeaveType <> "" And mEmpCd > 0 And mEmpCd = General.GetCurrentEmp() Then
                 mFromDate = ForPeriodFromDate.ToString.Substring(4, 2) & "/" & "01" & "/" & ForPeriodFromDate.ToString.Substring(0, 4)
 
                 mToDate = SpineCommon.GlobalFunctions.GetLastDateOfMonth(ForPeriodToDate.ToString.Substring(4, 2), ForPeriodToDate.ToString.Substring(0, 4))
