@@ -416,6 +416,7 @@ Partial Class Leave_ApproveList
         Dim hdnIseditable As HiddenField
         Dim btnView As LinkButton
 
+        hdnUploadedFile.Value = ""
         If obj.CallFill_LeaveApp(strmsg) Then
             hdnUploadedFile.Value = Convert.ToString(obj.AppDocs & "")
             Dim divTable As System.Web.UI.HtmlControls.HtmlGenericControl _
