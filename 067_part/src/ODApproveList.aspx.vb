@@ -60,6 +60,7 @@ Partial Class Leave_OdApproveList
                 If hdnRemark.Value = "Y" Then lblrmark.Text = "Remarks *"
             End If
         Catch ex As Exception
+            lblErrMsg.Text = ex.Message
         End Try
     End Sub
 
@@ -150,6 +151,7 @@ Partial Class Leave_OdApproveList
             End If
         Catch ex As Exception
             Dim msg As String = ex.Message
+            lblErrMsg.Text = msg
         End Try
     End Sub
     Private Sub EmptyFill(ByRef objClear As HRLeave.EmpLeaveApp)
