@@ -61,6 +61,27 @@ Public Class ApproveListTests
     End Sub
 
     <Fact>
+    Public Sub ALaterRefusedApplicationKeepsTheListWithItsMessage()
+        ' 9003 (listed first) is approved, then 9002 is stopped by a locked day: the page stays and says so.
+        Dim lock As Long
+        Using db As New Microsoft.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(SiteFixture.Out, "data", "HRDB.db"))
+            db.Open()
+            db.CreateFunction("tsql_convert", Function(type As String, v As Object) v)
+            Dim cmd = db.CreateCommand()
+            cmd.CommandText = "INSERT INTO AttenDayLock (emp_code, dt) SELECT 1004, From_Date FROM LeaveApp WHERE TransNo = 9002; SELECT last_insert_rowid()"
+            lock = CLng(cmd.ExecuteScalar())
+        End Using
+        Try
+            Dim b = List(1005, "Recent Applications")
+            b = b.Post(New Dictionary(Of String, String) From {{Row(b, 9003) & "chkItem", "on"}, {Row(b, 9002) & "chkItem", "on"}, {Body & "drpAppStatus", "A"}}, button:=Body & "btnSave")
+            Assert.Equal("* Can not approve some request as date is locked by admin. [EMP1004 - 9002]", b.Text("ctl00_BodyContentPlaceHolder_lblErrMsg"))
+        Finally
+            Value("DELETE FROM AttenDayLock WHERE rowid = " & lock)
+            Restore(9003)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RejectionClosesTheApplication()
         Try
             Save(List(1005, "Recent Applications"), 9003, "R", "Stock taking week")
