@@ -90,4 +90,19 @@ Public Class ForgotPasswordTests
             Restore()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub OtpIsVoidedAfterThreeWrongEntries()
+        site.Scalar("HRDB", "UPDATE PasswordPolicy SET ResetPwdOnOTPBased = 'Y'")
+        Try
+            Dim page = Post(ForgotPass(), "txtUser", "EMP1001", "btnSendOTP")
+            Dim otp = MailedOtp()
+            For i = 1 To 3
+                page = Post(page, "txtUserOTP", If(otp = "000000", "111111", "000000"), "btnOK")
+            Next
+            Assert.Equal("* You have enter invalid OTP.", Post(page, "txtUserOTP", otp, "btnOK").Text("lblError"))
+        Finally
+            site.Scalar("HRDB", "UPDATE PasswordPolicy SET ResetPwdOnOTPBased = 'N'")
+        End Try
+    End Sub
 End Class
