@@ -42,7 +42,7 @@ Partial Class Leave_ApproveList
                 End If
                 btnBack.NavigateUrl = Session("AppBaseUrl") & "/HodReqHome.aspx?cl=" & General.EncodeData("leave")
                 lblTopHeader.Text = "Leave "
-                lblHeader.Text = Convert.ToString(hdnReqestFilter.Value & "")
+                lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value & ""))
 
                 If Convert.ToString(hdnReqestFilter.Value & "") <> "Recent Applications" Then
                     pnlEdit.Visible = False
