@@ -43,7 +43,7 @@ Partial Class Leave_OdApproveList
                     lblTopHeader.Text = "CO+ "
                     btnBack.NavigateUrl = Session("AppBaseUrl") & "/HodReqHome.aspx?cl=" & General.EncodeData("coplus")
                 End If
-                lblHeader.Text = System.Convert.ToString(hdnReqestFilter.Value & "")
+                lblHeader.Text = HttpUtility.HtmlEncode(System.Convert.ToString(hdnReqestFilter.Value & ""))
                 If System.Convert.ToString(hdnReqestFilter.Value & "") = "Recent Applications" Then
                     drpAppStatus.Items.Clear()
                     drpAppStatus.Items.Add(New ListItem("Approve", "A"))
