@@ -34,7 +34,7 @@ public partial class Expense_ExpenseEmpList : System.Web.UI.Page
         }
         else
         {
-            lblHeader.Text = Convert.ToString(hdnReqestFilter.Value + " Applications");
+            lblHeader.Text = Server.HtmlEncode(Convert.ToString(hdnReqestFilter.Value + " Applications"));
         }
 
         FillExpenseList();
