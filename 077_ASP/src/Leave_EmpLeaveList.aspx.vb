@@ -36,7 +36,7 @@ Partial Class Leave_EmpLeaveList
             btnBack.NavigateUrl = Session("AppBaseUrl") & "/EmpReqHome.aspx?cl=" & EncodeData("leave")
 
             lblTopHeader.Text = "Leave "
-            lblHeader.Text = Convert.ToString(hdnReqestFilter.Value & "")
+            lblHeader.Text = HttpUtility.HtmlEncode(Convert.ToString(hdnReqestFilter.Value & ""))
             FillLeaveList()
         End If
         If lblMsg.Text.Trim <> "" Then lblMsg.Attributes.Add("class", "DisMsg")
