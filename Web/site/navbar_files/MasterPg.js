@@ -264,7 +264,7 @@ function Uploading(sender, args) { LeaveField('lblStatus').textContent = 'Upload
 function uploadError(sender, args) { LeaveField('lblStatus').textContent = args.get_errorMessage(); }
 // The list shows the upload once the page is loaded again.
 function uploadComplete(sender, args) { window.location.replace(window.location.href); }
-// EmpLeaveApp (issue 10): for the chosen leave (on load and when it changes), its description and approved applications (where the form shows them), and for
+// EmpLeaveApp: for the chosen leave (on load and when it changes), its description and approved applications (where the form shows them), and for
 // a CO the CO+ days it may be adjusted against (ddlCoAdjDates: the first free one of the last COAdjDays days chosen, or the edited application's);
 // the chosen CO+ day goes to hdnCOAdjDate with its portion. The chosen category shows under its list.
 function LeavePageMethod(method, arg, done) {
