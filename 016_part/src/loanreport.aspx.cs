@@ -223,7 +223,7 @@ public partial class SelfService_LoanReport : System.Web.UI.Page
 
             if (e.Row.Cells[gvDate].Text != "&nbsp;" || e.Row.Cells[gvDate].Text != "&nbsp;" || e.Row.Cells[gvDate].Text != "&nbsp;")
             {
-                strTable = "<table><tr><td>Date</td><td>:</td><td>" + SpineCommon.GlobalFunctions.FormatDate(e.Row.Cells[0].Text, 6);
+                strTable = "<table><tr><td>Date</td><td>:</td><td>" + SpineCommon.GlobalFunctions.FormatDate(e.Row.Cells[gvDate].Text, 6);
                 strTable = strTable + "</td></tr><tr><td>Deduction Type</td><td>:</td><td style='white-space: pre-wrap;'>" + e.Row.Cells[gvDeduction_Type].Text + "</td></tr><tr><td>Narration</td><td>:</td><td style='white-space: pre-wrap;'>" + e.Row.Cells[gvNarration].Text + "</td></tr>" +
                             "</table>";
             }
