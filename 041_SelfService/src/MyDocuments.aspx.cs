@@ -247,8 +247,8 @@ public partial class SelfService_MyDocuments : System.Web.UI.Page
                             break;
                     }
                 }
-                e.Row.Cells[9].Text = "Mandatory";
-                e.Row.Cells[2].Visible = false;
+                e.Row.Cells[cForOnboardMand].Text = "Mandatory";
+                e.Row.Cells[cRemoveDoc].Visible = false;
             }
             if (e.Row.RowType == DataControlRowType.DataRow)
             {
