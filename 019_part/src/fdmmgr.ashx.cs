@@ -15,7 +15,7 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
         string cdInfo = "";
         Boolean bFlag = false;
 
-        int iEmpId = (int)General.GetCurrentEmp();
+        int iEmpId = General.GetCurrentEmp();
         string strEmpTCode = Convert.ToString(context.Session["EmpTCode"]);
 
         if (context.Request["fpath"] != null)
