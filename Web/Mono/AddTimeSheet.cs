@@ -6,7 +6,6 @@ public partial class Atten_AddTimeSheet : System.Web.SessionState.IRequiresSessi
 
     // Mono's SqlDataSourceView.LoadViewState reads the parameter collections without creating them: they are created before the view state is loaded.
     // Mono's SqlDataSource opens a connection for a select without a command, where .NET returns no data: the list binds before a week is chosen.
-// Mono's SqlDataSource opens a connection for a select without a command, where .NET returns no data: the list binds before a week is chosen.
     protected override void OnInit(System.EventArgs e)
     {
         var created = SqlDataSource1.SelectParameters;
