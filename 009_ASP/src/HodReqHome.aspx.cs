@@ -476,10 +476,9 @@ public partial class HodReqHome : System.Web.UI.Page
             {
                 WorkFlowRules objWorkFlowRules = new WorkFlowRules(Convert.ToString(Session["Provider"]));
 
-                // Training counts come already totalled from the workflow rules. The first
-                // argument, 2, is passed straight through. Only row 0 of the first table is read,
-                // so an empty result throws and the catch returns null.
-                DataSet dsCount = objWorkFlowRules.GetApproverCountList(2, General.GetCurrentEmp());
+                // Training counts come already totalled from the workflow rules. Only row 0 of the
+                // first table is read, so an empty result throws and the catch returns null.
+                DataSet dsCount = objWorkFlowRules.GetApproverCountList((int)WorkFlowRules.Modules.Training, General.GetCurrentEmp());
                 if (dsCount != null)
                 {
                     dr = dtCount.NewRow();
