@@ -32,7 +32,7 @@ public partial class EmpPersonalDetails : System.Web.UI.Page
 
                     EmpInfoEdit objeedit = new EmpInfoEdit(Convert.ToString(Session["Provider"]));
                     SqlDataSource Info = new SqlDataSource();
-                    objeedit.EmpinfoEditList(ref Info, Convert.ToInt32("2"), General.GetCurrentEmp());
+                    objeedit.EmpinfoEditList(ref Info, 2, General.GetCurrentEmp());
                     Info.FilterExpression = " ApproveFlag='P' ";
                     DataView Infoview = (DataView)Info.Select(new DataSourceSelectArguments());
                     DataTable dt = Infoview.ToTable();
