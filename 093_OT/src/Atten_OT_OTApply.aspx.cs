@@ -73,7 +73,7 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
             {
                 emptyFill();
                 LockControls(false);
-                hdnReqId.Value = Convert.ToString(0);
+                hdnReqId.Value = "0";
                 txtForDate.Enabled = true;
                 btnReset.Visible = true;
                 FillOTCategory();
@@ -509,7 +509,7 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
                 }
 
                 objOT.EmpCode = Convert.ToInt32(this.hdnEmpCode.Value);
-                objOT.hod_empCode = Convert.ToInt32(0);
+                objOT.hod_empCode = 0;
                 objOT.AppStatus = "I";
                 objOT.IsEditable = "Y";
 
@@ -527,12 +527,12 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
                 objOT.InOTHrsByEMP = Microsoft.VisualBasic.Conversion.Val(txtInOtHours.Text);
                 objOT.OutOTHrsByEMP = Microsoft.VisualBasic.Conversion.Val(txtOutOTHours.Text);
                 objOT.OTHrsByEMP = Microsoft.VisualBasic.Conversion.Val(txtOTHours.Text);
-                objOT.InOTHrsByHOD = Convert.ToDouble(0);
-                objOT.OutOTHrsByHOD = Convert.ToDouble(0);
-                objOT.OtHrsByHOD = Convert.ToDouble(0);
-                objOT.AprInOTHrs = Convert.ToDouble(0);
-                objOT.AprOutOTHrs = Convert.ToDouble(0);
-                objOT.AprOTHrs = Convert.ToDouble(0);
+                objOT.InOTHrsByHOD = 0;
+                objOT.OutOTHrsByHOD = 0;
+                objOT.OtHrsByHOD = 0;
+                objOT.AprInOTHrs = 0;
+                objOT.AprOutOTHrs = 0;
+                objOT.AprOTHrs = 0;
                 objOT.Appr_Remark = string.Empty;
                 objOT.ReqDt = Convert.ToDateTime(txtForDate.Text);
                 if (drpOTCategory.SelectedValue != "")
