@@ -279,7 +279,7 @@ Partial Public Class EmpLeaveApp
                 End If
             End If
             Dim objwF As New SpineWorkFlow.WorkFlowRules(Convert.ToString(Session("Provider")))
-            If objwF.ValidateWorkflowRule(1) = False Then
+            If objwF.ValidateWorkflowRule(SpineWorkFlow.WorkFlowRules.Modules.Leave) = False Then
                 lblErrMsg.Text = "Workflow is not properly defined, Contact your administrator."
             Else
                 '---------------------------------

@@ -315,7 +315,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
             }
 
             objWorkFlowRules = new SpineWorkFlow.WorkFlowRules(Convert.ToString(Session["Provider"]));
-            if (!objWorkFlowRules.ValidateWorkflow(12, SpineCommon.General.GetCurrentEmp()))
+            if (!objWorkFlowRules.ValidateWorkflow(SpineWorkFlow.WorkFlowRules.Modules.TimeSheet, SpineCommon.General.GetCurrentEmp()))
             {
                 lblErrMsg.Text = "* Approvers are not defined for you, Contact your administrator.";
                 return;

@@ -228,7 +228,7 @@ public partial class Atten_ShiftChangeRequest : System.Web.UI.Page, System.Web.S
                 lblErrMsg.Text = "* Remark can not be blank.";
                 blnRslt = false;
             }
-            else if (objWorkFlow.ValidateWorkflowRule(10) == false)
+            else if (objWorkFlow.ValidateWorkflowRule(WorkFlowRules.Modules.mdlShiftChange) == false)
             {
                 lblErrMsg.Text = "Workflow is not properly defined, Contact your administrator.";
                 blnRslt = false;
