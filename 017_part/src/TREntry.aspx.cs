@@ -191,7 +191,7 @@ public partial class TravelDesk_TREntry : System.Web.UI.Page, System.Web.Session
                 if (Convert.ToString(hdnAllowrequestUpto.Value ?? "")!="")
                 {
                     DateTime testdatetime ;
-                    hdnDateDiff.Value = Convert.ToString(Convert.ToDateTime(DateTime.Now).AddDays(-Convert.ToDouble(hdnAllowrequestUpto.Value)));                
+                    hdnDateDiff.Value = Convert.ToString(DateTime.Now.AddDays(-Convert.ToDouble(hdnAllowrequestUpto.Value)));                
                     testdatetime = Convert.ToDateTime(hdnDateDiff.Value);
                     testdatetime = new DateTime(testdatetime.Year, testdatetime.Month, testdatetime.Day, 0, 0, 0);;
 

@@ -44,25 +44,25 @@ Partial Class Leave_LeaveCancelList
             hdnLeaveAction.Value = "Recent Applications"
             lblHeader.Text = "Recent Applications"
             btnDelete.Visible = True
-            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode(System.Convert.ToString("List of Cancellation applied by you which are pending to approve")))
+            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode("List of Cancellation applied by you which are pending to approve"))
             spNote.Visible = True
             lvnote.Visible = True
         ElseIf DecodeData(Request("rp")) = "Cancelled Approved Applications" Then
             hdnLeaveAction.Value = "Cancelled Approved Applications"
             lblHeader.Text = "Approved Applications"
-            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode(System.Convert.ToString("List of Cancellation request which are approved")))
+            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode("List of Cancellation request which are approved"))
             spNote.Visible = True
             lvnote.Visible = True
         ElseIf DecodeData(Request("rp")) = "Rejected Applications" Then
             hdnLeaveAction.Value = "Rejected Applications"
             lblHeader.Text = "Rejected Applications"
-            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode(System.Convert.ToString("List of Cancellation request which are rejected (Cancellation request once rejected cannot be re-applied for cancellation)")))
+            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode("List of Cancellation request which are rejected (Cancellation request once rejected cannot be re-applied for cancellation)"))
             spNote.Visible = True
             lvnote.Visible = True
         ElseIf DecodeData(Request("rp")) = "Lapsed Applications" Then
             hdnLeaveAction.Value = "Lapsed Applications"
             lblHeader.Text = "Lapsed Applications"
-            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode(System.Convert.ToString("List of Cancellation request which are lapsed (Cancellation request once lapsed cannot be re-applied for cancellation)")))
+            lvnote.Attributes.Add("srcdoc", GlobalFunctions.HtmlDecode("List of Cancellation request which are lapsed (Cancellation request once lapsed cannot be re-applied for cancellation)"))
             spNote.Visible = True
             lvnote.Visible = True
         ElseIf DecodeData(Request("rp")) = "Cancelled Applications" Then

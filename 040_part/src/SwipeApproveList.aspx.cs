@@ -354,7 +354,7 @@ public partial class SwipeApproveList : System.Web.UI.Page
                                 objSwipe.Transno = Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(hdnTransNo.Value ?? ""));
                                 objSwipe.FillSwipeRequest();
                                 WorkFlowRules objWorkFlow = new WorkFlowRules(Convert.ToString(Session["Provider"]));
-                                int intMaxStage = objWorkFlow.GetMaxStage(Convert.ToInt32((int)WorkFlowRules.Modules.Swipe), Convert.ToInt32(objSwipe.Transno));
+                                int intMaxStage = objWorkFlow.GetMaxStage((int)WorkFlowRules.Modules.Swipe, Convert.ToInt32(objSwipe.Transno));
 
                                 if (intMaxStage == 0 || objWorkFlow.ValidateApplicationApproverCheck(Convert.ToInt32(objSwipe.EmpCode), Convert.ToInt32(WorkFlowRules.Modules.Swipe), intMaxStage) == false)
                                 {

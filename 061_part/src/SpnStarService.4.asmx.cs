@@ -60,7 +60,7 @@ public partial class SpnStarService : System.Web.Services.WebService
             // DBNull into an empty string. Val also stops at the first character it cannot parse,
             // so "12abc" becomes 12.
             dr["ApproverCount"] = Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(objData.Tables[0].Rows[i]["mCount"] + ""));
-            dr["EmpCount"] = Convert.ToInt32(0);
+            dr["EmpCount"] = 0;
             dr["LastYear"] = Convert.ToString(objData.Tables[0].Rows[i]["LastYear"]);
             dr["LastMonth"] = Convert.ToString(objData.Tables[0].Rows[i]["LastMonth"]);
             dr["CurrentYear"] = Convert.ToString(objData.Tables[0].Rows[i]["CurrentYear"]);
@@ -96,7 +96,7 @@ public partial class SpnStarService : System.Web.Services.WebService
                 dr = myTbl.NewRow();
 
                 dr["WorkModule_Name"] = Convert.ToString(objData1.Tables[0].Rows[i]["WorkModule_Name"]);
-                dr["ApproverCount"] = Convert.ToInt32(0);
+                dr["ApproverCount"] = 0;
                 dr["EmpCount"] = Convert.ToInt32(Microsoft.VisualBasic.Conversion.Val(objData1.Tables[0].Rows[i]["mCount"] + ""));
                 dr["LastYear"] = Convert.ToString(objData1.Tables[0].Rows[i]["LastYear"]);
                 dr["LastMonth"] = Convert.ToString(objData1.Tables[0].Rows[i]["LastMonth"]);
@@ -117,7 +117,7 @@ public partial class SpnStarService : System.Web.Services.WebService
         imgFile1 = objComp.GetHolidayImage(Convert.ToInt32(Session["empcode"]), DateTime.Today.Date);
         if (imgFile1 == "")
         {
-            imgFile1 = "images" + Convert.ToInt32(Convert.ToInt32(16 * Microsoft.VisualBasic.VBMath.Rnd() + 1)) + ".jpg";
+            imgFile1 = "images" + Convert.ToInt32(16 * Microsoft.VisualBasic.VBMath.Rnd() + 1) + ".jpg";
         }
         htmlBuilder.Append("");
         // The rows are ordered by approver count first and then by own count. ToTable copies the
