@@ -8,7 +8,7 @@ using SpineDBCommon.Interface;
 
 namespace SpineExpense
 {
-    /// <summary>Expense claims (TravelExpenseMast); the approver lists are the piece in 048_SpineExpense/src/ExpenseEntry.cs.</summary>
+    /// <summary>Expense claims (TravelExpenseMast); the approver lists are the piece in ExpenseEntry.ApproverLists.cs.</summary>
     public partial class ExpenseEntry
     {
         readonly DBCommon objDB;

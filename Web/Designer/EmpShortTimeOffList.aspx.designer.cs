@@ -1,4 +1,4 @@
-// The page's control fields (the designer file was not shipped): the top-level controls of 096_part/src/EmpShortTimeOffList.aspx.
+// The page's control fields (the designer file was not shipped): the top-level controls of ShortTime/EmpShortTimeOffList.aspx.
 using System.Web.UI.WebControls;
 
 public partial class ShortTime_EmpShortTimeOffList

@@ -1,4 +1,4 @@
-// The page's control fields (the designer file was not shipped): the top-level controls of 002_part/src/ShiftChangeApproveList.aspx.
+// The page's control fields (the designer file was not shipped): the top-level controls of Atten/ShiftChangeApproveList.aspx.
 using System.Web.UI.WebControls;
 
 public partial class Atten_ShiftChangeApproveList

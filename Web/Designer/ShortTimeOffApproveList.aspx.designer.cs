@@ -1,4 +1,4 @@
-// The page's control fields (the designer file was not shipped): the top-level controls of 030_part/src/ShortTimeOffApproveList.aspx.
+// The page's control fields (the designer file was not shipped): the top-level controls of ShortTime/ShortTimeOffApproveList.aspx.
 using System.Web.UI.WebControls;
 
 public partial class ShortTime_ShortTimeOffApproveList

@@ -1,4 +1,4 @@
-// Controls of TravelDesk/TRApproveList.aspx that the code-behind (006_part TRList.aspx.cs) uses; its designer was missing.
+// Controls of TravelDesk/TRApproveList.aspx that the code-behind (006_part, TRApproveList.aspx.cs) uses; its designer was missing.
 using System.Web.UI.WebControls;
 
 public partial class TravelDesk_TRList

@@ -1,5 +1,5 @@
 <%@ Page Title="" Language="C#" MasterPageFile="~/MasterPg.master" AutoEventWireup="true" Inherits="TravelDesk_TRList" %>
-<%-- Approver's travel request list; written plainly (the markup was missing): the controls the code-behind (006_part TRList.aspx.cs) uses. --%>
+<%-- Approver's travel request list; written plainly (the markup was missing): the controls the code-behind (006_part, TRApproveList.aspx.cs) uses. --%>
 <asp:Content ID="Content2" ContentPlaceHolderID="BodyContentPlaceHolder" runat="server">
     <div class="container">
         <div class="titleLeaveList">
