@@ -235,7 +235,7 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
                     }
 
 
-                    string TxtValue = string.Format(Convert.ToDateTime(DateTime.Now).ToString("HH:mm "), Settings.Instance.GetDateFormat()).ToString(); ;
+                    string TxtValue = string.Format(DateTime.Now.ToString("HH:mm "), Settings.Instance.GetDateFormat()).ToString(); ;
 
 
                     txtFromTime.Text = (hdnDefaultServerTimeMode.Value == "zero") ? TxtValue : " ";
@@ -382,12 +382,12 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
             {
 
                 sum = (decimal)TSbalcls.SumAmountInTextToDecimalByIndianFormat(Convert.ToDecimal(txtNumericWorkHours.Text.ToString().Replace(",", ".")), Convert.ToDecimal(sum1.ToString().Replace(",", ".")));
-                s = (decimal)TSbalcls.SumAmountInTextToDecimalByIndianFormat(Convert.ToDecimal(TSbalcls.OutPutHoursCalculationValue(sum)), Convert.ToDecimal(0.0));
+                s = (decimal)TSbalcls.SumAmountInTextToDecimalByIndianFormat(Convert.ToDecimal(TSbalcls.OutPutHoursCalculationValue(sum)), 0m);
             }
             else
             {
                 sum = TSbalcls.SumAmountInTextToDecimal(Convert.ToDecimal(txtNumericWorkHours.Text.ToString()), Convert.ToDecimal(sum1));
-                s = TSbalcls.SumAmountInTextToDecimal(Convert.ToDecimal(TSbalcls.OutPutHoursCalculationValue(sum)), Convert.ToDecimal(0.0));
+                s = TSbalcls.SumAmountInTextToDecimal(Convert.ToDecimal(TSbalcls.OutPutHoursCalculationValue(sum)), 0m);
             }
             if (s > 24)
             {
@@ -807,7 +807,7 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
             txtToDate.Text = "";
         }
 
-        string TxtValue = string.Format(Convert.ToDateTime(DateTime.Now).ToString("HH:mm "), Settings.Instance.GetDateFormat()).ToString(); ;
+        string TxtValue = string.Format(DateTime.Now.ToString("HH:mm "), Settings.Instance.GetDateFormat()).ToString(); ;
 
         txtFromTime.Text = (hdnDefaultServerTimeMode.Value == "zero") ? TxtValue : " ";
 

@@ -108,7 +108,7 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
             }
             else
             {
-                totalOtHrsEMP = GF.ConvertMinToHrMin(Convert.ToInt32(0));
+                totalOtHrsEMP = GF.ConvertMinToHrMin(0);
             }
             lblOTHrsByEMP.Text = totalOtHrsEMP.ToString("0.00");
             decimal preOTHrs = clsCommon.clsCommon.convertMinToDecimalHrs(Convert.ToInt32(pretotalOtHrsEMP));
@@ -188,7 +188,7 @@ public partial class Atten_OT_OTApproveList : System.Web.UI.Page
                 }
                 else
                 {
-                    totalOtHrsEMP = GF.ConvertMinToHrMin(Convert.ToInt32(0));
+                    totalOtHrsEMP = GF.ConvertMinToHrMin(0);
                 }
 
                 lblInOTHrsByEMP.Text = hdnInTime.Value;
