@@ -2450,7 +2450,7 @@ namespace ASP {
             Container = ((AjaxControlToolkit.AccordionContentPanel)(@__ctrl.BindingContainer));
 
             #line 241 "..\QryDesk\AddQuery.aspx"
-            @__ctrl.Text = System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(System.Web.HttpUtility.HtmlEncode(System.Convert.ToString(this.Eval("QueryText"), System.Globalization.CultureInfo.CurrentCulture)), "&lt;(/?(b|i|u|p|div|span|strong|em|br) ?/?)&gt;", "<$1>"), "&amp;(#?\\w+;)", "&$1");
+            @__ctrl.Text = QueryTextHtml(System.Convert.ToString(this.Eval("QueryText"), System.Globalization.CultureInfo.CurrentCulture));
             
             #line default
             

@@ -886,7 +886,7 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
 
                
                 lblDispQuerySub.Text = objEmpQuery.QuerySub;
-                ltrDispQueryDesc.Text = System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(Server.HtmlEncode(objEmpQuery.QueryText), "&lt;(/?(b|i|u|p|div|span|strong|em|br) ?/?)&gt;", "<$1>"), "&amp;(#?\\w+;)", "&$1");
+                ltrDispQueryDesc.Text = QueryTextHtml(objEmpQuery.QueryText);
                 txtSubject.Text = "Re : " + objEmpQuery.QuerySub;
 
                 ltrDispPosted.Text = "<span style='color:#959595'>Posted <span style='color:#F45C1C'>" +
@@ -1262,6 +1262,12 @@ public partial class QryDesk_AddQuery : System.Web.UI.Page
 
     }
 
+
+    // The query text is the rich text editor's HTML: encoded, with the editor's plain formatting tags (no attributes) and entities given back.
+    protected static string QueryTextHtml(string text)
+    {
+        return System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(HttpUtility.HtmlEncode(text), "&lt;(/?(b|i|u|p|div|span|strong|em|br) ?/?)&gt;", "<$1>"), "&amp;(#?\\w+;)", "&$1");
+    }
 
     private static bool IsPlainFileName(string fileName)
     {
