@@ -47,7 +47,7 @@ public partial class LanguageInfo : System.Web.UI.Page, IRequiresSessionState
         {
             obj = new EmpPersonalDetail(Convert.ToString(HttpContext.Current.Session["Provider"]));
             SqlDataSource1 = new SqlDataSource();
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"])) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"])) == "")
             {
                 SqlDataSource1.SelectParameters.Add("@emp_code", TypeCode.Int32, Convert.ToString(General.GetCurrentEmp()));
             }

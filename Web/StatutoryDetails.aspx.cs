@@ -48,7 +48,7 @@ public class StatutoryDetails : System.Web.UI.Page
         {
             objEmpinfo = new EmpInfo(Convert.ToString(Session["Provider"]));
 
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 Literal1.Text = Convert.ToString(objEmpinfo.Call_FillPageMob(General.GetCurrentEmp(), "Statutory Details"));
             }

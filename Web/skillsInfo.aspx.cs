@@ -41,7 +41,7 @@ public partial class skillsInfo : System.Web.UI.Page, System.Web.SessionState.IR
         {
             obj = new EmpPersonalDetail(Convert.ToString(Session["Provider"]));
             SqlDataSource1 = new SqlDataSource();
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
                 SqlDataSource1.SelectParameters.Add("@emp_code", TypeCode.Int32, Convert.ToString(General.GetCurrentEmp()));
             else
                 SqlDataSource1.SelectParameters.Add("@emp_code", Convert.ToString(Convert.ToInt32(General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")))));

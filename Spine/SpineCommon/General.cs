@@ -113,6 +113,15 @@ namespace SpineCommon
             return 1;
         }
 
+        /// <summary>DecodeData of a manager-desk link's employee (MgrDesk), "" without one; sends the request to the error page unless the signed-in employee is that employee's manager (empinfo.apr_emp_code).</summary>
+        public static string DecodeMgrDesk(string mgrDesk)
+        {
+            string emp = DecodeData(mgrDesk);
+            if (emp == "" || Convert.ToString(new SpineDBCommon.Interface.DBCommon(Convert.ToString(Context.Session["Provider"])).Scalar("SELECT apr_emp_code FROM empinfo WHERE emp_code = @p0", Convert.ToInt32(emp))) == Convert.ToString(GetCurrentEmp())) return emp;
+            Context.Response.Redirect("~/ErrorPage.aspx");
+            return "";
+        }
+
         /// <summary>True when the signed-in employee is in one of the web user groups (e.g. "3,4").</summary>
         public static bool IsHRUser(string roles)
         {

@@ -32,7 +32,7 @@ public partial class AssetsList : System.Web.UI.Page
         {
             obj = new EmpPersonalDetail(System.Convert.ToString(Session["Provider"]));
 
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"]??"")) != "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"]??"")) != "")
             {
                 obj.CallFill_Assets(ref SqlDataSource1, Convert.ToInt32(General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"]??""))));   
             }

@@ -70,7 +70,7 @@ public class ContactInfo : System.Web.UI.Page
 
             objPer = new SpineHREss.EmpInfo(Convert.ToString(Session["Provider"]));
 
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 ContactInfoData = Convert.ToString(objPer.Call_FillPageMob(General.GetCurrentEmp(), "Contact Info Profile")).Replace("table-condensed", "table-condensed table-bordered");
                 ContactInfoData = ContactInfoData.Replace(" : ", "");

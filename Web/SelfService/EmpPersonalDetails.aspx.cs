@@ -58,7 +58,7 @@ public partial class EmpPersonalDetails : System.Web.UI.Page
         {
             objEmpinfo = new SpineHREss.EmpInfo(Convert.ToString(Session["Provider"]));
 
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                     Literal1.Text = Convert.ToString(objEmpinfo.Call_FillPageMob(General.GetCurrentEmp(), "Personal Details Profile"));
             }

@@ -49,7 +49,7 @@ public partial class EmployeeInfo : System.Web.UI.Page
             this.lblEmpDesig.Text = string.Empty;
 
             //Emp Self
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 objEmpInfo.CallFill_EmpInfo(General.GetCurrentEmp());
                 lblEmpName.Text = objEmpInfo.EmpName;

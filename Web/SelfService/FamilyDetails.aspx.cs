@@ -33,7 +33,7 @@ public class FamilyDetails : System.Web.UI.Page, System.Web.SessionState.IRequir
         {
             obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(Session["Provider"]));
             SqlDataSource1 = new SqlDataSource();
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 SqlDataSource1.SelectParameters.Add("@emp_code", TypeCode.Int32, Convert.ToString(General.GetCurrentEmp()));
             }

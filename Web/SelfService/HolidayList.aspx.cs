@@ -49,7 +49,7 @@ public partial class SelfService_HolidayList : System.Web.UI.Page
             General.GetCurrentEmp();
             obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(HttpContext.Current.Session["Provider"]));
 
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 obj.CallFill_EmpHolidays(ref SqlDataSource1, General.GetCurrentEmp());
             }

@@ -122,7 +122,7 @@ public partial class SelfService_MyDocuments : System.Web.UI.Page
     protected void LoadDataListView()
     {
         obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(Session["Provider"]));
-        if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+        if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
         {
             obj.CallFill_EmpMileStone(ref SqlDataSource2, Convert.ToInt32(hdnEmpCode.Value));
         }

@@ -60,7 +60,7 @@ public class PassportInfo : System.Web.UI.Page
             obj = new EmpPersonalDetail(Convert.ToString(Session["Provider"]));
             objEmpinfo = new EmpInfo(Convert.ToString(Session["Provider"]));
 
-            if(General.DecodeData(Request.QueryString["MgrDesk"] ?? "") == "")
+            if(General.DecodeMgrDesk(Request.QueryString["MgrDesk"] ?? "") == "")
               {
             obj.CallFill_PersonalDetail(General.GetCurrentEmp());
             Literal1.Text = Convert.ToString(objEmpinfo.Call_FillPageMob(General.GetCurrentEmp(), "Passport Details"));

@@ -115,7 +115,7 @@ public partial class SelfService_ReimDetails : System.Web.UI.Page
         frMN = valDepArr[1] + General.ReturnMonthID (valDepArr[0]);
         toMN = valDepArr[3] + General.ReturnMonthID(valDepArr[2]);
 
-        if (General.DecodeData (Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+        if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
         {
             obj.EmpCode =  General.GetCurrentEmp();
         }
@@ -190,7 +190,7 @@ public partial class SelfService_ReimDetails : System.Web.UI.Page
         try
         {
             DataSet ds;
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 ds = obj.GetReimPeriod(General.GetCurrentEmp());
 
@@ -242,7 +242,7 @@ public partial class SelfService_ReimDetails : System.Web.UI.Page
             frMN = valDepArr[1] + General.ReturnMonthID (valDepArr[0]);
             toMN = valDepArr[3] + General.ReturnMonthID (valDepArr[2]);
 
-            if (General.DecodeData (Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
               {
                 obj.EmpCode = General.GetCurrentEmp();
               }

@@ -45,7 +45,7 @@ public class bankDetails : System.Web.UI.Page
 
             SqlDataSource1 = new SqlDataSource();
             obj = new SpineHREss.EmpPersonalDetail(Convert.ToString(Session["Provider"]));
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"]) ?? "") == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"]) ?? "") == "")
             {
                 SqlDataSource1.SelectParameters.Add("@emp_code", TypeCode.Int32, General.GetCurrentEmp().ToString());
             }

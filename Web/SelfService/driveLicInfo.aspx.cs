@@ -31,7 +31,7 @@ public partial class driveLicInfo : System.Web.UI.Page
         {
             obj = new EmpPersonalDetail(Convert.ToString(Session["Provider"]));
             objEmpinfo = new EmpInfo(Convert.ToString(Session["Provider"]));
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 obj.CallFill_PersonalDetail(General.GetCurrentEmp());
                 Literal1.Text = Convert.ToString(objEmpinfo.Call_FillPageMob(General.GetCurrentEmp(), "Driving Licenses Details"));

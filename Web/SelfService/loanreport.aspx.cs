@@ -55,7 +55,7 @@ public partial class SelfService_LoanReport : System.Web.UI.Page
                 lblHeader.Text = "Loan Details";
 
                 int iMenuId = General.ValidatePageAccess(Request.AppRelativeCurrentExecutionFilePath + Request.Url.Query);
-                if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+                if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
                 {
                     ds = obj.LoanSummary(General.GetCurrentEmp());
                 }

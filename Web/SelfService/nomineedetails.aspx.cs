@@ -54,7 +54,7 @@ public class nomineeDetails : System.Web.UI.Page, System.Web.SessionState.IRequi
         try
         {
             obj = new EmpPersonalDetail(Convert.ToString(Session["Provider"]));
-            if (General.DecodeData(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
+            if (General.DecodeMgrDesk(Convert.ToString(Request.QueryString["MgrDesk"] ?? "")) == "")
             {
                 SqlDataSource1.SelectParameters.Add("@emp_code", TypeCode.Int32, Convert.ToString(General.GetCurrentEmp()));
             }

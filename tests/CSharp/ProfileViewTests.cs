@@ -34,6 +34,7 @@ public class ProfileViewTests
         Assert.Contains(shown, Body(Open("employee", menu)));
         Assert.DoesNotContain(shown, Body(Open("manager", menu)));
         Assert.Contains(shown, Body(Open("manager", menu, "MTAwMQ"))); // EncodeData("1001")
+        Assert.DoesNotContain(shown, Body(Open("hr", menu, "MTAwMQ"))); // not his manager
     }
 
     [Theory]
