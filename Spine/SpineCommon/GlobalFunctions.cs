@@ -13,8 +13,12 @@ namespace SpineCommon
         /// <summary>The last library error, shown on the login page for the DB admin.</summary>
         public static string GErrorMsg = "";
 
-        /// <summary>The last page error, shown by ErrorPage.aspx.</summary>
-        public static Exception gException;
+        /// <summary>The last page error of the user's session, shown by ErrorPage.aspx.</summary>
+        public static Exception gException
+        {
+            get => System.Web.HttpContext.Current.Session["gPageException"] as Exception;
+            set => System.Web.HttpContext.Current.Session["gPageException"] = value;
+        }
 
         /// <summary>Formats a date in the program's styles (6: dd MMM yyyy).</summary>
         public static string FormatDate(DateTime date, int style)

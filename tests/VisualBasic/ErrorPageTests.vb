@@ -1,3 +1,4 @@
+Imports System.Net.Http
 Imports Site
 Imports Xunit
 
@@ -22,7 +23,14 @@ Public Class ErrorPageTests
     Public Sub ShowsStoredErrorOnRequest()
         Dim b = site.NewBrowser()
         b.Get("TestSession.aspx?as=employee")
-        b.Get("TestError.aspx?msg=Leave+period+missing")
+        ' The error is stored before its page opens: another user's error page in between neither shows it nor clears it.
+        Using http As New HttpClient(New HttpClientHandler With {.CookieContainer = b.Cookies, .AllowAutoRedirect = False}) With {.BaseAddress = New Uri(site.BaseUrl)}
+            http.GetAsync("TestError.aspx?msg=Leave+period+missing").Result.Dispose()
+        End Using
+        Dim other = site.NewBrowser()
+        other.Get("TestSession.aspx?as=manager")
+        Assert.False(other.Get("ErrorPage.aspx").Has(Body & "LinkButton1"))
+        b.Get("ErrorPage.aspx")
         Assert.Equal("for further details, contact your Administrator.", b.Text(Body & "Label2"))
         Assert.False(b.Has(Body & "btnLogin"))
         b.Post(eventTarget:="ctl00$BodyContentPlaceHolder$LinkButton1")
