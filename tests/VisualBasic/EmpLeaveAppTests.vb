@@ -307,9 +307,10 @@ Public Class EmpLeaveAppTests
             Dim coPlus = Date.ParseExact(Value("SELECT date(dt) FROM Muster WHERE emp_code = 1001 AND AttenType = 'CO+'"), "yyyy-MM-dd", CultureInfo.InvariantCulture)
             Assert.Contains("""Text"":""" & coPlus.ToString("dd-MMM-yy", CultureInfo.InvariantCulture) & """,""Value"":""Full""", call_("FillCoAdjDates", args))
             Assert.Contains("NewDataSet", call_("GetPastLeaveList", "{}"))
-            ' Ravi's CO+ days are not given to another employee's session.
+            ' Ravi's CO+ days and approved leaves are not given to another employee's session.
             b.Get("TestSession.aspx?as=manager")
             Assert.Equal("{""d"":[]}", call_("FillCoAdjDates", args))
+            Assert.Equal("{""d"":""""}", call_("SetApprovedCountSummary", "{""ForPeriodFromDate"":""" & p(0) & """,""ForPeriodToDate"":""" & p(1) & """,""LeaveType"":""PL"",""mEmpCode"":""1001""}"))
         End Using
     End Sub
 
