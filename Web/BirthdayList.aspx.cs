@@ -57,7 +57,7 @@ public partial class BirthdayList : System.Web.UI.Page
         }
         catch (Exception ex)
         {
-
+            Literal1.Text = "<h3 class=\"subHeader wish\"> " + HttpUtility.HtmlEncode(ex.Message) + " </h3>";
         }
     }
 
@@ -101,8 +101,8 @@ public partial class BirthdayList : System.Web.UI.Page
             if (Convert.ToString(Session["UserType"]).Trim() != string.Empty)
             {
                 string[] usertypelist = Convert.ToString(Session["UserType"]).Trim().Split(',');
-                // A non-numeric entry makes int.Parse throw. The outer catch swallows it, so the
-                // list stays unrendered.
+                // A non-numeric entry makes int.Parse throw. The outer catch then shows its
+                // message instead of the list.
                 usertypList = usertypelist.Select(n => int.Parse(n)).ToList();
                 if(usertypList!=null)
                 {
@@ -501,7 +501,7 @@ public partial class BirthdayList : System.Web.UI.Page
                     }
                     else
                     {
-
+                        sb1.Append("</div>");
                     }
 
 
@@ -516,7 +516,7 @@ public partial class BirthdayList : System.Web.UI.Page
         }
         catch (Exception ex)
         {
-
+            Literal1.Text = "<h3 class=\"subHeader wish\"> " + HttpUtility.HtmlEncode(ex.Message) + " </h3>";
         }
     }
 

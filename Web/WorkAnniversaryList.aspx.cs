@@ -30,8 +30,7 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
         {
             General.GetCurrentEmp();
 
-            // Any exception here or in FillData is swallowed, so the page still renders with
-            // whatever labels were set before the failure.
+            // An exception here or in FillData shows its message where the list would be.
             objComp = new HomePageComp(Convert.ToString(Session["Provider"]));
             btnBack.NavigateUrl = Session["AppBaseUrl"] + "/homepage.aspx";
             lblHeader.Text = "Work Anniversary List";
@@ -40,6 +39,7 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
         }
         catch (Exception ex)
         {
+            Literal1.Text = "<h3 class=\"subHeader wish\"> " + HttpUtility.HtmlEncode(ex.Message) + " </h3>";
         }
     }
     #endregion
@@ -73,7 +73,7 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
             bool isVisibleToall = true;
             List<int> myArrTypes = null;
             // UserType arrives as a comma-separated list of integers. A non-numeric entry makes
-            // int.Parse throw, and the empty catch then leaves the list blank.
+            // int.Parse throw, and the catch then shows its message instead of the list.
             if ((Convert.ToString(Session["UserType"]) + "").Trim() != string.Empty)
             {
                 myArrTypes = Convert.ToString(Session["UserType"]).Trim().Split(',').Select(n => int.Parse(n)).ToList();
@@ -196,6 +196,10 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
                     // passed the filter.
                     dv.Table = dv2.ToTable();
 
+                    if (Convert.ToDouble(dv.Count) > 0)
+                    {
+                        sb1.Append("<div class='dashBox card'>");
+                    }
                     sb1.Append("<div class='card-body'>");
                     for (j = 0; j < dv.Count; j++)
                     {
@@ -273,8 +277,8 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
                         sb1.Append("</div>");
 
                     }
-                    // The extra closing div is added only when at least one row was written. The
-                    // closing div after this check always pairs with the opening card-body div.
+                    // The card div is opened only when at least one row was written, so it is
+                    // closed only then. The closing div after this check pairs with card-body.
                     if (Convert.ToDouble(dv.Count) > 0)
                     {
                         sb1.Append("</div>");
@@ -308,6 +312,7 @@ public partial class WorkAnniversaryList : System.Web.UI.Page
 
         catch (Exception ex)
         {
+            Literal1.Text = "<h3 class=\"subHeader wish\"> " + HttpUtility.HtmlEncode(ex.Message) + " </h3>";
         }
     }
 

@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using System.Linq;
+using System.Text.RegularExpressions;
 using Site;
 using Xunit;
 
@@ -31,6 +32,7 @@ public class BirthdayTests
         var d = DateTime.Today.AddDays(3);
         Assert.Contains("Birthday : " + d.ToString("MMM") + "-" + d.Day, list);
         Assert.DoesNotContain("Neha Joshi", list);
+        Assert.Equal(Regex.Matches(b.Html, "<div\\b").Count, Regex.Matches(b.Html, "</div>").Count);
 
         b.Post(new Dictionary<string, string> { ["ctl00$BodyContentPlaceHolder$drpFilter"] = "A" }, eventTarget: "ctl00$BodyContentPlaceHolder$drpFilter");
         Assert.Contains("Kavya Menon", b.Html);
@@ -54,6 +56,11 @@ public class BirthdayTests
         if (DateTime.Today is { Month: 2, Day: 29 }) Assert.DoesNotContain("Kavya Menon", b.Html);
         else Assert.Contains("Kavya Menon", b.Html);
         Assert.DoesNotContain("Arjun Patel", b.Html);
+        // The list's divs pair up; years set apart by semicolons, which the list cannot read, show its failure in its place.
+        Assert.Equal(Regex.Matches(b.Html, "<div\\b").Count, Regex.Matches(b.Html, "</div>").Count);
+        site.Scalar("HRDB", "UPDATE WebUserSetup SET WorkAnvYears = '1;5;10'");
+        try { Assert.Contains("Cannot interpret token ';'", Open("employee", "WorkAnniversaryList.aspx").Document.QuerySelector(".container h3.subHeader")?.TextContent); }
+        finally { site.Scalar("HRDB", "UPDATE WebUserSetup SET WorkAnvYears = '1,5,10'"); }
     }
 
     // Notifications not allowed (a browser's default): the page's script prompts with swal, which a script the page links (the master's SweetAlert) defines, run in node.
