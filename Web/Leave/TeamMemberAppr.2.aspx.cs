@@ -552,6 +552,7 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
             }
             else
             {
+                dt = dsResult.Tables[0]; // no message: the leave request's own row from here on
                 if (WorkFlowAuto == true && cboStatus.Items.FindByValue(hdnLeaveStatus.Value) != null)
                 {
                     cboStatus.Items.FindByValue(hdnLeaveStatus.Value).Selected = true;
@@ -680,7 +681,7 @@ public partial class Leave_TeamMemberAppr : System.Web.UI.Page
                                 Int32 iApprEmpCode = 0, iRviewEmpCode = 0, iRqstEmpCode = 0;
 
                                 iRqstEmpCode = Convert.ToInt32(dt1.Rows[0]["Reqst_EmpCode"].ToString());
-                                mySqlCommand = new System.Data.SqlClient.SqlCommand(objSysParam.getSysparameterValue("GetMailAppRvr"), SqlConn, trans);
+                                mySqlCommand = new System.Data.SqlClient.SqlCommand(objSysParam.getSysparameterValue("GetMailAppRvr"), SqlConn);
                                 mySqlCommand.CommandType = CommandType.StoredProcedure;
 
                                 mySqlCommand.Parameters.Add("@TransNo", SqlDbType.Int).Value =Convert.ToInt32(dt1.Rows[0]["TransNo"].ToString());
