@@ -205,9 +205,10 @@ public partial class myLoc : CommonPage
                 {
 
 
-                    string query = "Select Top 1 convert(datetime, clmarkio_date+' '+clmarkio_time, 103) as clmarkio_time from attmarkio where clmarkio_emp_tcode=@emptcode and clmarkio_inoutflag='I' AND clmarkio_macin='N' order by clmarkio_date desc,clmarkio_time desc";
+                    string query = "Select Top 1 convert(datetime, clmarkio_date+' '+clmarkio_time, 103) as clmarkio_time from attmarkio where clmarkio_emp_tcode=@emptcode and clmarkio_inoutflag='I' AND clmarkio_macin='N' and convert(datetime, clmarkio_date+' '+clmarkio_time, 103) <= @outtime order by clmarkio_date desc,clmarkio_time desc";
                     SqlCommand cmdTimeOut2 = new SqlCommand(query, Con);
                     cmdTimeOut2.Parameters.AddWithValue("@emptcode", Convert.ToString(Session["Username"]));
+                    cmdTimeOut2.Parameters.AddWithValue("@outtime", date1);
 
 
                     Con.Open();

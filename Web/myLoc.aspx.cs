@@ -596,7 +596,7 @@ public partial class myLoc : System.Web.UI.Page
                 lblTotDiff = (Label)ListView1.Items[i - 1].FindControl("lblDiffTime");
                 if (h1 != null && h2 != null && h3 != null && h4 != null && lblTotDiff != null)
                 {
-                    if (h1.Value != h2.Value)
+                    if (h1.Value != h2.Value && ((Label)ListView1.Items[i].FindControl("lblEmpTCode")).Text == ((Label)ListView1.Items[i - 1].FindControl("lblEmpTCode")).Text)
                     {
                         if (h1.Value == "1")//In
                         {

@@ -120,6 +120,28 @@ public class LocationTests
         Assert.Equal("2 1003", site.Scalar("HRDB", "SELECT AppliedBy || ' ' || AppliedByEmpCode FROM LocationStatusList WHERE emp_code = 1001 ORDER BY rowid DESC LIMIT 1"));
     }
 
+    // Priya (HR) clocks Suresh in, then Ravi out (moved two minutes on): on her list Ravi's clock-out lies just above Suresh's clock-in, and counts no time from it.
+    [Fact]
+    public void HRListCountsNoTimeSpentFromAnotherEmployeesClockIn()
+    {
+        var (srNo, mark, punch) = (site.Scalar("HRDB", "SELECT MAX(SrNo) FROM Attendence"), site.Scalar("HRDB", "SELECT MAX(rowid) FROM LocationStatusList"), site.Scalar("HRDB", "SELECT MAX(rowid) FROM SwipeData"));
+        try
+        {
+            Clock("in", "19.075", "72.875", "hr", "HR", "1004");
+            var b = Clock("out", "19.075", "72.875", "hr", "HR", "1001");
+            site.Scalar("HRDB", "UPDATE LocationStatusList SET EntryTime = datetime(EntryTime, '+2 minutes') WHERE rowid = (SELECT MAX(rowid) FROM LocationStatusList)");
+            site.Scalar("HRDB", "UPDATE Attendence SET EntryDate = datetime(EntryDate, '+2 minutes') WHERE SrNo = (SELECT MAX(SrNo) FROM Attendence)");
+            b = b.Get(b.Url.PathAndQuery.TrimStart('/'));
+            Assert.Equal(("Ravi Kumar", "Out", "Suresh Rao", ""), (Item(b, "lblEmpName"), Item(b, "lblInOut"), b.Document.QuerySelector("[id$=lblEmpName_1]").TextContent, Item(b, "lblDiffTime")));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "DELETE FROM Attendence WHERE SrNo > $s", ("$s", srNo));
+            site.Scalar("HRDB", "DELETE FROM LocationStatusList WHERE rowid > $m", ("$m", mark));
+            site.Scalar("HRDB", "DELETE FROM SwipeData WHERE rowid > $p", ("$p", punch));
+        }
+    }
+
     // Ravi clocked in this morning (the sample's mark, or HR's, each no later than now): he clocks out and the attendance home offers Clock In; he clocks in
     // again and it offers it no more.
     [Fact]
