@@ -57,10 +57,10 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
     {
         SelmeZo.SelmeZo objessdata;
 
+        hdnEmpCode.Value = Convert.ToString(General.GetCurrentEmp());
         if (!IsPostBack)
         {
             btnBack.NavigateUrl = Convert.ToString(Session["AppBaseUrl"]) + "/EmpReqHome.aspx?cl=" + General.EncodeData("ot");
-            hdnEmpCode.Value = Convert.ToString(General.GetCurrentEmp());
             objessdata = new SelmeZo.SelmeZo();
             objessdata.ValidateHRMobile(Convert.ToString(Session["ModuleKey"]));
             objWorkFlow = new WorkFlowRules(Convert.ToString(Session["Provider"]));
