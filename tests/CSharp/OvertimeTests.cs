@@ -51,6 +51,27 @@ public class OvertimeTests
         Assert.Equal("* In OT Hours Decimal value can not be greater than 59.", b.Text(P + "lblErrMsg"));
     }
 
+    // A page left open while another employee signs in on the same browser acts for the one signed in: it neither applies for nor deletes the document of the first.
+    [Fact]
+    public void AnApplyPageLeftOpenActsForTheEmployeeSignedIn()
+    {
+        var b = ApplyFor(-9).Post(button: F + "btnUpdate", file: (F + "FileUpload1", "slip.pdf", System.Text.Encoding.ASCII.GetBytes("%PDF-1.4\n%%EOF\n")));
+        string doc = System.IO.Path.Combine(SiteFixture.Out, "site/UserData/OTDOC", b.Document.GetElementById(P + "hdnUploadedFile").GetAttribute("value"));
+        new System.Net.Http.HttpClient(new System.Net.Http.HttpClientHandler { CookieContainer = b.Cookies }).GetAsync(new Uri(b.Url, "/TestSession.aspx?as=manager")).Wait();
+        try
+        {
+            b = b.Post(new Dictionary<string, string> { [F + "imgDelFile.x"] = "1", [F + "imgDelFile.y"] = "1" });
+            Assert.True(System.IO.File.Exists(doc));
+            b.Post(new Dictionary<string, string> { [F + "txtRemark"] = "Left open", [F + "drpOTCategory"] = "9302" }, button: F + "btnSave");
+            Assert.Equal(0L, site.Scalar("HRDB", "SELECT COUNT(*) FROM OTReq WHERE Remark = 'Left open'"));
+        }
+        finally
+        {
+            System.IO.File.Delete(doc);
+            site.Scalar("HRDB", "DELETE FROM OTReq WHERE Remark = 'Left open'");
+        }
+    }
+
     // Anita Sharma (1002) has no OT approvers: the apply page says so (its category list, left without a select command, gives no data).
     [Fact]
     public void ApplyWithoutApproversSaysSo()

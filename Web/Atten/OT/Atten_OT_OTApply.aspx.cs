@@ -371,7 +371,8 @@ public partial class Atten_OT_OTApply : System.Web.UI.Page
 
         if (mFileName != string.Empty)
         {
-            if (!IsPlainFileName(mFileName))
+            // The page names an upload ddMMyyyyhhmmss_<EmpTCode>_<file name>: only the signed-in employee's own is deleted.
+            if (!IsPlainFileName(mFileName) || !mFileName.Substring(mFileName.IndexOf('_') + 1).StartsWith(Session["EmpTCode"] + "_"))
             {
                 return false;
             }
