@@ -192,7 +192,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
             else
             {
                 hdnDayTypeWorking.Value = objUserSetUp.DayTypeWorking;
-                hdnDoValidateActualHours.Value = objUserSetUp.ValidTimeTS;
+                ViewState["DoValidateActualHours"] = objUserSetUp.ValidTimeTS;
                 hdnTSMandatoryRemark.Value = Convert.ToString(objUserSetUp.TSMandatoryRemark ?? "");
                 if (Convert.ToString(hdnTSMandatoryRemark.Value ?? "") == "Y")
                 {
@@ -341,9 +341,9 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
                 return;
             }
 
-            if (hdnInTimeOutTimeValidation.Value != "")
+            if (Convert.ToString(ViewState["InTimeOutTimeValidation"]) != "")
             {
-                validationFields = (hdnInTimeOutTimeValidation.Value).Split(new Char[] { '$' }, StringSplitOptions.None);
+                validationFields = Convert.ToString(ViewState["InTimeOutTimeValidation"]).Split(new Char[] { '$' }, StringSplitOptions.None);
                 if (validationFields != null)
                 {
                     for (int i = 0; i < validationFields.Length; i++)
@@ -405,7 +405,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
             objTimeSheet.EffectiveDt = Convert.ToDateTime(txtEffectiveDate.Text);
             objTimeSheet.workHrs = Convert.ToDouble(Conversion.Val(txtNumericWorkHours.Text ?? ""));
             
-            if (Convert.ToString(hdnDoValidateActualHours.Value ?? "").Trim().ToUpper() == "Y")
+            if (Convert.ToString(ViewState["DoValidateActualHours"] ?? "").Trim().ToUpper() == "Y")
             {
                 objTimeSheet.ProjId = 0;
                 objTimeSheet.TotalworkHrs = objTimeSheet.getTotalWorkHrs() + objTimeSheet.workHrs;
@@ -590,6 +590,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
             }
 
             lblDispInOutTime.Text = "";
+            ViewState["InTimeOutTimeValidation"] = "";
 
             objDailyAttendance = new DailyAttendance(Convert.ToString(Session["Provider"]));
             dsDailyAttendance = objDailyAttendance.DailyAttendenceReport(SpineCommon.General.GetCurrentEmp(), Convert.ToString(txtFromDate.Text ?? ""), Convert.ToString(txtToDate.Text ?? ""), "", false);
@@ -618,7 +619,7 @@ public class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page, System.Web.Ses
                             lblDispInOutTime.Text += " | Out : " + (Convert.ToString(dsDailyAttendance.Tables[0].DefaultView[i]["OutTime"]).Trim() == "" ? "N.A" : SpineCommon.GlobalFunctions.FormatDate(Convert.ToString(dsDailyAttendance.Tables[0].DefaultView[i]["OutTime"]), 106));
                             lblDispInOutTime.Text += " | Total : " + string.Format("{0:0.00}", Conversion.Val(Convert.ToString(dsDailyAttendance.Tables[0].DefaultView[i]["TotHrs"]))) + " hrs";
                         }
-                        hdnInTimeOutTimeValidation.Value = sb.ToString();
+                        ViewState["InTimeOutTimeValidation"] = sb.ToString();
                     }
                 }
             }

@@ -85,7 +85,7 @@ public partial class Atten_AddTimeSheet : System.Web.UI.Page
                 }
                 else if(hdnCallFrom.Value == "Submit")
                 {
-                    hdnDoValidateActualHours.Value = objUserSetUp.ValidTimeTS;
+                    ViewState["DoValidateActualHours"] = objUserSetUp.ValidTimeTS;
                     btnSave.Text = "Submit";
 					// In Submit mode this list pairs each Sheet_id with its SheetMastId so a sheet
 					// can be matched to its master record.
@@ -241,7 +241,7 @@ public partial class Atten_AddTimeSheet : System.Web.UI.Page
 
                 // The attended-hours check runs only when ValidTimeTS was "Y" at page load, and
                 // that value is set only in Submit mode.
-                if (Convert.ToString(hdnDoValidateActualHours.Value ?? "").Trim().ToUpper() == "Y")
+                if (Convert.ToString(ViewState["DoValidateActualHours"] ?? "").Trim().ToUpper() == "Y")
                 {
                     objDailyAttendance = new DailyAttendance(Convert.ToString(Session["Provider"]));
 
@@ -277,6 +277,7 @@ public partial class Atten_AddTimeSheet : System.Web.UI.Page
                                 // Looks up the attendance row for the day that matches the current
                                 // column. The filter date comes from dtSheetFromDate, which this
                                 // loop advances.
+                                dcActualToalHrs = 0;
                                 dsDailyAttendance.Tables[0].DefaultView.RowFilter = "dt=#" + Convert.ToDateTime(dtSheetFromDate).ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) + "#";
                                 if (dsDailyAttendance.Tables[0].DefaultView.Count > 0)
                                 {

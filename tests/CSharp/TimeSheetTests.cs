@@ -133,6 +133,25 @@ public class TimeSheetTests
         }
     }
 
+    // With entries held to the day's attended hours (ValidTimeTS), a day without attendance allows none, not those of the day chosen before it (8 on day -14, none on -12).
+    [Fact]
+    public void DailyEntryOnADayWithoutAttendanceGetsNoHoursOfTheDayChosenBefore()
+    {
+        site.Scalar("HRDB", "UPDATE TimeSheetSetup SET ValidTimeTS = 'Y'");
+        try
+        {
+            var b = Pick(Open("Atten/AddTimeSheetDailyDetails.aspx"), "811");
+            foreach (var day in new[] { Day(-14), Day(-12) }) b = b.Post(new Dictionary<string, string> { [N + "txtActualDate"] = day }, eventTarget: N + "txtActualDate");
+            b = b.Post(new Dictionary<string, string> { [N + "drpProjectList"] = "8102", [N + "txtFromTime"] = "19:00", [N + "txtToTime"] = "19:30", [N + "txtNumericWorkHours"] = "0.5" }, button: N + "btnSave");
+            Assert.Equal("* Work hours can not be greater than Actual work hours", b.Text(P + "lblErrMsg"));
+        }
+        finally
+        {
+            site.Scalar("HRDB", "UPDATE TimeSheetSetup SET ValidTimeTS = 'N'");
+            site.Scalar("HRDB", "DELETE FROM TimeSheetMastList WHERE SheetMastId = 8101 AND workHrs = 0.5");
+        }
+    }
+
     [Fact]
     public void DailyEntryFiltersProjectsByGroupAccounts()
     {
