@@ -22,6 +22,7 @@ public partial class Atten_TimeSheetDailyDetailsList : System.Web.UI.Page
     protected void Page_Load(object sender, EventArgs e)
     {
         rCode = Request.QueryString["R"];
+        strUserId = Convert.ToString(Session["EmpTCode"]);
         lblErrMsg.Visible = false;
         if (!IsPostBack)
         {
