@@ -623,7 +623,7 @@ public partial class Atten_AddTimeSheetDailyDetails : System.Web.UI.Page
 
             else
             {
-                tempTimeSheetDetailID = empblalcls.SaveTimeSheetDetails(GroupAccno, 0, GroupAccNoString[0], GroupAccNoString[1], GroupAccNoString[2], GroupAccNoString[3], GroupAccNoString[4], Convert.ToInt32(drpTimeSheet.SelectedValue), Convert.ToDateTime(txtActualDate.Text), Convert.ToDateTime(txtEffectiveDate.Text), Convert.ToInt32(drpProjectList.SelectedValue), Convert.ToInt32(drpInvoiceable.SelectedValue), Convert.ToDecimal(txtItemVal.Text), DateTime.Now.ToString(), TimesheetInOutTimeRes, txtFromTime.Text, txtToTime.Text, Convert.ToDecimal(txtWorkHours.Text), Convert.ToDecimal(txtNumericWorkHours.Text), timeSheetEmpCode, txtTSRemark.Text, Settings.Instance.Client, Settings.Instance.DefaultDimInt);
+                tempTimeSheetDetailID = empblalcls.SaveTimeSheetDetails(GroupAccno, 0, GroupAccNoString[0], GroupAccNoString[1], GroupAccNoString[2], GroupAccNoString[3], GroupAccNoString[4], Convert.ToInt32(drpTimeSheet.SelectedValue), Convert.ToDateTime(txtActualDate.Text), Convert.ToDateTime(txtEffectiveDate.Text), Convert.ToInt32(drpProjectList.SelectedValue), Convert.ToInt32(drpInvoiceable.SelectedValue), Convert.ToDecimal(txtItemVal.Text), DateTime.Now.ToString(), TimesheetInOutTimeRes, txtFromTime.Text, txtToTime.Text, Convert.ToDecimal(txtWorkHours.Text.Replace(":", ".")), Convert.ToDecimal(txtNumericWorkHours.Text), timeSheetEmpCode, txtTSRemark.Text, Settings.Instance.Client, Settings.Instance.DefaultDimInt);
 
                 if (Convert.ToInt64(tempTimeSheetDetailID) > 0)
                 {
