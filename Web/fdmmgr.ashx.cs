@@ -32,7 +32,8 @@ public class fdmMgr : IHttpHandler, IRequiresSessionState
 
         if (!string.IsNullOrEmpty(fPath) && !string.IsNullOrEmpty(fName) && !string.IsNullOrEmpty(cdInfo) && cdInfo == strEmpTCode)
         {
-            if (!General.IsContain(fPath.ToLower()))
+            // The name checked below must be that of the file the path reads.
+            if (!General.IsContain(fPath.ToLower()) && Path.GetFileName(General.GetUserDataPath(context.Server.HtmlDecode(fPath))) == context.Server.HtmlDecode(fName))
             {
 
                 if (pageType == "payslip" && fName.Contains("_" + strEmpTCode + "_"))

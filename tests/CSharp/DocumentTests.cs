@@ -223,6 +223,8 @@ public class DocumentTests
         Assert.Equal(Sample("CTC/2024/HRDB_EMP1001.pdf"), Fetch(b, ctc.Href).Content.ReadAsByteArrayAsync().Result);
         var payslip = Assert.Single(Links(b.Get("DownloadDocs_Pay.aspx?reqfr=" + Enc("payslip"))));
         Assert.Equal(Sample("Payslip/202404/HRDB_EMP1001_202404.pdf"), Fetch(b, payslip.Href).Content.ReadAsByteArrayAsync().Result);
+        // The name must be that of the file sent: April's payslip is refused under May's name.
+        Assert.Equal(HttpStatusCode.Forbidden, Fetch(b, payslip.Href.Replace("fname=" + Enc("HRDB_EMP1001_202404.pdf"), "fname=" + Enc("HRDB_EMP1001_202405.pdf"))).StatusCode);
         // Another employee's session is refused the same link.
         var other = site.NewBrowser();
         other.Get("TestSession.aspx?as=manager");
