@@ -27,12 +27,12 @@ public partial class StdSettings : System.Web.UI.Page, IRequiresSessionState
         // a postback.
         lblMsg.Text = "";
         General.GetCurrentEmp();
+        General.ValidateRoleEmp("2");
 
         if (!IsPostBack)
         {
-            // The role check and list setup run only on the first GET. Postbacks rely on the list
-            // kept in ViewState.
-            General.ValidateRoleEmp("2");
+            // The list setup runs only on the first GET. Postbacks rely on the list kept in
+            // ViewState.
             // These values must match what is stored under LocationKeyVendor, or loadSettings
             // cannot select the stored vendor.
             ddlLocationKeyVendor.Items.Clear();

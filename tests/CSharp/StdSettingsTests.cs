@@ -1,5 +1,7 @@
+using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Net.Http;
 using Site;
 using Xunit;
 
@@ -29,6 +31,11 @@ public class StdSettingsTests
         Assert.False(page.Document.GetElementById("ctl00_BodyContentPlaceHolder_chkCaptchaCode").HasAttribute("checked"));
         Assert.Equal(1L, site.Scalar("HRDB", "SELECT COUNT(*) FROM MobileStdSetting"));
         Assert.Contains("ErrorPage.aspx", Open("employee").Url.AbsolutePath);
+        // The admin's page posted back once the session is an employee's saves nothing.
+        new HttpClient(new HttpClientHandler { CookieContainer = page.Cookies }).GetAsync(new Uri(page.Url, "TestSession.aspx?as=employee")).Wait();
+        var written = File.GetLastWriteTimeUtc(Path.Combine(SiteFixture.Out, "site", "web.config"));
+        Assert.Contains("ErrorPage.aspx", page.Post(button: Field("btnSave")).Url.AbsolutePath);
+        Assert.Equal(written, File.GetLastWriteTimeUtc(Path.Combine(SiteFixture.Out, "site", "web.config")));
     }
 
     [Fact]
